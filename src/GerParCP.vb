@@ -1,0 +1,94 @@
+Public Class GerParCP
+
+    Private Sub btnGerarPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGerarPar.Click
+
+        If txtDescricao.Text.Length < 1 Then
+            MessageBox.Show("É necessário informar a descrição")
+        Else
+
+            Dim aux As Integer = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", CStr(txtQtd.Text) + " Parcelas de " + CStr(txtParcela.Text), MessageBoxButtons.YesNo)
+
+            '6 = yes
+            If aux = 6 Then
+
+                Dim aux2 As Integer = 0
+                If CDbl(txtParcela.Text) > 0 Then
+                    Dim valor As String
+                    valor = txtParcela.Text
+                    ' Dots are taken as thousands separators and the comma as decimal, so
+                    ' "1.234,56" is stored as "1234.56".
+                    valor = Replace(valor, ".", "")
+                    valor = Replace(valor, ",", ".")
+
+                    ' Counts down the text box itself, so a fractional count runs extra times: 2,5
+                    ' gives three installments. Zero saves nothing but still reports success.
+                    Do While CDbl(txtQtd.Text) > 0
+
+                        Dim contas As New ClnContas
+                        With contas
+                            ' aux2 starts at 0, so the first installment falls on the picked date.
+                            ' AddMonths clamps to month end: 31/01 becomes 28/02 or 29/02.
+                            .Data = Format(dtpData.Value.AddMonths(aux2), "dd/MM/yyyy")
+                            .Valor = valor
+                            .Descricao = txtDescricao.Text
+                            .Codigo = CStr(ContasP.dgvFornecedor.CurrentRow.Cells(0).Value)
+                            .Controle = "A"
+                            .Obs = ""
+                            .ValorPg = CStr(0)
+                            .DataPg = CStr(dtpData.Value.AddDays(aux2))
+                            .Documento = txtDocumento.Text
+                            .TipoDoc = "Boleto"
+                            .Empresa = CStr(0)
+                            .Referencia = ""
+                        End With
+                        contas.GravarPg()
+                        txtQtd.Text = CStr(CDbl(txtQtd.Text) - 1)
+                        aux2 = aux2 + 1
+
+                    Loop
+
+                    MessageBox.Show("Parcelas Geradas", "")
+
+                End If
+
+            End If
+
+        End If
+
+        ' Runs on every path, so an empty description or answering No also closes the window.
+        ContasP.CarregaGrid()
+        Me.Close()
+
+    End Sub
+
+    Private Sub GerParCP_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            lblCliente.Text = CStr(ContasP.dgvFornecedor.CurrentRow.Cells(1).Value)
+
+            txtDocumento.Clear()
+            txtDescricao.Clear()
+
+            txtQtd.Text = CStr(0)
+            txtParcela.Text = CStr(0.0)
+            txtDias.Text = CStr(30)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub txtParcela_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtParcela.KeyPress
+        If e.KeyChar = System.Convert.ToChar(Keys.Return) Then
+            e.Handled = True
+            If txtParcela.Text = "" Then txtParcela.Text = CStr(0)
+            SendKeys.Send("{TAB}")
+        End If
+        ' Mapping "." to "," leaves one decimal separator to check; Backspace (8) stays allowed.
+        If e.KeyChar = "."c Then e.KeyChar = ","c
+        If e.KeyChar = ","c And InStr(txtParcela.Text, ",") <> 0 Then
+            e.KeyChar = ChrW(0)
+        ElseIf (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ChrW(8) And e.KeyChar <> ","c Then
+            e.KeyChar = ChrW(0)
+        End If
+    End Sub
+End Class
