@@ -1,0 +1,3 @@
+Public Class Bancos
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Compra
+
+End Class

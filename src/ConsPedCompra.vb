@@ -1,0 +1,3 @@
+Public Class ConsPedCompra
+
+End Class

@@ -1,0 +1,3 @@
+Public Class DespFun
+
+End Class

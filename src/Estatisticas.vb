@@ -1,0 +1,3 @@
+Public Class Estatisticas
+
+End Class

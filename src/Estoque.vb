@@ -1,0 +1,3 @@
+Public Class Estoque
+
+End Class

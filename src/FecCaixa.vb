@@ -1,0 +1,3 @@
+Public Class FecCaixa
+
+End Class

@@ -1,0 +1,3 @@
+Public Class NFCeStatus
+
+End Class

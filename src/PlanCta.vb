@@ -1,0 +1,3 @@
+Public Class PlanCta
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Senha
+
+End Class

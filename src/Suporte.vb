@@ -1,0 +1,3 @@
+Public Class Suporte
+
+End Class
