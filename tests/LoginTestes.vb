@@ -1,0 +1,45 @@
+Imports System.Data.SqlClient
+Imports PrivoVia
+
+''' <summary>The Login jobs, through Login's own OK button as a user presses it.</summary>
+<Collection("Banco")>
+Public Class LoginTestes
+
+    Private Shared Sub NovoUsuario(ByVal usuario As String, ByVal senha As String, ByVal data As Date)
+        Dim banco As New ClConBanco
+        banco.ExecutaComando("DELETE FROM Usuarios WHERE login = @login; INSERT INTO Usuarios (login, senha, acesso, data) VALUES (@login, @senha, 5, @data)",
+            New SqlParameter("@login", usuario), New SqlParameter("@senha", Formularios.Login.Crypt(senha)), New SqlParameter("@data", data))
+    End Sub
+
+    Private Shared Function Entra(ByVal usuario As String, ByVal senha As String) As List(Of String)
+        Formularios.Login.UsernameTextBox.Text = usuario
+        Formularios.Login.PasswordTextBox.Text = senha
+        Return Formularios.Mensagens(Sub() Formularios.Clica(Formularios.Login.btnOk))
+    End Function
+
+    <Fact>
+    Public Sub UsuarioEntraEPrincipalAbre()
+        NovoUsuario("ana", "abc123", Date.Today)
+        Assert.Empty(Entra("ana", "abc123"))
+        Assert.True(Formularios.Principal.Visible)
+        Assert.Equal("ana", Formularios.Principal.ToolStripStatusLabel3.Text)
+        Assert.NotNull(Formularios.Principal.dgvPedidos.DataSource)
+        Formularios.Principal.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub SenhaErradaRecusada()
+        NovoUsuario("bia", "abc123", Date.Today)
+        Formularios.Principal.Hide()
+        Assert.Equal({"Senha Inválidos ou Usuário sem permissão de acesso ao Sistema..!"}, Entra("bia", "abc124"))
+        Assert.False(Formularios.Principal.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub UltimoAcessoDepoisDeHojeRecusado()
+        NovoUsuario("caio", "abc123", Date.Today.AddDays(1))
+        Formularios.Principal.Hide()
+        Assert.Equal({"Senha Inválidos ou Usuário sem permissão de acesso ao Sistema..!"}, Entra("caio", "abc123"))
+        Assert.False(Formularios.Principal.Visible)
+    End Sub
+End Class
