@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Public Class Login
     'DECLARAÇÃO DA VARIÁVEL RESPONSÁVEL PELO ACESSO À CONEXÃO COM A STRING DO BANCO DE DADOS
-    Public wcxbanco As String
+    Public Shared wcxbanco As String
     Public wcxbanco2 As String
     Public wUsuario As String
     Public wAcesso As String
