@@ -27,7 +27,7 @@ Public Class CompactArq
             dgvNFes.Columns.Item("NFe").Width = 100
             dgvNFes.Columns.Item("DtNFe").Width = 100
             dgvNFes.Columns.Item("valor").DefaultCellStyle.Format = "C2"
-            dgvNFes.Columns.Item("Valor").Width = 80
+            dgvNFes.Columns.Item("valor").Width = 80
             dgvNFes.Columns.Item("Data").Width = 70
             dgvNFes.Columns.Item("nome").Width = 100
             dgvNFes.Columns.Item("estatus").Width = 20
@@ -75,7 +75,7 @@ Public Class CompactArq
             wNomeEmpresa = "Contoso Sistemas Ltda"
         End Try
 
-        ' Each SelectedIndex change fires TextChanged and reloads the grid, the first time with an
+        ' Each SelectedIndex change fires SelectedIndexChanged and reloads the grid, the first time with an
         ' empty year ("20").
         cmbMes.SelectedIndex = 0
         cmbAno.SelectedIndex = 0
@@ -243,11 +243,11 @@ Public Class CompactArq
 
     End Sub
 
-    Private Sub cmbMes_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbMes.TextChanged
+    Private Sub cmbMes_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbMes.SelectedIndexChanged
         CarregaGrid()
     End Sub
 
-    Private Sub cmbAno_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbAno.TextChanged
+    Private Sub cmbAno_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbAno.SelectedIndexChanged
         CarregaGrid()
     End Sub
 End Class

@@ -1338,7 +1338,7 @@ Public Class Produto
     ''' <summary>
     ''' Changing either date reloads both movement grids and their totals for the current product.
     ''' </summary>
-    Private Sub dtpFinal_TextChanged(sender As Object, e As System.EventArgs) Handles dtpFinal.TextChanged
+    Private Sub dtpFinal_TextChanged(sender As Object, e As System.EventArgs) Handles dtpFinal.ValueChanged
         CarregaGrid2()
         CarregaGrid3()
         ' Totals follow the grids reloaded above.
@@ -1360,7 +1360,7 @@ Public Class Produto
     ''' <summary>
     ''' Same as dtpFinal_TextChanged.
     ''' </summary>
-    Private Sub dtpInicio_TextChanged(sender As Object, e As System.EventArgs) Handles dtpInicio.TextChanged
+    Private Sub dtpInicio_TextChanged(sender As Object, e As System.EventArgs) Handles dtpInicio.ValueChanged
         CarregaGrid2()
         CarregaGrid3()
 

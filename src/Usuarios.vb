@@ -137,7 +137,7 @@ Public Class Usuarios
         acesso = InputBox(msg, Name, Acess, 200, 200)
 
         ' An operator can never grant a level above their own.
-        If acesso > Login.wAcesso Then
+        If Val(acesso) > Val(Login.wAcesso) Then
             MessageBox.Show("Acesso maior que sua permissão..")
         Else
             Try

@@ -1,0 +1,84 @@
+Imports System.Data.SqlClient
+Imports System.Net
+Imports PrivoVia
+
+''' <summary>The CompactArq jobs: the month's NF-e list and the monthly archive of SAT/NF-e files.</summary>
+<Collection("Banco")>
+Public Class CompactArqTestes
+
+    Private Shared Function Abre() As CompactArq
+        Dim f As CompactArq = Global.PrivoVia.My.MyProject.Forms.CompactArq
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Sub NovaNFe(ByVal seq As Integer, ByVal emissao As Date, ByVal valor As Decimal)
+        Call New ClConBanco().ExecutaComando("INSERT INTO Pedido (data, nome, valor, estatus, NFe, TNFe, SeqNFe, DtNFe) VALUES (@d, 'CLIENTE NFE', @v, 'P', @n, 'V', @s, @d)",
+            New SqlParameter("@d", emissao), New SqlParameter("@v", valor), New SqlParameter("@n", "NFe3519" & seq), New SqlParameter("@s", seq))
+    End Sub
+
+    <Fact>
+    Public Sub MesEAnoListamNFes()
+        NovaNFe(501, New Date(2019, 3, 10), 80.25D)
+        NovaNFe(502, New Date(2019, 4, 2), 10D)
+        Dim f As CompactArq = Abre()
+        Try
+            f.cmbAno.SelectedIndex = 1
+            f.cmbMes.SelectedIndex = 2
+            Assert.Equal({"501"}, f.dgvNFes.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)).Where(Function(s) s.StartsWith("50")).ToArray())
+            Assert.Equal(20, f.dgvNFes.Columns("estatus").Width)
+        Finally
+            Aperta(f.Button2)
+        End Try
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    ''' <summary>Copies the month's CF-e files next to the drive root, zips them and the UniNFe month
+    ''' folder, and mails both; the mail server here refuses the connection.</summary>
+    <Fact>
+    Public Sub TransmitirCompactaEFalhaNoEnvio()
+        NovaNFe(601, New Date(2020, 5, 7), 99.9D)
+        Dim programa As String = Application.StartupPath
+        Dim cfes As String = Path.Combine(programa, "CFes")
+        Dim copia As String = programa.Substring(0, 3) & "05-Maio20"
+        Dim nfe As String = "/tmp/privovia-nfe-" & Guid.NewGuid.ToString("N").Substring(0, 14) & "/"
+        Dim escuta As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        escuta.Start()
+        Formularios.Login.wwwtxtPorta = CStr(CType(escuta.LocalEndpoint, IPEndPoint).Port)
+        escuta.Stop()
+        Formularios.Login.wwwSerSMTP = "127.0.0.1"
+        Formularios.Login.wwwtxtEmail = "loja@empresa.example"
+        Formularios.Login.wEmailFiscal = "contador@empresa.example"
+        Formularios.Login.wLocalNFe = nfe & "Envio"
+        Dim antes As String() = Directory.GetFiles(programa, "SU*.zip")
+        Directory.CreateDirectory(cfes)
+        File.WriteAllText(Path.Combine(cfes, "CFE352005teste.xml"), "<CFe/>")
+        Directory.CreateDirectory(nfe & "Enviado/Autorizados/202005")
+        File.WriteAllText(nfe & "Enviado/Autorizados/202005/nota-procNFe.xml", "<nfeProc/>")
+        Dim f As CompactArq = Abre()
+        Try
+            f.cmbAno.SelectedIndex = 2
+            f.cmbMes.SelectedIndex = 4
+            Dim textos = Formularios.Mensagens(Sub() Aperta(f.Button1))
+            Assert.Equal(3, textos.Count)
+            Assert.StartsWith("Os arquivos SATs foram Transferidos para pasta: " & copia & "\", textos(0))
+            Assert.Equal("Não foi possível enviar o arquivo", textos(2))
+            Assert.True(File.Exists(Path.Combine(copia, "CFE352005teste.xml")))
+            Dim zips As String() = Directory.GetFiles(programa, "SU*.zip").Except(antes).ToArray()
+            Assert.Equal(2, zips.Length)
+            Using cfe As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zips.Single(Function(z) Path.GetFileName(z).StartsWith("SUCFe")))
+                Assert.Equal({"CFE352005teste.xml"}, cfe.EntryFileNames.ToArray())
+            End Using
+            Assert.True(f.IsDisposed)
+        Finally
+            f.Close()
+            Directory.Delete(cfes, True)
+            If Directory.Exists(copia) Then Directory.Delete(copia, True)
+            Directory.Delete(nfe, True)
+            For Each zip As String In Directory.GetFiles(programa, "SU*.zip").Except(antes)
+                File.Delete(zip)
+            Next
+        End Try
+    End Sub
+
+End Class
