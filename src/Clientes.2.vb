@@ -24,9 +24,9 @@ Partial Public Class Clientes
         dgv.AlternatingRowsDefaultCellStyle.BackColor = Color.LightCyan
 
         ' A missing column name makes these lines throw, and this method has no Try to catch it.
-        dgv.Columns.Item("nome").Width = 180
+        dgv.Columns.Item("Nome").Width = 180
         dgv.Columns.Item("Telefone").Width = 100
-        dgv.Columns.Item("documento").Width = 100
+        dgv.Columns.Item("Documento").Width = 100
         dgv.Columns.Item("Evento").Width = 210
         dgv.Columns.Item("cod_cli").Width = 40
 
@@ -47,7 +47,7 @@ Partial Public Class Clientes
             Me.dgvContasR.DataSource = Conta.ListaR(CStr(dgv.CurrentRow.Cells(4).Value)).Tables(0)
 
             dgvContasR.AlternatingRowsDefaultCellStyle.BackColor = Color.LightCyan
-            dgvContasR.Columns.Item("chkcoluna").Width = 50
+            dgvContasR.Columns.Item("chkColuna").Width = 50
             dgvContasR.Columns.Item("Contrato").Width = 60
             dgvContasR.Columns.Item("Descricao").Width = 110
             dgvContasR.Columns.Item("Data").Width = 70

@@ -37,7 +37,7 @@ Partial Public Class Clientes
                 wdados = wdados + 1
             Loop
             Dim wrecebido, wdocumento As String
-            wrecebido = txtValRec.Text
+            wrecebido = Val(txtValRec.Text)
             wdocumento = txtValDoc.Text
             wdados = 0
             Do While wdados <= dgvContasR.RowCount - 1
@@ -51,8 +51,8 @@ Partial Public Class Clientes
                         .Codigo = dgv.CurrentRow.Cells(4).Value
                         .Controle = wCaixa
                         .Obs = cmbForma.Text
-                        ' After the first pass, wrecebido is a number turned back into text in the
-                        ' current culture and may hold a comma, so the comma goes back to a dot
+                        ' wrecebido is a number turned into text in the current culture and may
+                        ' hold a comma, so the comma goes back to a dot
                         ' here. With one selection the box text was already turned to dots above.
                         If totSel > 1 Then .ValorPg = Replace(wrecebido, ",", ".") Else .ValorPg = txtValRec.Text
                         .DataPg = dtpRecebido.Text
