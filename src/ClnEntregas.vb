@@ -165,14 +165,14 @@ Public Class ClnEntregas
     ''' <summary>
     ''' Deliveries already made ("/": picked up or delivered) of an order, for the order screen.
     ''' Columns by position: Data, pedido, descricao, qtd, obs, motorista, st, seqped (the item
-    ''' sequence, used to delete the deliveries and to give the quantity back to the item).
+    ''' sequence, used to delete the deliveries and to give the quantity back to the item), cod_pro.
     ''' </summary>
     Public Function ListaEntrega(ByVal strNumPedido As String) As System.Data.DataSet
 
         Dim strSQL As System.Text.StringBuilder
         strSQL = New StringBuilder
         strSQL.Append(" SELECT Entregas.data AS Data, Entregas.numpedido AS pedido, ISNULL(Produtos.descricao, '') AS descricao, ")
-        strSQL.Append(" Entregas.qtd, Entregas.obs, Entregas.motorista, Entregas.estatus AS st, Entregas.seqped ")
+        strSQL.Append(" Entregas.qtd, Entregas.obs, Entregas.motorista, Entregas.estatus AS st, Entregas.seqped, Entregas.cod_pro ")
         strSQL.Append(" FROM Entregas LEFT JOIN Produtos ON Produtos.codigo = Entregas.cod_pro ")
         strSQL.Append(" WHERE Entregas.numpedido = @numpedido AND Entregas.estatus = '/' ")
         strSQL.Append(" ORDER BY Entregas.data, Entregas.sequencia ")

@@ -296,9 +296,8 @@ Partial Public Class Pedido
                             lblDtRegPed.Text = "Não Registrado"
                         End Try
                         Try
-                            ' objetivo replaces the evento value set above. If reading it fails,
-                            ' the event box is emptied rather than keeping evento.
-                            txtEvento.Text = x("objetivo")
+                            ' If reading evento fails, the event box is emptied.
+                            txtEvento.Text = x("evento")
                         Catch ex As Exception
                             txtEvento.Text = ""
                         End Try
@@ -395,9 +394,8 @@ Partial Public Class Pedido
                             lblAtende.Text = ""
                         End Try
                         lblCredito.Text = 0.0
-                        ' This is how the CPF mask looks with no digits typed, so the credit
-                        ' lookup is skipped for orders without a document.
-                        If Not mskCPF.Text = "   .   .   -" Then
+                        ' The credit lookup is skipped for orders without a document.
+                        If Not mskCPF.Text = "" Then
                             Dim v As clnClientes
                             Dim x5 As SqlDataReader
                             v = New clnClientes

@@ -19,10 +19,9 @@ Partial Public Class Pedido
             vc = 0
             ' Val stops at the first character it cannot read, so blank or non-numeric text counts
             ' as 0 and also takes this path. Zero or a negative amount ends payment entry. The
-            ' amount is shown as positive (-50 shows 50), the payment controls are locked, and
+            ' change stays as CarregaGrid3 showed it, the payment controls are locked, and
             ' stock is issued for each item row's quantity.
             If Val(vd) <= 0 Then
-                Label4.Text = Val(vd) * -1
                 txtValPago.Text = 0
                 cmbForma.Enabled = False
                 txtValPago.Enabled = False
@@ -413,7 +412,7 @@ Partial Public Class Pedido
                         While wdados <= dgvEntrega.RowCount - 1
                             ce.Excluir(dgvEntrega.Rows(wdados).Cells(7).Value)
                             With cv
-                                .CodPro = (dgvItens.Rows(wdados).Cells(10).Value)
+                                .CodPro = (dgvEntrega.Rows(wdados).Cells(8).Value)
                                 .Sequencia = dgvEntrega.Rows(wdados).Cells(7).Value
                                 .NumPedido = CStr(dgvEntrega.Rows(wdados).Cells(1).Value)
                                 .qtd_entr = dgvEntrega.Rows(wdados).Cells(3).Value
