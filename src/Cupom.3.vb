@@ -104,10 +104,10 @@ Partial Public Class Cupom
         End Try
         txtRetornoNFe.Clear()
         Try
-            ' The path joins column 2 as folder and column 0 as file name; any failure, such as no
-            ' current row, leaves the reply box empty.
-            If System.IO.File.Exists(Trim(dgvRetorno.CurrentRow.Cells(2).Value) & "\" & dgvRetorno.CurrentRow.Cells(0).Value) Then
-                FTRetorno2.Load(Trim(dgvRetorno.CurrentRow.Cells(2).Value) & "\" & dgvRetorno.CurrentRow.Cells(0).Value)
+            ' The path joins the DirectoryName column as folder and the Name column as file name; any
+            ' failure, such as no current row, leaves the reply box empty.
+            If System.IO.File.Exists(Trim(dgvRetorno.CurrentRow.Cells("DirectoryName").Value) & "\" & dgvRetorno.CurrentRow.Cells("Name").Value) Then
+                FTRetorno2.Load(Trim(dgvRetorno.CurrentRow.Cells("DirectoryName").Value) & "\" & dgvRetorno.CurrentRow.Cells("Name").Value)
                 ' Shows the reason text of the authority's reply for the selected file.
                 txtRetornoNFe.Text = FTRetorno2("retConsReciNFe")("protNFe")("infProt")("xMotivo").InnerText
             End If
@@ -225,8 +225,8 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub mskCPF_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mskCPF.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+    Private Sub mskCPF_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mskCPF.KeyDown
+        If e.KeyCode = Keys.Enter Then
             e.Handled = True
             ' An empty tax ID keeps focus here instead of moving on.
             If mskCPF.Text.Length < 1 Then

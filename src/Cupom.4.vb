@@ -142,7 +142,7 @@ Partial Public Class Cupom
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Label10.Text = Date.Now
-        wTempCupom = 1
+        wTempCupom += 1
         If wTempCupom >= 20 Then
             CarregaGrid3()
             wTempCupom = 0
@@ -185,7 +185,7 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub cmbCPF_CNPJ_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCPF_CNPJ.TextChanged
+    Private Sub cmbCPF_CNPJ_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCPF_CNPJ.SelectedIndexChanged
         mskCPF.Clear()
         If cmbCPF_CNPJ.Text = "CNPJ" Then
             mskCPF.Mask = "00,000,000/0000-00"
@@ -281,7 +281,7 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub dtpDataImp_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDataImpI.TextChanged
+    Private Sub dtpDataImp_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDataImpI.ValueChanged
         ' Changing the report date reloads the order list used by the daily receipt.
         CarregaGrid3()
     End Sub

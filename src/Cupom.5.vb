@@ -519,11 +519,11 @@ Partial Public Class Cupom
                 Dim ClnLogin As New ClnLogin
                 With ClnLogin
                     .Usuario = Login.UsernameTextBox.Text
-                    .Ocorrencia = "NFe " & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtPedido.Text & " Gerada por " & Login.UsernameTextBox.Text
+                    .Ocorrencia = "NFe " & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & " Gerada por " & Login.UsernameTextBox.Text
                 End With
                 ClnLogin.GravOcorrencia()
 
-                txtChavNFe.Text = "NFe " & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtPedido.Text & " Gerada por " & Login.UsernameTextBox.Text
+                txtChavNFe.Text = "NFe " & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & " Gerada por " & Login.UsernameTextBox.Text
 
                 Dim rvclnempresa As New ClnVendas
                 Dim rvreaderempresa As SqlDataReader = rvclnempresa.VerifiEmp("")

@@ -13,13 +13,14 @@ Partial Public Class Cupom
     Private Sub dgvRetorno_Click(sender As System.Object, e As System.EventArgs) Handles dgvRetorno.Click
         txtRetornoNFe.Clear()
         Try
-            ' The path is column 2 (trimmed), a backslash, then column 0. Any failure, such as no
-            ' current row or a missing node, leaves the box empty because it was cleared first.
-            If File.Exists(Trim(dgvRetorno.CurrentRow.Cells(2).Value) & "\" & dgvRetorno.CurrentRow.Cells(0).Value) Then
+            ' The path is the DirectoryName column (trimmed), a backslash, then the Name column. Any
+            ' failure, such as no current row or a missing node, leaves the box empty because it was
+            ' cleared first.
+            If File.Exists(Trim(dgvRetorno.CurrentRow.Cells("DirectoryName").Value) & "\" & dgvRetorno.CurrentRow.Cells("Name").Value) Then
 
                 ' FTRetorno2 has no declared type, so Load and the indexers below are resolved at
                 ' run time.
-                FTRetorno2.Load(Trim(dgvRetorno.CurrentRow.Cells(2).Value) & "\" & dgvRetorno.CurrentRow.Cells(0).Value)
+                FTRetorno2.Load(Trim(dgvRetorno.CurrentRow.Cells("DirectoryName").Value) & "\" & dgvRetorno.CurrentRow.Cells("Name").Value)
                 'computar o retorno da Receita Federal
                 txtRetornoNFe.Text = FTRetorno2("retConsReciNFe")("protNFe")("infProt")("xMotivo").InnerText
             End If
@@ -140,7 +141,7 @@ Partial Public Class Cupom
         Municipios.ShowDialog()
     End Sub
 
-    Private Sub dtpDataImpF_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDataImpF.TextChanged
+    Private Sub dtpDataImpF_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDataImpF.ValueChanged
         CarregaGrid3()
     End Sub
 
@@ -178,13 +179,13 @@ Partial Public Class Cupom
                 ' txtChavNFe must hold at least 47 characters: the first 3 are skipped and the
                 ' next 44 are used. The guard above does not check this field, so a shorter key
                 ' makes Substring throw.
-                sTexto = sTexto + "Id|ID" + "110111" + txtChavNFe.Text.Substring(3, 44) + "02" + vbNewLine
+                sTexto = sTexto + "Id|ID" + "110111" + txtChavNFe.Text.Substring(3, 44) + "01" + vbNewLine
                 sTexto = sTexto + "cOrgao|35" & vbNewLine
                 sTexto = sTexto + "tpAmb|" + lblCondNFe.Text.Substring(0, 1) + vbNewLine
 
                 ' Only the digits of the CNPJ are kept, so "12.345.678/0001-90" becomes
                 ' "12345678000190".
-                sTexto = sTexto + cmbCPF_CNPJ.Text + "|" + Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") + vbCrLf
+                sTexto = sTexto + "CNPJ" + "|" + Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") + vbCrLf
 
                 sTexto = sTexto + "chNFe|" + txtChavNFe.Text.Substring(3, 44) + vbNewLine
                 ' The zzz specifier appends the local UTC offset, for example -03:00.

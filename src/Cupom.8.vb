@@ -100,9 +100,9 @@ Partial Public Class Cupom
                     wCorpoCC &= "Id|ID110110" & txtChavNFe.Text.Substring(3, 44) & "01" & vbCrLf
                     wCorpoCC &= "cOrgao|35" & vbCrLf
                     wCorpoCC &= "tpAmb|" & lblCondNFe.Text.Substring(0, 1) & vbCrLf
-                    ' The tag comes from the combo text, and the CNPJ is stripped to digits. For
+                    ' The tag is CNPJ, and the CNPJ is stripped to digits. For
                     ' example, "12.345.678/0001-90" becomes "12345678000190".
-                    wCorpoCC &= cmbCPF_CNPJ.Text & "|" & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & vbCrLf
+                    wCorpoCC &= "CNPJ" & "|" & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & vbCrLf
                     wCorpoCC &= "chNFe|" & txtChavNFe.Text.Substring(3, 44) & vbCrLf
                     ' This is local time with its UTC offset, such as "-03:00".
                     wCorpoCC &= "dhEvento|" & DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz") & vbCrLf

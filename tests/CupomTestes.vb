@@ -1,0 +1,457 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Xml
+Imports PrivoVia
+
+''' <summary>
+''' The Cupom (NF-e) jobs, through the form's own handlers. Login's folder fields (read from files
+''' next to the exe on a real install) point at a temp folder per test.
+''' </summary>
+<Collection("Banco")>
+Public Class CupomTestes
+    Implements IDisposable
+
+    Private Const CNPJ As String = "11222333000181"
+    Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "cupom-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly noPrograma As New List(Of String)   ' files the jobs write next to the exe
+
+    Public Sub New()
+        For Each p In {"nfe", "vali", "ret", "xml", "acbr", "imp"}
+            Directory.CreateDirectory(Path.Combine(pasta, p))
+        Next
+        With Formularios.Login
+            .wLocalNFe = Path.Combine(pasta, "nfe")
+            .wLocalNFeVali = Path.Combine(pasta, "vali")
+            .wLocalNFeRet = Path.Combine(pasta, "ret")
+            .wLocalNFeXML = Path.Combine(pasta, "xml")
+            .wLocalACBr = Path.Combine(pasta, "acbr")
+            .wLocalImp = Path.Combine(pasta, "imp")
+            .wTermImpNFe = "S"
+            .wAcesso = "5"
+            .wEmpreCnpj = "11.222.333/0001-81"
+            .wwwtxtEmail = "loja@example.com"
+            .UsernameTextBox.Text = "caixa1"
+        End With
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x Is Cupom OrElse TypeOf x Is Emitindo).ToList()
+            f.Close()
+        Next
+        For Each a In noPrograma
+            File.Delete(Path.Combine(Application.StartupPath, a))
+        Next
+        Directory.Delete(pasta, True)
+    End Sub
+
+    Private Shared ReadOnly Property Tela As Cupom
+        Get
+            Return Global.PrivoVia.My.MyProject.Forms.Cupom
+        End Get
+    End Property
+
+    Private Shared Sub Executa(ByVal sql As String, ByVal ParamArray p() As SqlParameter)
+        Call New ClConBanco().ExecutaComando(sql, p)
+    End Sub
+
+    Private Shared Function Le(ByVal sql As String, ByVal ParamArray p() As SqlParameter) As String
+        Dim r As SqlDataReader = New ClConBanco().RetornaDataReader(sql, p)
+        r.Read()
+        Le = CStr(r(0))
+        r.Close()
+    End Function
+
+    Private Shared Function NovoPedido(ByVal doc As String, ByVal data As Date, ByVal impresso As String, ByVal valor As Decimal,
+                                       Optional ByVal desconto As Decimal = 0, Optional ByVal nfe As String = Nothing) As String
+        Executa("INSERT INTO Pedido (data, nome, cpf_cnpj, impresso, valor, descontoval, tipopedido, NFe) VALUES (@d, 'CLIENTE TESTE', @doc, @i, @v, @desc, 'N', @nfe)",
+                New SqlParameter("@d", data), New SqlParameter("@doc", doc), New SqlParameter("@i", impresso), New SqlParameter("@v", valor),
+                New SqlParameter("@desc", desconto), New SqlParameter("@nfe", If(nfe, CObj(DBNull.Value))))
+        Return Le("SELECT MAX(numPedido) FROM Pedido")
+    End Function
+
+    ''' <summary>An item of a new product (CFOP 5102) with its own NCM and the NCM's tax rate.</summary>
+    Private Shared Sub NovoItem(ByVal pedido As String, ByVal ncm As String, ByVal taxa As Decimal, ByVal qtd As Decimal,
+                                ByVal preco As Decimal, Optional ByVal descontov As Decimal = 0)
+        Executa("INSERT INTO NCM (cod_ncm, impost1) VALUES (@n, @t); INSERT INTO Produtos (descricao, unidade, cod_ncm, cfop) VALUES ('PRODUTO', 'UN', @n, '5102')",
+                New SqlParameter("@n", ncm), New SqlParameter("@t", taxa))
+        Executa("INSERT INTO Det_Pedido (numPedido, cod_pro, qtd, valor, descontov) VALUES (@p, @c, @q, @v, @d)",
+                New SqlParameter("@p", CInt(pedido)), New SqlParameter("@c", CInt(Le("SELECT MAX(codigo) FROM Produtos"))),
+                New SqlParameter("@q", qtd), New SqlParameter("@v", preco), New SqlParameter("@d", descontov))
+    End Sub
+
+    Private Shared Sub NovoCliente(ByVal doc As String, ByVal nome As String)
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj, endereco, bairro, cep, email, ins_estadual) VALUES (@n, @doc, 'RUA DAS FLORES 100', 'CENTRO', '01001-000', 'cliente@example.com', '123456789012')",
+                New SqlParameter("@n", nome), New SqlParameter("@doc", doc))
+    End Sub
+
+    Private Shared Function UltimaOcorrencia() As String
+        Return Le("SELECT ocorrencia FROM Ocorrencias WHERE sequencia = (SELECT MAX(sequencia) FROM Ocorrencias)")
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method.</summary>
+    Private Shared Sub Dispara(ByVal alvo As Object, ByVal metodo As String, ByVal args As EventArgs)
+        Dim t As Type = alvo.GetType()
+        Do While t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) Is Nothing
+            t = t.BaseType
+        Loop
+        t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(alvo, {args})
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action answering Yes to every message box, typing texto into an InputBox and
+    ''' closing any other dialog (listed as "[Form]"); returns the message texts.
+    ''' </summary>
+    Private Shared Function Responde(ByVal acao As Action, Optional ByVal texto As String = "") As List(Of String)
+        Dim textos As New List(Of String)
+        Dim relogio As New Timer With {.Interval = 50}
+        AddHandler relogio.Tick,
+            Sub()
+                For Each caixa In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    If caixa.GetType().Name = "MessageBoxForm" Then
+                        textos.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
+                        caixa.DialogResult = DialogResult.Yes
+                    ElseIf caixa.GetType() Is GetType(Form) Then
+                        caixa.Controls.OfType(Of TextBox)().First().Text = texto
+                        caixa.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                    Else
+                        textos.Add("[" & caixa.GetType().Name & "]")
+                        caixa.Close()
+                    End If
+                Next
+            End Sub
+        relogio.Start()
+        Try
+            acao()
+        Finally
+            relogio.Stop()
+        End Try
+        Return textos
+    End Function
+
+    Private Shared Function Clica(ByVal botao As Button) As List(Of String)
+        Return Formularios.Mensagens(Sub() Formularios.Clica(botao))
+    End Function
+
+    ''' <summary>Opens the screen and, given an order number, types it and Enter.</summary>
+    Private Shared Function Abre(Optional ByVal pedido As String = Nothing) As List(Of String)
+        Dim msgs = Formularios.Mensagens(Sub() Tela.Show())
+        If pedido IsNot Nothing Then
+            Formularios.Clica(Tela.btnLPedido)
+            Tela.txtPedido.Text = pedido
+            Dispara(Tela.txtPedido, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        End If
+        Return msgs
+    End Function
+
+    ''' <summary>Enter in the CPF/CNPJ box (a MaskedTextBox: Mono raises no KeyPress for it).</summary>
+    Private Shared Sub EnterNoDocumento()
+        Dispara(Tela.mskCPF, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ''' <summary>
+    ''' A registered buyer's new order (2 x 30.00 and 1 x 40.00) loaded with the buyer's address,
+    ''' the municipality set as the Municipios dialog sets it.
+    ''' </summary>
+    Private Shared Function PedidoNaTela(ByVal cpf As String, ByVal ncm As String) As String
+        NovoCliente(cpf, "COMPRADOR " & cpf)
+        Dim numero = NovoPedido(cpf, Date.Today, "I", 100)
+        NovoItem(numero, ncm & "1", 10, 2, 30)
+        NovoItem(numero, ncm & "2", 5, 1, 40)
+        Abre(numero)
+        Tela.cmbTipCont.SelectedIndex = 2
+        EnterNoDocumento()
+        Tela.txtNFeCMu.Text = "3550308"
+        Tela.txtNFeMun.Text = "SAO PAULO"
+        Tela.txtNFeUF.Text = "SP"
+        Return numero
+    End Function
+
+    ''' <summary>An order issued as NF-e this month, loaded on screen; returns the 44-digit key.</summary>
+    Private Shared Function EmitidoNaTela(ByVal cpf As String) As String
+        Dim chave = Cupom.digito("35" & Format(Date.Now, "yyMM") & CNPJ & "55001000000077100000077")
+        Abre(NovoPedido(cpf, Date.Today, "I", 50, 0, "NFe" & chave))
+        Return chave
+    End Function
+
+    Private Shared Function ProcNFe(ByVal chave As String) As String
+        Return Formularios.Login.wLocalNFeXML & "\20" & chave.Substring(2, 4) & "\NFe" & chave & "-procNFe.xml"
+    End Function
+
+    Private Sub Autoriza(ByVal chave As String)
+        Directory.CreateDirectory(Path.Combine(pasta, "xml", "20" & chave.Substring(2, 4)))
+        File.WriteAllText(ProcNFe(chave), "<nfeProc/>")
+    End Sub
+
+    Private Function Ent() As String
+        Return File.ReadAllText(Path.Combine(pasta, "acbr", "ENT.Txt")).TrimEnd()
+    End Function
+
+    Private Shared Function Xml(ByVal arquivo As String) As XmlDocument
+        Xml = New XmlDocument
+        Xml.Load(arquivo)
+    End Function
+
+    Private Shared Function No(ByVal doc As XmlDocument, ByVal nome As String) As String
+        Dim nos = doc.GetElementsByTagName(nome)
+        Return nos(nos.Count - 1).InnerText   ' the last one: vProd of the total, not of an item
+    End Function
+
+    '------------------------------------------------------------ jobs
+
+    <Fact>
+    Public Sub AbreComProximaNFeEModoDaEmpresa()
+        Executa("UPDATE Empresa SET numnfe = 41, modonfe = '1 - Produção'")
+        Formularios.Login.wAcesso = "2"
+        Assert.Empty(Abre())
+        Assert.Equal("42", Tela.txtNumNota.Text)
+        Assert.Equal("1 - Produção", Tela.lblCondNFe.Text)
+        Assert.False(Tela.GroupBox2.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub PedidoCarregaPeloNumero()
+        Dim numero = NovoPedido("52998224725", Date.Today, "I", 95, 5)
+        NovoItem(numero, "1001001", 10, 2, 30, 2)   ' item discount 2 x 2.00
+        NovoItem(numero, "1001002", 0, 1, 40)
+        Executa("INSERT INTO Caixa (formapgto, numpedido, valorcred) VALUES (1, @p, 95)", New SqlParameter("@p", CInt(numero)))
+        Abre(numero)
+        Assert.Equal("529.982.247-25", Tela.mskCPF.Text)
+        Assert.Equal("Livre para Emissão", Tela.lblNFe.Text)
+        Assert.Equal("91,00", Tela.txtTotal.Text)          ' 56 + 40 - 5
+        Assert.Equal("9,00", Tela.txtDesconto.Text)        ' 4 on the item + 5 on the order
+        Assert.Equal(1, Tela.dgvPgto.RowCount)
+        Assert.StartsWith("Tributo aprox.: R$ 5,60 Estadual", Tela.txtNFeObs.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PedidoCarregaPeloDuploCliqueNaLista()
+        NovoCliente("45678912000155", "EMPRESA COMPRADORA")
+        Dim numero = NovoPedido("45678912000155", Date.Today, "", 40)
+        Abre()
+        Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
+        Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal(numero, Tela.txtPedido.Text)
+        Assert.Equal("CNPJ", Tela.cmbCPF_CNPJ.Text)
+        Assert.Equal("EMPRESA COMPRADORA", Tela.txtNome.Text)
+        Assert.Equal("123456789012", Tela.txtNFeIE.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ListaDoPeriodoSomaImpressosERecarregaSozinha()
+        Dim dia As New Date(2003, 2, 14)
+        NovoPedido("11144477735", dia, "I", 25.5D)
+        NovoPedido("11144477735", dia, "", 10)
+        Abre()
+        Tela.dtpDataImpF.Value = dia
+        Tela.dtpDataImpI.Value = dia
+        Assert.Equal(2, Tela.dgvPedidos.RowCount)
+        Assert.Equal("R$ 25,50", Tela.Label9.Text)
+        NovoPedido("11144477735", dia, "I", 4.5D)
+        For i = 1 To 20
+            Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+        Next
+        Assert.Equal("R$ 30,00", Tela.Label9.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CompradorBuscadoPeloDocumento()
+        NovoCliente("85319027460", "MARIA COMPRADORA")
+        Abre()
+        Tela.cmbCPF_CNPJ.SelectedIndex = 1
+        Assert.Equal("00,000,000/0000-00", Tela.mskCPF.Mask)
+        Tela.cmbCPF_CNPJ.SelectedIndex = 0
+        Tela.mskCPF.Text = "85319027460"
+        EnterNoDocumento()
+        Assert.Equal("MARIA COMPRADORA", Tela.txtNome.Text)
+        Assert.Equal("01001-000", Tela.txtNFeCEP.Text)
+        Assert.Equal("CLIENTE@EXAMPLE.COM", Tela.txtEmailCli.Text.ToUpper)
+    End Sub
+
+    <Fact>
+    Public Sub MunicipioAbreComoDialogo()
+        Abre()
+        Assert.Equal({"[Municipios]"}, Responde(Sub() Formularios.Clica(Tela.btnMunicipio)))
+    End Sub
+
+    <Fact>
+    Public Sub TipoDoDestinatarioLiberaIEEFiltraTeclas()
+        Abre()
+        Tela.cmbTipCont.SelectedIndex = 0
+        Tela.txtNFeIE.Text = "123"
+        Tela.cmbTipCont.SelectedIndex = 2
+        Assert.False(Tela.txtNFeIE.Enabled)
+        Assert.Equal("", Tela.txtNFeIE.Text)
+        Tela.cmbTipCont.SelectedIndex = 0
+        Dim letra As New KeyPressEventArgs("a"c)
+        Dispara(Tela.txtNFeIE, "OnKeyPress", letra)
+        Assert.True(Tela.txtNFeIE.Enabled)
+        Assert.Equal(ChrW(0), letra.KeyChar)
+    End Sub
+
+    <Fact>
+    Public Sub ValidarGravaXmlNaPastaDeValidacao()
+        PedidoNaTela("39053344705", "200300")
+        Assert.Empty(Clica(Tela.btnValidar))
+        Dim doc = Xml(Directory.GetFiles(Path.Combine(pasta, "vali")).Single())
+        Assert.Equal("39053344705", No(doc, "CPF"))
+        Assert.Equal("100.00", No(doc, "vNF"))
+        Assert.Empty(Directory.GetFiles(Path.Combine(pasta, "nfe")))
+    End Sub
+
+    <Fact>
+    Public Sub GerarNFeGravaXmlParaUniNFeNumeraERegistra()
+        Executa("UPDATE Empresa SET numnfe = 6, modonfe = '1 - Produção'")
+        Dim numero = PedidoNaTela("93541134780", "200400")
+        Dim msgs = Clica(Tela.btnGerNFe)
+        Dim arquivo = Directory.GetFiles(Path.Combine(pasta, "nfe")).Single()
+        Dim chave = Path.GetFileName(arquivo).Substring(3, 44)
+        noPrograma.Add("NFe" & chave & ".xml")
+        Assert.Equal({"NFe " & chave & " Confirmada"}, msgs)
+        Assert.Equal("NFe" & chave & "-nfe.xml", Path.GetFileName(arquivo))
+        Assert.Equal("35" & Format(Date.Now, "yyMM") & CNPJ & "550010000000071" & numero.PadLeft(8, "0"c), chave.Substring(0, 43))
+        Dim soma = 0   ' check digit: mod 11, weights 2..9 from the right
+        For i = 0 To 42
+            soma += CInt(chave.Substring(42 - i, 1)) * (2 + i Mod 8)
+        Next
+        Assert.Equal(If(soma Mod 11 < 2, 0, 11 - soma Mod 11).ToString, chave.Substring(43))
+        Dim doc = Xml(arquivo)
+        Assert.Equal("NFe" & chave, doc.GetElementsByTagName("infNFe")(0).Attributes("Id").Value)
+        Assert.Equal("7", No(doc, "nNF"))
+        Assert.Equal("100.00", No(doc, "vProd"))
+        Assert.Equal(File.ReadAllText(arquivo), File.ReadAllText(Path.Combine(Application.StartupPath, "NFe" & chave & ".xml")))
+        Assert.Equal("NFe" & chave, Le("SELECT NFe FROM Pedido WHERE numPedido = @p", New SqlParameter("@p", CInt(numero))))
+        Assert.Equal("7", Le("SELECT numnfe FROM Empresa"))
+        Assert.Equal("8", Tela.txtNumNota.Text)
+        Assert.Equal("NFe 000000007 Gerada por caixa1", UltimaOcorrencia())
+    End Sub
+
+    <Fact>
+    Public Sub GerarNFeRecusaPedidoJaEmitidoOuDocumentoInvalido()
+        EmitidoNaTela("16899535009")
+        Tela.txtNFeUF.Text = "SP"
+        Tela.cmbTipCont.SelectedIndex = 2
+        Assert.Equal({"Não será possível gerar esta NFe, pois consta sua existência"}, Clica(Tela.btnGerNFe))
+        PedidoNaTela("12345678900", "200500")
+        Assert.Equal({"CPF Inválido"}, Clica(Tela.btnGerNFe))
+        Tela.cmbNatOper.SelectedIndex = 1
+        Assert.Equal({"Este tipo de NF-e precisa ser Referenciada"}, Clica(Tela.btnGerNFe))
+        Assert.Empty(Directory.GetFiles(Path.Combine(pasta, "nfe")))
+    End Sub
+
+    <Fact>
+    Public Sub AutorizacaoEsperadaEDanfeImpressoPeloACBr()
+        Dim chave = EmitidoNaTela("74261395819")
+        Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+        Assert.Equal("NFE.ImprimirDanfePDF(" & ProcNFe(chave) & ")", Ent())
+        Autoriza(chave)
+        Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+        Assert.Equal("Enviar NF-e", Tela.btnValidar.Text)
+        Assert.Equal("NFE.ImprimirDanfe(" & ProcNFe(chave) & ", , , ,1)", Ent())
+    End Sub
+
+    <Fact>
+    Public Sub EnviarNFeGeraPdfEChegaAoEmail()
+        Dim chave = EmitidoNaTela("28461937546")
+        Autoriza(chave)
+        Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+        Tela.Timer1.Stop()   ' its next tick would print the DANFE again over the PDF command
+        Tela.txtEmailCli.Text = "cliente@example.com"
+        ' no SMTP server here: the job stops at the send
+        Assert.Equal({"Email Inválido ou Falha na Conexão com Internet..."}, Clica(Tela.btnValidar))
+        Assert.Equal("NFE.ImprimirDanfePDF(" & ProcNFe(chave) & ")", Ent())
+    End Sub
+
+    <Fact>
+    Public Sub RevalidarReenviaXmlAoUniNFe()
+        Dim chave = EmitidoNaTela("61725394855")
+        noPrograma.Add("NFe" & chave & ".xml")
+        File.WriteAllText(Path.Combine(Application.StartupPath, "NFe" & chave & ".xml"), "<NFe/>")
+        Assert.Equal({"NF-e NFe" & chave & " Reenviada"}, Clica(Tela.btnVerNFe))
+        Assert.Equal("<NFe/>", File.ReadAllText(Path.Combine(pasta, "nfe", "NFe" & chave & "-nfe.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub RetornosDaSefazMostramMotivo()
+        For Each m In {"a", "b"}
+            File.WriteAllText(Path.Combine(pasta, "ret", m & "-pro-rec.xml"), "<retConsReciNFe><protNFe><infProt><xMotivo>Motivo " & m & "</xMotivo></infProt></protNFe></retConsReciNFe>")
+        Next
+        Abre()
+        Tela.dgvRetorno.CurrentCell = Tela.dgvRetorno.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Name").Value) = "b-pro-rec.xml").Cells(0)
+        Dispara(Tela.dgvRetorno, "OnClick", EventArgs.Empty)
+        Assert.Equal("Motivo b", Tela.txtRetornoNFe.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CancelamentoGravaEventoParaUniNFe()
+        Dim chave = EmitidoNaTela("12345678909")
+        Tela.txtNumNfe.Text = "NFe" & chave
+        Tela.txtProtAutorizacao.Text = "135250000012345"
+        Tela.txtMotCancelamento.Text = "Pedido digitado em duplicidade"
+        noPrograma.Add("NFe" & chave & "-ped-can.txt")
+        Assert.Equal("NFe NFe" & chave & " Cancelada", Responde(Sub() Formularios.Clica(Tela.btnCancNFe)).Last)
+        Dim linhas = File.ReadAllLines(Path.Combine(pasta, "nfe", "NFe" & chave & "-ped-can.txt"))
+        Assert.Contains("Id|ID110111" & chave & "01", linhas)
+        Assert.Contains("CNPJ|" & CNPJ, linhas)
+        Assert.Contains("nProt|135250000012345", linhas)
+        Assert.Equal(linhas, File.ReadAllLines(Path.Combine(Application.StartupPath, "NFe" & chave & "-ped-can.txt")))
+        Assert.Equal("Cancelamento de NFe NFe" & chave, UltimaOcorrencia())
+    End Sub
+
+    <Fact>
+    Public Sub CartaDeCorrecaoGravaEventoParaUniNFe()
+        Dim chave = EmitidoNaTela("52998224725")
+        noPrograma.Add("NFe" & chave & "-01-env-cce.txt")
+        Responde(Sub() Formularios.Clica(Tela.btnCarCor), "Numero do endereco e 100")
+        Dim linhas = File.ReadAllLines(Path.Combine(pasta, "nfe", "NFe" & chave & "-01-env-cce.txt"))
+        Assert.Contains("Id|ID110110" & chave & "01", linhas)
+        Assert.Contains("CNPJ|" & CNPJ, linhas)
+        Assert.Contains("xCorrecao|Numero do endereco e 100", linhas)
+        Assert.Equal("CC de NFe NFe" & chave, UltimaOcorrencia())
+    End Sub
+
+    <Fact>
+    Public Sub EnviarXmlChegaAoFtp()
+        Dim chave = EmitidoNaTela("11144477735")
+        noPrograma.Add("NFe" & chave & ".xml")
+        File.WriteAllText(Path.Combine(Application.StartupPath, "NFe" & chave & ".xml"), "<NFe/>")
+        ' the vendor's FTP server cannot be reached here
+        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Formularios.Clica(Tela.btnEnvXML))
+        Assert.IsType(Of System.Net.WebException)(erro.InnerException)
+    End Sub
+
+    <Fact>
+    Public Sub ReceberXmlChegaAoFtp()
+        EmitidoNaTela("93541134780")
+        Assert.StartsWith("Erro durante a realização do FTP", Responde(Sub() Formularios.Clica(Tela.btnRecXML)).Last)
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeListaDosPedidosImpressos()
+        Dim dia As New Date(2004, 3, 21)
+        Dim a = NovoPedido("11144477735", dia, "I", 12)
+        NovoPedido("11144477735", dia, "", 99)
+        Abre()
+        Tela.dtpDataImpF.Value = dia
+        Tela.dtpDataImpI.Value = dia
+        ' impre.bat (the printer) is not here: the job stops at it
+        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Responde(Sub() Formularios.Clica(Tela.btnImpSat)))
+        Assert.IsType(Of FileNotFoundException)(erro.InnerException)
+        Dim texto = File.ReadAllLines(Path.Combine(pasta, "imp", "Texto.txt"))
+        Assert.Contains(a & " N R$ 12,00", texto)
+        Assert.Contains("TOTAL..(I).R$ 12,00", texto)
+    End Sub
+
+    <Fact>
+    Public Sub EnvioDeCopiasAbreComoDialogo()
+        Abre()
+        Assert.Equal({"[CompactArq]"}, Responde(Sub() Formularios.Clica(Tela.btnTCup)))
+    End Sub
+
+    <Fact>
+    Public Sub SairFechaATela()
+        Abre()
+        Dim f = Tela
+        Formularios.Clica(f.Button1)
+        Assert.True(f.IsDisposed)
+    End Sub
+End Class
