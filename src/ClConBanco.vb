@@ -36,4 +36,30 @@ Public Class ClConBanco
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Typed as Object so the (name, value) constructor is the one chosen.
+    ''' </summary>
+    Friend Shared Function Par(ByVal nome As String, ByVal valor As Object) As SqlParameter
+        Return New SqlParameter(nome, valor)
+    End Function
+
+    ''' <summary>
+    ''' An unset property goes as '' (a Nothing value would leave the parameter unsent).
+    ''' </summary>
+    Friend Shared Function Texto(ByVal valor As String) As String
+        If valor Is Nothing Then Return ""
+        Return valor
+    End Function
+
+    ''' <summary>
+    ''' Amounts and quantities: dot-decimal text ("1234.56"). Text with a comma is read as pt-BR
+    ''' ("1.234,56", or "2,5" as typed in an InputBox). Blank counts as 0.
+    ''' </summary>
+    Friend Shared Function Numero(ByVal valor As String) As Decimal
+        Dim texto As String = Trim(valor)
+        If texto = "" Then Return 0
+        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
+        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
 End Class

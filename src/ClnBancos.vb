@@ -132,8 +132,8 @@ Public Class ClnBancos
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
             New SqlParameter("@registro", CDate(_Registro)), _
-            New SqlParameter("@credito", ParaNumero(_Credito)), _
-            New SqlParameter("@debito", ParaNumero(_Debito)), _
+            New SqlParameter("@credito", ClConBanco.Numero(_Credito)), _
+            New SqlParameter("@debito", ClConBanco.Numero(_Debito)), _
             New SqlParameter("@descricao", _Descricao), _
             New SqlParameter("@nome", _Nome), _
             New SqlParameter("@fator", _Fator), _
@@ -144,16 +144,5 @@ Public Class ClnBancos
             New SqlParameter("@tipo", _Tipo))
 
     End Sub
-
-    ''' <summary>
-    ''' Dot-decimal text as the forms send it ("12.50"); text with a comma is read as pt-BR
-    ''' ("1.234,56"). Blank counts as 0.
-    ''' </summary>
-    Private Shared Function ParaNumero(ByVal valor As String) As Decimal
-        Dim texto As String = Trim(valor)
-        If texto = "" Then Return 0
-        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
-        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
-    End Function
 
 End Class

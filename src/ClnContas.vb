@@ -225,7 +225,7 @@ Public Class ClnContas
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
             New SqlParameter("@controle", _Controle), _
-            New SqlParameter("@valorpg", ParaNumero(_ValorPg)), _
+            New SqlParameter("@valorpg", ClConBanco.Numero(_ValorPg)), _
             New SqlParameter("@datapg", CDate(_DataPg)), _
             New SqlParameter("@obs", _Obs), _
             New SqlParameter("@sequencia", Trim(_Sequencia)))
@@ -246,7 +246,7 @@ Public Class ClnContas
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
             New SqlParameter("@controle", _Controle), _
-            New SqlParameter("@valorpg", ParaNumero(_Valor)), _
+            New SqlParameter("@valorpg", ClConBanco.Numero(_Valor)), _
             New SqlParameter("@datapg", CDate(_DataPg)), _
             New SqlParameter("@obs", _Obs), _
             New SqlParameter("@sequencia", Trim(_Sequencia)))
@@ -268,8 +268,8 @@ Public Class ClnContas
         lObjBanco.ExecutaComando(strSQL.ToString, _
             New SqlParameter("@controle", _Controle), _
             New SqlParameter("@obs", _Obs), _
-            New SqlParameter("@valor", ParaNumero(_Valor)), _
-            New SqlParameter("@valorpg", ParaNumero(_ValorPg)), _
+            New SqlParameter("@valor", ClConBanco.Numero(_Valor)), _
+            New SqlParameter("@valorpg", ClConBanco.Numero(_ValorPg)), _
             New SqlParameter("@datapg", CDate(_DataPg)), _
             New SqlParameter("@sequencia", Trim(_Sequencia)))
 
@@ -281,28 +281,17 @@ Public Class ClnContas
     Private Function ParametrosConta() As SqlParameter()
         Return New SqlParameter() { _
             New SqlParameter("@data", CDate(_Data)), _
-            New SqlParameter("@valor", ParaNumero(_Valor)), _
+            New SqlParameter("@valor", ClConBanco.Numero(_Valor)), _
             New SqlParameter("@descricao", _Descricao), _
             New SqlParameter("@codigo", Trim(_Codigo)), _
             New SqlParameter("@controle", _Controle), _
             New SqlParameter("@obs", _Obs), _
-            New SqlParameter("@valorpg", ParaNumero(_ValorPg)), _
+            New SqlParameter("@valorpg", ClConBanco.Numero(_ValorPg)), _
             New SqlParameter("@datapg", CDate(_DataPg)), _
             New SqlParameter("@documento", _Documento), _
             New SqlParameter("@tipodoc", _TipoDoc), _
             New SqlParameter("@empresa", Trim(_Empresa)), _
             New SqlParameter("@referencia", _Referencia)}
-    End Function
-
-    ''' <summary>
-    ''' Dot-decimal text as the forms send it ("12.50"); text with a comma is read as pt-BR
-    ''' ("1.234,56"). Blank counts as 0.
-    ''' </summary>
-    Private Shared Function ParaNumero(ByVal valor As String) As Decimal
-        Dim texto As String = Trim(valor)
-        If texto = "" Then Return 0
-        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
-        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
     End Function
 
 End Class

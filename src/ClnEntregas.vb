@@ -136,7 +136,7 @@ Public Class ClnEntregas
             New SqlParameter("@estatus", _Estatus), _
             New SqlParameter("@data", CDate(_Data)), _
             New SqlParameter("@numpedido", Trim(_NumPedido)), _
-            New SqlParameter("@qtd", ParaNumero(_Qtd)), _
+            New SqlParameter("@qtd", ClConBanco.Numero(_Qtd)), _
             New SqlParameter("@cod_pro", Trim(_cod_pro)), _
             New SqlParameter("@motorista", _Motorista), _
             New SqlParameter("@obs", _Obs), _
@@ -226,7 +226,7 @@ Public Class ClnEntregas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            New SqlParameter("@qtd", ParaNumero(_Qtd)), _
+            New SqlParameter("@qtd", ClConBanco.Numero(_Qtd)), _
             New SqlParameter("@numpedido", Trim(_NumPedido)), _
             New SqlParameter("@seqped", Trim(_SeqPed)))
 
@@ -245,7 +245,7 @@ Public Class ClnEntregas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            New SqlParameter("@qtd", ParaNumero(_Qtd)), _
+            New SqlParameter("@qtd", ClConBanco.Numero(_Qtd)), _
             New SqlParameter("@seqped", Trim(_SeqPed)))
 
     End Sub
@@ -267,7 +267,7 @@ Public Class ClnEntregas
         lObjBanco.ExecutaComando(strSQL.ToString, _
             New SqlParameter("@estatus", _Estatus), _
             New SqlParameter("@data", CDate(_Data)), _
-            New SqlParameter("@qtd", ParaNumero(_Qtd)), _
+            New SqlParameter("@qtd", ClConBanco.Numero(_Qtd)), _
             New SqlParameter("@motorista", _Motorista), _
             New SqlParameter("@obs", _Obs), _
             New SqlParameter("@obsstatus", _ObsStatus), _
@@ -310,16 +310,5 @@ Public Class ClnEntregas
             New SqlParameter("@sequencia", Trim(_Sequencia)))
 
     End Sub
-
-    ''' <summary>
-    ''' Dot-decimal text as the forms send it ("12.50"); text with a comma is read as pt-BR
-    ''' ("1.234,56"). Blank counts as 0.
-    ''' </summary>
-    Private Shared Function ParaNumero(ByVal valor As String) As Decimal
-        Dim texto As String = Trim(valor)
-        If texto = "" Then Return 0
-        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
-        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
-    End Function
 
 End Class

@@ -94,7 +94,7 @@ Public Class ClnLogin
         strSQL.Append(" FROM Usuarios WHERE login = @login")
 
         Dim lObjBanco As New ClConBanco
-        PesquisaUsuario = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@login", Texto(login)))
+        PesquisaUsuario = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@login", ClConBanco.Texto(login)))
 
     End Function
 
@@ -108,7 +108,7 @@ Public Class ClnLogin
         strSQL.Append(" WHERE login = @login")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@data", Date.Now), Par("@login", Texto(_usuario)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@data", Date.Now), ClConBanco.Par("@login", ClConBanco.Texto(_usuario)))
 
     End Sub
 
@@ -137,7 +137,7 @@ Public Class ClnLogin
         strSQL.Append(" FROM Usuarios WHERE cod_usu = @codigo")
 
         Dim lObjBanco As New ClConBanco
-        ListarUsuario = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@codigo", Integer.Parse(Trim(codigo))))
+        ListarUsuario = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@codigo", Integer.Parse(Trim(codigo))))
 
     End Function
 
@@ -152,12 +152,12 @@ Public Class ClnLogin
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@login", Texto(_usuario)), _
-            Par("@senha", Texto(_senha)), _
-            Par("@acesso", Integer.Parse(Trim(_acesso))), _
-            Par("@unidade", Texto(_unidade)), _
-            Par("@estatus", Texto(_estatus)), _
-            Par("@data", Date.Now))
+            ClConBanco.Par("@login", ClConBanco.Texto(_usuario)), _
+            ClConBanco.Par("@senha", ClConBanco.Texto(_senha)), _
+            ClConBanco.Par("@acesso", Integer.Parse(Trim(_acesso))), _
+            ClConBanco.Par("@unidade", ClConBanco.Texto(_unidade)), _
+            ClConBanco.Par("@estatus", ClConBanco.Texto(_estatus)), _
+            ClConBanco.Par("@data", Date.Now))
 
     End Sub
 
@@ -170,7 +170,7 @@ Public Class ClnLogin
         strSQL.Append(" DELETE FROM Usuarios WHERE cod_usu = @codigo")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@codigo", Integer.Parse(Trim(codigo))))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@codigo", Integer.Parse(Trim(codigo))))
 
     End Sub
 
@@ -186,8 +186,8 @@ Public Class ClnLogin
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@acesso", Integer.Parse(Trim(_acesso))), _
-            Par("@codigo", Integer.Parse(Trim(_codigo))))
+            ClConBanco.Par("@acesso", Integer.Parse(Trim(_acesso))), _
+            ClConBanco.Par("@codigo", Integer.Parse(Trim(_codigo))))
 
     End Sub
 
@@ -202,25 +202,10 @@ Public Class ClnLogin
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@usuario", Texto(_usuario)), _
-            Par("@ocorrencia", Texto(_ocorrencia)), _
-            Par("@data", Date.Now))
+            ClConBanco.Par("@usuario", ClConBanco.Texto(_usuario)), _
+            ClConBanco.Par("@ocorrencia", ClConBanco.Texto(_ocorrencia)), _
+            ClConBanco.Par("@data", Date.Now))
 
     End Sub
-
-    ''' <summary>
-    ''' Typed as Object so the (name, value) constructor is the one chosen.
-    ''' </summary>
-    Private Shared Function Par(ByVal nome As String, ByVal valor As Object) As SqlParameter
-        Return New SqlParameter(nome, valor)
-    End Function
-
-    ''' <summary>
-    ''' An unset property goes as '' (a Nothing value would leave the parameter unsent).
-    ''' </summary>
-    Private Shared Function Texto(ByVal valor As String) As String
-        If valor Is Nothing Then Return ""
-        Return valor
-    End Function
 
 End Class

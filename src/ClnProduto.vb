@@ -519,29 +519,29 @@ Public Class ClnProduto
             New SqlParameter("@codbarras", _CodigoBar), _
             New SqlParameter("@estatus", _estatus), _
             New SqlParameter("@observacao", _Observacao), _
-            New SqlParameter("@custo", ParaNumero(_Custo)), _
-            New SqlParameter("@venda", ParaNumero(_Venda)), _
-            New SqlParameter("@atacado", ParaNumero(_Atacado)), _
-            New SqlParameter("@icm", ParaNumero(_Icm)), _
-            New SqlParameter("@iss", ParaNumero(_Iss)), _
-            New SqlParameter("@ipi", ParaNumero(_Ipi)), _
-            New SqlParameter("@oim", ParaNumero(_Oim)), _
-            New SqlParameter("@margem", ParaNumero(_Margem)), _
-            New SqlParameter("@margemvenda", ParaNumero(_MargemVenda)), _
-            New SqlParameter("@locacao", ParaNumero(_Locacao)), _
-            New SqlParameter("@qtd", ParaNumero(_Qtd)), _
-            New SqlParameter("@qtdmaxima", ParaNumero(_Qtdmaxima)), _
-            New SqlParameter("@qtdminima", ParaNumero(_Qtdminima)), _
+            New SqlParameter("@custo", ClConBanco.Numero(_Custo)), _
+            New SqlParameter("@venda", ClConBanco.Numero(_Venda)), _
+            New SqlParameter("@atacado", ClConBanco.Numero(_Atacado)), _
+            New SqlParameter("@icm", ClConBanco.Numero(_Icm)), _
+            New SqlParameter("@iss", ClConBanco.Numero(_Iss)), _
+            New SqlParameter("@ipi", ClConBanco.Numero(_Ipi)), _
+            New SqlParameter("@oim", ClConBanco.Numero(_Oim)), _
+            New SqlParameter("@margem", ClConBanco.Numero(_Margem)), _
+            New SqlParameter("@margemvenda", ClConBanco.Numero(_MargemVenda)), _
+            New SqlParameter("@locacao", ClConBanco.Numero(_Locacao)), _
+            New SqlParameter("@qtd", ClConBanco.Numero(_Qtd)), _
+            New SqlParameter("@qtdmaxima", ClConBanco.Numero(_Qtdmaxima)), _
+            New SqlParameter("@qtdminima", ClConBanco.Numero(_Qtdminima)), _
             New SqlParameter("@referencia", _referencia), _
             New SqlParameter("@cadastro", CDate(_Cadastro)), _
-            New SqlParameter("@campo1", ParaNumero(_Campo1)), _
-            New SqlParameter("@campo2", ParaNumero(_Campo2)), _
-            New SqlParameter("@campo3", ParaNumero(_Campo3)), _
+            New SqlParameter("@campo1", ClConBanco.Numero(_Campo1)), _
+            New SqlParameter("@campo2", ClConBanco.Numero(_Campo2)), _
+            New SqlParameter("@campo3", ClConBanco.Numero(_Campo3)), _
             New SqlParameter("@formacalculo", _FormaCalculo), _
             New SqlParameter("@cod_aux", _Cod_Aux), _
             New SqlParameter("@tproduto", _TProduto), _
             New SqlParameter("@cod_ncm", _cod_ncm), _
-            New SqlParameter("@indncm", ParaNumero(_indncm)), _
+            New SqlParameter("@indncm", ClConBanco.Numero(_indncm)), _
             New SqlParameter("@caprod", _CAProd), _
             New SqlParameter("@estoqueneg", _EstoqueNeg), _
             New SqlParameter("@cfop", _CFOP))
@@ -573,14 +573,14 @@ Public Class ClnProduto
             New SqlParameter("@codbarras", _CodigoBar), _
             New SqlParameter("@estatus", _estatus), _
             New SqlParameter("@observacao", _Observacao), _
-            New SqlParameter("@custo", ParaNumero(_Custo)), _
-            New SqlParameter("@venda", ParaNumero(_Venda)), _
-            New SqlParameter("@atacado", ParaNumero(_Atacado)), _
-            New SqlParameter("@icm", ParaNumero(_Icm)), _
-            New SqlParameter("@iss", ParaNumero(_Iss)), _
-            New SqlParameter("@margem", ParaNumero(_Margem)), _
-            New SqlParameter("@qtdmaxima", ParaNumero(_Qtdmaxima)), _
-            New SqlParameter("@qtdminima", ParaNumero(_Qtdminima)), _
+            New SqlParameter("@custo", ClConBanco.Numero(_Custo)), _
+            New SqlParameter("@venda", ClConBanco.Numero(_Venda)), _
+            New SqlParameter("@atacado", ClConBanco.Numero(_Atacado)), _
+            New SqlParameter("@icm", ClConBanco.Numero(_Icm)), _
+            New SqlParameter("@iss", ClConBanco.Numero(_Iss)), _
+            New SqlParameter("@margem", ClConBanco.Numero(_Margem)), _
+            New SqlParameter("@qtdmaxima", ClConBanco.Numero(_Qtdmaxima)), _
+            New SqlParameter("@qtdminima", ClConBanco.Numero(_Qtdminima)), _
             New SqlParameter("@referencia", _referencia), _
             New SqlParameter("@formacalculo", _FormaCalculo), _
             New SqlParameter("@cod_aux", _Cod_Aux), _
@@ -606,7 +606,7 @@ Public Class ClnProduto
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            New SqlParameter("@quantidade", ParaNumero(_Locacao)), _
+            New SqlParameter("@quantidade", ClConBanco.Numero(_Locacao)), _
             New SqlParameter("@codigo", Trim(_Codigo)))
 
     End Sub
@@ -623,7 +623,7 @@ Public Class ClnProduto
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            New SqlParameter("@quantidade", ParaNumero(_Locacao)), _
+            New SqlParameter("@quantidade", ClConBanco.Numero(_Locacao)), _
             New SqlParameter("@codigo", Trim(_Codigo)))
 
     End Sub
@@ -702,17 +702,6 @@ Public Class ClnProduto
 
         ListaVenProdvw = ListaVenProd(strDescricao)
 
-    End Function
-
-    ''' <summary>
-    ''' Dot-decimal text as the forms send it ("12.50"); text with a comma is read as pt-BR
-    ''' ("1.234,56"). Blank counts as 0.
-    ''' </summary>
-    Private Shared Function ParaNumero(ByVal valor As String) As Decimal
-        Dim texto As String = Trim(valor)
-        If texto = "" Then Return 0
-        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
-        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
     End Function
 
 End Class

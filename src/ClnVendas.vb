@@ -794,14 +794,14 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@nome", Texto(_Nome)), Par("@endereco", Texto(_Endereco)), Par("@cnpj", Texto(_CNPJ)), _
-            Par("@razao", Texto(_Razao)), Par("@telefone", Texto(_Telefone)), _
-            Par("@modimpressora", Texto(_ModImpressora)), Par("@nomimpressora", Texto(_NomImpressora)), _
-            Par("@ie", Texto(_InsE)), Par("@email", Texto(_Email)), Par("@portaemail", Texto(_PortaEmail)), _
-            Par("@servidorsmtp", Texto(_ServidorSMTP)), Par("@senhaemail", Texto(_SenhaEmail)), _
-            Par("@codigoativ", Texto(_CodigoAtiv)), Par("@codigovinc", Texto(_CodigoVinc)), _
-            Par("@icms", Texto(_ICMS)), Par("@pis", Texto(_PIS)), Par("@cofins", Texto(_COFINS)), _
-            Par("@layoutsat", Texto(_LayoutSat)))
+            ClConBanco.Par("@nome", ClConBanco.Texto(_Nome)), ClConBanco.Par("@endereco", ClConBanco.Texto(_Endereco)), ClConBanco.Par("@cnpj", ClConBanco.Texto(_CNPJ)), _
+            ClConBanco.Par("@razao", ClConBanco.Texto(_Razao)), ClConBanco.Par("@telefone", ClConBanco.Texto(_Telefone)), _
+            ClConBanco.Par("@modimpressora", ClConBanco.Texto(_ModImpressora)), ClConBanco.Par("@nomimpressora", ClConBanco.Texto(_NomImpressora)), _
+            ClConBanco.Par("@ie", ClConBanco.Texto(_InsE)), ClConBanco.Par("@email", ClConBanco.Texto(_Email)), ClConBanco.Par("@portaemail", ClConBanco.Texto(_PortaEmail)), _
+            ClConBanco.Par("@servidorsmtp", ClConBanco.Texto(_ServidorSMTP)), ClConBanco.Par("@senhaemail", ClConBanco.Texto(_SenhaEmail)), _
+            ClConBanco.Par("@codigoativ", ClConBanco.Texto(_CodigoAtiv)), ClConBanco.Par("@codigovinc", ClConBanco.Texto(_CodigoVinc)), _
+            ClConBanco.Par("@icms", ClConBanco.Texto(_ICMS)), ClConBanco.Par("@pis", ClConBanco.Texto(_PIS)), ClConBanco.Par("@cofins", ClConBanco.Texto(_COFINS)), _
+            ClConBanco.Par("@layoutsat", ClConBanco.Texto(_LayoutSat)))
 
     End Sub
 
@@ -828,7 +828,7 @@ Public Class ClnVendas
         strSQL.Append(" SELECT STCont, STFin, Atualizacao FROM Contratos WHERE cnpj = @cnpj")
 
         Dim lObjBanco As New ClConBanco
-        VerifiSTEmpresa = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@cnpj", Texto(cnpj)))
+        VerifiSTEmpresa = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@cnpj", ClConBanco.Texto(cnpj)))
 
     End Function
 
@@ -841,7 +841,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Contratos SET UltimoAcesso = @agora WHERE cnpj = @cnpj")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@agora", Date.Now), Par("@cnpj", Texto(cnpj)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@agora", Date.Now), ClConBanco.Par("@cnpj", ClConBanco.Texto(cnpj)))
 
     End Sub
 
@@ -867,19 +867,19 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@data", DataBR(_Data)), Par("@estatus", Texto(_Estatus)), Par("@controle", Texto(_Controle)), _
-            Par("@valor", Numero(_valor)), Par("@cod_usu", Inteiro(_Cod_Usu)), Par("@cod_cli", Inteiro(_cod_cli)), _
-            Par("@nome", Texto(_Nome)), Par("@endereco", Texto(_Endereco)), Par("@bairro", Texto(_Bairro)), _
-            Par("@cidade", Texto(_Cidade)), Par("@cep", Texto(_CEP)), Par("@telefone", Texto(_Telefone)), _
-            Par("@cpf_cnpj", Texto(_Cpf_cnpj)), Par("@enderecoent", Texto(_EnderecoEnt)), _
-            Par("@bairroent", Texto(_BairroEnt)), Par("@cepent", Texto(_CEPEnt)), _
-            Par("@dataentrega", DataBR(_DataEnt)), Par("@cond_ped", Texto(_Cond_Ped)), _
-            Par("@tipopedido", Texto(_TipoPedido)), Par("@evento", Texto(_Evento)), _
-            Par("@contrato", Texto(_Contrato)), Par("@descontoper", Numero(_DescontoP)), _
-            Par("@descontoval", Numero(_DescontoV)), Par("@observacao", Texto(_Observacao)), _
-            Par("@objetivo", Texto(_Objetivo)), Par("@disponivel", Texto(_Disponivel)), _
-            Par("@impresso", Texto(_Impresso)), Par("@registroped", DataBR(_RegistroPed)), _
-            Par("@condicao", Texto(_CondPgto)))
+            ClConBanco.Par("@data", DataBR(_Data)), ClConBanco.Par("@estatus", ClConBanco.Texto(_Estatus)), ClConBanco.Par("@controle", ClConBanco.Texto(_Controle)), _
+            ClConBanco.Par("@valor", ClConBanco.Numero(_valor)), ClConBanco.Par("@cod_usu", Inteiro(_Cod_Usu)), ClConBanco.Par("@cod_cli", Inteiro(_cod_cli)), _
+            ClConBanco.Par("@nome", ClConBanco.Texto(_Nome)), ClConBanco.Par("@endereco", ClConBanco.Texto(_Endereco)), ClConBanco.Par("@bairro", ClConBanco.Texto(_Bairro)), _
+            ClConBanco.Par("@cidade", ClConBanco.Texto(_Cidade)), ClConBanco.Par("@cep", ClConBanco.Texto(_CEP)), ClConBanco.Par("@telefone", ClConBanco.Texto(_Telefone)), _
+            ClConBanco.Par("@cpf_cnpj", ClConBanco.Texto(_Cpf_cnpj)), ClConBanco.Par("@enderecoent", ClConBanco.Texto(_EnderecoEnt)), _
+            ClConBanco.Par("@bairroent", ClConBanco.Texto(_BairroEnt)), ClConBanco.Par("@cepent", ClConBanco.Texto(_CEPEnt)), _
+            ClConBanco.Par("@dataentrega", DataBR(_DataEnt)), ClConBanco.Par("@cond_ped", ClConBanco.Texto(_Cond_Ped)), _
+            ClConBanco.Par("@tipopedido", ClConBanco.Texto(_TipoPedido)), ClConBanco.Par("@evento", ClConBanco.Texto(_Evento)), _
+            ClConBanco.Par("@contrato", ClConBanco.Texto(_Contrato)), ClConBanco.Par("@descontoper", ClConBanco.Numero(_DescontoP)), _
+            ClConBanco.Par("@descontoval", ClConBanco.Numero(_DescontoV)), ClConBanco.Par("@observacao", ClConBanco.Texto(_Observacao)), _
+            ClConBanco.Par("@objetivo", ClConBanco.Texto(_Objetivo)), ClConBanco.Par("@disponivel", ClConBanco.Texto(_Disponivel)), _
+            ClConBanco.Par("@impresso", ClConBanco.Texto(_Impresso)), ClConBanco.Par("@registroped", DataBR(_RegistroPed)), _
+            ClConBanco.Par("@condicao", ClConBanco.Texto(_CondPgto)))
 
     End Sub
 
@@ -897,37 +897,37 @@ Public Class ClnVendas
         strSQL.Append(", bairroent = @bairroent, cep = @cep, cepent = @cepent, dataentrega = @dataentrega")
         strSQL.Append(", data = @data, cond_ped = @cond_ped, tipopedido = @tipopedido")
         strSQL.Append(", observacao = @observacao, disponivel = @disponivel")
-        parametros.Add(Par("@valor", Numero(_valor)))
-        parametros.Add(Par("@nome", Texto(_Nome)))
-        parametros.Add(Par("@endereco", Texto(_Endereco)))
-        parametros.Add(Par("@bairro", Texto(_Bairro)))
-        parametros.Add(Par("@cidade", Texto(_Cidade)))
-        parametros.Add(Par("@telefone", Texto(_Telefone)))
-        parametros.Add(Par("@cpf_cnpj", Texto(_Cpf_cnpj)))
-        parametros.Add(Par("@enderecoent", Texto(_EnderecoEnt)))
-        parametros.Add(Par("@bairroent", Texto(_BairroEnt)))
-        parametros.Add(Par("@cep", Texto(_CEP)))
-        parametros.Add(Par("@cepent", Texto(_CEPEnt)))
-        parametros.Add(Par("@dataentrega", DataBR(_DataEnt)))
-        parametros.Add(Par("@data", DataBR(_Data)))
-        parametros.Add(Par("@cond_ped", Texto(_Cond_Ped)))
-        parametros.Add(Par("@tipopedido", Texto(_TipoPedido)))
-        parametros.Add(Par("@observacao", Texto(_Observacao)))
-        parametros.Add(Par("@disponivel", Texto(_Disponivel)))
+        parametros.Add(ClConBanco.Par("@valor", ClConBanco.Numero(_valor)))
+        parametros.Add(ClConBanco.Par("@nome", ClConBanco.Texto(_Nome)))
+        parametros.Add(ClConBanco.Par("@endereco", ClConBanco.Texto(_Endereco)))
+        parametros.Add(ClConBanco.Par("@bairro", ClConBanco.Texto(_Bairro)))
+        parametros.Add(ClConBanco.Par("@cidade", ClConBanco.Texto(_Cidade)))
+        parametros.Add(ClConBanco.Par("@telefone", ClConBanco.Texto(_Telefone)))
+        parametros.Add(ClConBanco.Par("@cpf_cnpj", ClConBanco.Texto(_Cpf_cnpj)))
+        parametros.Add(ClConBanco.Par("@enderecoent", ClConBanco.Texto(_EnderecoEnt)))
+        parametros.Add(ClConBanco.Par("@bairroent", ClConBanco.Texto(_BairroEnt)))
+        parametros.Add(ClConBanco.Par("@cep", ClConBanco.Texto(_CEP)))
+        parametros.Add(ClConBanco.Par("@cepent", ClConBanco.Texto(_CEPEnt)))
+        parametros.Add(ClConBanco.Par("@dataentrega", DataBR(_DataEnt)))
+        parametros.Add(ClConBanco.Par("@data", DataBR(_Data)))
+        parametros.Add(ClConBanco.Par("@cond_ped", ClConBanco.Texto(_Cond_Ped)))
+        parametros.Add(ClConBanco.Par("@tipopedido", ClConBanco.Texto(_TipoPedido)))
+        parametros.Add(ClConBanco.Par("@observacao", ClConBanco.Texto(_Observacao)))
+        parametros.Add(ClConBanco.Par("@disponivel", ClConBanco.Texto(_Disponivel)))
         If _Evento IsNot Nothing Then
             strSQL.Append(", evento = @evento")
-            parametros.Add(Par("@evento", _Evento))
+            parametros.Add(ClConBanco.Par("@evento", _Evento))
         End If
         If _Contrato IsNot Nothing Then
             strSQL.Append(", contrato = @contrato")
-            parametros.Add(Par("@contrato", _Contrato))
+            parametros.Add(ClConBanco.Par("@contrato", _Contrato))
         End If
         If _CondPgto IsNot Nothing Then
             strSQL.Append(", condicao = @condicao")
-            parametros.Add(Par("@condicao", _CondPgto))
+            parametros.Add(ClConBanco.Par("@condicao", _CondPgto))
         End If
         strSQL.Append(" WHERE numPedido = @numpedido")
-        parametros.Add(Par("@numpedido", Inteiro(_NumPedido)))
+        parametros.Add(ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, parametros.ToArray)
@@ -968,7 +968,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE Pedido.numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        PesquisaVenda = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        PesquisaVenda = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -981,7 +981,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET PedidoAbre = 'B' WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(_NumPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
 
     End Sub
 
@@ -994,7 +994,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET PedidoAbre = '' WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(_NumPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
 
     End Sub
 
@@ -1008,7 +1008,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET estatus = 'P' WHERE numPedido = @numpedido AND estatus = 'O'")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Sub
 
@@ -1021,7 +1021,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET estatus = 'O' WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Sub
 
@@ -1034,7 +1034,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET estatus = 'O' WHERE numPedido = @numpedido AND estatus = 'P'")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(_NumPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
 
     End Sub
 
@@ -1047,7 +1047,7 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET estatus = 'C' WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Sub
 
@@ -1062,8 +1062,8 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@descontoper", Numero(_DescontoP)), Par("@descontoval", Numero(_DescontoV)), _
-            Par("@numpedido", Inteiro(_NumPedido)))
+            ClConBanco.Par("@descontoper", ClConBanco.Numero(_DescontoP)), ClConBanco.Par("@descontoval", ClConBanco.Numero(_DescontoV)), _
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
 
     End Sub
 
@@ -1079,8 +1079,8 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@nfe", Texto(_NNFe)), Par("@tnfe", Texto(_TipoPedido)), Par("@seqnfe", Inteiro(_Sequencia)), _
-            Par("@dtnfe", Date.Now), Par("@numpedido", Inteiro(numPedido)))
+            ClConBanco.Par("@nfe", ClConBanco.Texto(_NNFe)), ClConBanco.Par("@tnfe", ClConBanco.Texto(_TipoPedido)), ClConBanco.Par("@seqnfe", Inteiro(_Sequencia)), _
+            ClConBanco.Par("@dtnfe", Date.Now), ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Sub
 
@@ -1095,7 +1095,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE dataentrega >= @inicio AND dataentrega < @fim AND estatus <> 'C'")
 
         Dim lObjBanco As New ClConBanco
-        TotalPEntr = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@inicio", dia), Par("@fim", dia.AddDays(1)))
+        TotalPEntr = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@inicio", dia), ClConBanco.Par("@fim", dia.AddDays(1)))
 
     End Function
 
@@ -1113,7 +1113,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         LstStatusPedido = lObjBanco.RetornaDataSet(strSQL.ToString, _
-            Par("@inicio", DataBR(dataInicial).Date), Par("@fim", DataBR(_Data).Date.AddDays(1)))
+            ClConBanco.Par("@inicio", DataBR(dataInicial).Date), ClConBanco.Par("@fim", DataBR(_Data).Date.AddDays(1)))
 
     End Function
 
@@ -1130,7 +1130,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE DtNFe >= @inicio AND DtNFe < @fim ORDER BY SeqNFe")
 
         Dim lObjBanco As New ClConBanco
-        ListaNFes = lObjBanco.RetornaDataSet(strSQL.ToString, Par("@inicio", inicio), Par("@fim", inicio.AddMonths(1)))
+        ListaNFes = lObjBanco.RetornaDataSet(strSQL.ToString, ClConBanco.Par("@inicio", inicio), ClConBanco.Par("@fim", inicio.AddMonths(1)))
 
     End Function
 
@@ -1145,7 +1145,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE impresso = 'I' AND data >= @inicio AND data < @fim")
 
         Dim lObjBanco As New ClConBanco
-        SomaCupomSAT = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@inicio", inicio), Par("@fim", inicio.AddMonths(1)))
+        SomaCupomSAT = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@inicio", inicio), ClConBanco.Par("@fim", inicio.AddMonths(1)))
 
     End Function
 
@@ -1173,7 +1173,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE Det_Pedido.numPedido = @numpedido ORDER BY Det_Pedido.sequencia")
 
         Dim lObjBanco As New ClConBanco
-        ListaItens = lObjBanco.RetornaDataSet(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        ListaItens = lObjBanco.RetornaDataSet(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1188,7 +1188,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        TotalPedido = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        TotalPedido = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1201,7 +1201,7 @@ Public Class ClnVendas
         strSQL.Append(" SELECT ISNULL(SUM(qtd), 0) AS WTotip FROM Det_Pedido WHERE numPedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        TotalIPedido = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        TotalIPedido = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1214,7 +1214,7 @@ Public Class ClnVendas
         strSQL.Append(" SELECT ISNULL(SUM(qtd), 0) AS WTotpp FROM Entregas WHERE numpedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        TotalIProg = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        TotalIProg = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1233,13 +1233,13 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@estatus", Texto(_Estatus)), Par("@numpedido", Inteiro(_NumPedido)), _
-            Par("@qtd", Numero(_qtd_prod)), Par("@qtdent", Numero(_qtd_entr)), Par("@cod_pro", Inteiro(_CodPro)), _
-            Par("@valor", Numero(_ValorUni)), Par("@descontop", Numero(_DescontoP)), _
-            Par("@descontov", Numero(_DescontoV)), Par("@dataentrega", DataBR(_DataEnt)), _
-            Par("@observacao", Texto(_Observacao)), Par("@qtdfator1", Numero(_qtd_fator1)), _
-            Par("@qtdfator2", Numero(_qtd_fator2)), Par("@icm", Numero(_ICM)), Par("@ipi", Numero(_Ipi)), _
-            Par("@iss", Numero(_Iss)))
+            ClConBanco.Par("@estatus", ClConBanco.Texto(_Estatus)), ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), _
+            ClConBanco.Par("@qtd", ClConBanco.Numero(_qtd_prod)), ClConBanco.Par("@qtdent", ClConBanco.Numero(_qtd_entr)), ClConBanco.Par("@cod_pro", Inteiro(_CodPro)), _
+            ClConBanco.Par("@valor", ClConBanco.Numero(_ValorUni)), ClConBanco.Par("@descontop", ClConBanco.Numero(_DescontoP)), _
+            ClConBanco.Par("@descontov", ClConBanco.Numero(_DescontoV)), ClConBanco.Par("@dataentrega", DataBR(_DataEnt)), _
+            ClConBanco.Par("@observacao", ClConBanco.Texto(_Observacao)), ClConBanco.Par("@qtdfator1", ClConBanco.Numero(_qtd_fator1)), _
+            ClConBanco.Par("@qtdfator2", ClConBanco.Numero(_qtd_fator2)), ClConBanco.Par("@icm", ClConBanco.Numero(_ICM)), ClConBanco.Par("@ipi", ClConBanco.Numero(_Ipi)), _
+            ClConBanco.Par("@iss", ClConBanco.Numero(_Iss)))
 
     End Sub
 
@@ -1253,7 +1253,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1267,7 +1267,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1283,9 +1283,9 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@qtd", Numero(_qtd_prod)), Par("@qtdent", Numero(_qtd_entr)), Par("@descontov", Numero(_DescontoV)), _
-            Par("@qtdfator1", Numero(_qtd_fator1)), Par("@qtdfator2", Numero(_qtd_fator2)), _
-            Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@qtd", ClConBanco.Numero(_qtd_prod)), ClConBanco.Par("@qtdent", ClConBanco.Numero(_qtd_entr)), ClConBanco.Par("@descontov", ClConBanco.Numero(_DescontoV)), _
+            ClConBanco.Par("@qtdfator1", ClConBanco.Numero(_qtd_fator1)), ClConBanco.Par("@qtdfator2", ClConBanco.Numero(_qtd_fator2)), _
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1299,7 +1299,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@qtd", Numero(_qtd_prod)), Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@qtd", ClConBanco.Numero(_qtd_prod)), ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1313,7 +1313,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@estatus", Texto(_Estatus)), Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@estatus", ClConBanco.Texto(_Estatus)), ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1329,7 +1329,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@qtd", Numero(_qtd_entr)), Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)))
+            ClConBanco.Par("@qtd", ClConBanco.Numero(_qtd_entr)), ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)))
 
     End Sub
 
@@ -1344,7 +1344,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         PesquisaItemPed = lObjBanco.RetornaDataReader(strSQL.ToString, _
-            Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(seq)))
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(seq)))
 
     End Function
 
@@ -1361,7 +1361,7 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         PesqSaldoItem = lObjBanco.RetornaDataReader(strSQL.ToString, _
-            Par("@numpedido", Inteiro(_NumPedido)), Par("@sequencia", Inteiro(_Sequencia)), Par("@cod_pro", Inteiro(codPro)))
+            ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), ClConBanco.Par("@sequencia", Inteiro(_Sequencia)), ClConBanco.Par("@cod_pro", Inteiro(codPro)))
 
     End Function
 
@@ -1387,8 +1387,8 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         LEntrega = lObjBanco.RetornaDataSet(strSQL.ToString, _
-            Par("@inicio", dia), Par("@fim", dia.AddDays(1)), Par("@motorista", Texto(_Motorista)), _
-            Par("@ordem", Inteiro(_Ordem)), Par("@estatus", Texto(_Estatus)))
+            ClConBanco.Par("@inicio", dia), ClConBanco.Par("@fim", dia.AddDays(1)), ClConBanco.Par("@motorista", ClConBanco.Texto(_Motorista)), _
+            ClConBanco.Par("@ordem", Inteiro(_Ordem)), ClConBanco.Par("@estatus", ClConBanco.Texto(_Estatus)))
 
     End Function
 
@@ -1409,12 +1409,12 @@ Public Class ClnVendas
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
-            Par("@formapgto", Inteiro(_formapgto)), Par("@data", DataBR(_Data)), _
-            Par("@valorcred", Numero(_ValorCred)), Par("@valorsaida", Numero(_valorSaida)), _
-            Par("@controle", Texto(_Controle)), Par("@numpedido", Inteiro(_NumPedido)), _
-            Par("@usuario", Texto(_Usuario)), Par("@descricao", Texto(_Descricao)), _
-            Par("@tplan", Texto(_TpLan)), Par("@lanc", Texto(_Lanc)), Par("@codigo", Inteiro(_Codigo)), _
-            Par("@troco", Numero(_Troco)), Par("@hora", Texto(_Hora)))
+            ClConBanco.Par("@formapgto", Inteiro(_formapgto)), ClConBanco.Par("@data", DataBR(_Data)), _
+            ClConBanco.Par("@valorcred", ClConBanco.Numero(_ValorCred)), ClConBanco.Par("@valorsaida", ClConBanco.Numero(_valorSaida)), _
+            ClConBanco.Par("@controle", ClConBanco.Texto(_Controle)), ClConBanco.Par("@numpedido", Inteiro(_NumPedido)), _
+            ClConBanco.Par("@usuario", ClConBanco.Texto(_Usuario)), ClConBanco.Par("@descricao", ClConBanco.Texto(_Descricao)), _
+            ClConBanco.Par("@tplan", ClConBanco.Texto(_TpLan)), ClConBanco.Par("@lanc", ClConBanco.Texto(_Lanc)), ClConBanco.Par("@codigo", Inteiro(_Codigo)), _
+            ClConBanco.Par("@troco", ClConBanco.Numero(_Troco)), ClConBanco.Par("@hora", ClConBanco.Texto(_Hora)))
 
     End Sub
 
@@ -1430,7 +1430,7 @@ Public Class ClnVendas
         strSQL.Append(" WHERE Caixa.numpedido = @numpedido ORDER BY Caixa.sequencia")
 
         Dim lObjBanco As New ClConBanco
-        ListaCaixa = lObjBanco.RetornaDataSet(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        ListaCaixa = lObjBanco.RetornaDataSet(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1443,7 +1443,7 @@ Public Class ClnVendas
         strSQL.Append(" SELECT ISNULL(SUM(valorcred), 0) AS WTotpag FROM Caixa WHERE numpedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        TotalPago = lObjBanco.RetornaDataReader(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        TotalPago = lObjBanco.RetornaDataReader(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Function
 
@@ -1456,7 +1456,7 @@ Public Class ClnVendas
         strSQL.Append(" DELETE FROM Caixa WHERE numpedido = @numpedido")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, Par("@numpedido", Inteiro(numPedido)))
+        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(numPedido)))
 
     End Sub
 
@@ -1540,37 +1540,11 @@ Public Class ClnVendas
     '-------------------------------------------------------------------- Conversões
 
     ''' <summary>
-    ''' Typed as Object so the (name, value) constructor is the one chosen.
-    ''' </summary>
-    Private Shared Function Par(ByVal nome As String, ByVal valor As Object) As SqlParameter
-        Return New SqlParameter(nome, valor)
-    End Function
-
-    ''' <summary>
-    ''' An unset property goes as '' (a Nothing value would leave the parameter unsent).
-    ''' </summary>
-    Private Shared Function Texto(ByVal valor As String) As String
-        If valor Is Nothing Then Return ""
-        Return valor
-    End Function
-
-    ''' <summary>
     ''' Codes and order numbers. Blank counts as 0, as SQL Server reads '' for an int.
     ''' </summary>
     Private Shared Function Inteiro(ByVal valor As String) As Integer
         If Trim(valor) = "" Then Return 0
         Return Integer.Parse(Trim(valor))
-    End Function
-
-    ''' <summary>
-    ''' Amounts and quantities: dot-decimal text ("1234.56"). Text with a comma is read as pt-BR
-    ''' ("1.234,56", or "2,5" as typed in an InputBox). Blank counts as 0.
-    ''' </summary>
-    Private Shared Function Numero(ByVal valor As String) As Decimal
-        Dim texto As String = Trim(valor)
-        If texto = "" Then Return 0
-        If texto.Contains(",") Then texto = texto.Replace(".", "").Replace(",", ".")
-        Return Decimal.Parse(texto, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>

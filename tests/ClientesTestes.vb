@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports PrivoVia
 
 ''' <summary>The Clientes jobs (register, receivables, payments, notes) through the screen's own handlers.</summary>
@@ -11,18 +10,6 @@ Public Class ClientesTestes
         Executa("DELETE FROM FormaPgto WHERE codigo = 71; INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma, banco) VALUES (71, 'PIX CLIENTES', 'A', 'V', 7)")
         Formularios.Login.wAcesso = "5"
     End Sub
-
-    Private Shared Sub Executa(ByVal sql As String, ByVal ParamArray p() As SqlParameter)
-        Dim banco As New ClConBanco
-        banco.ExecutaComando(sql, p)
-    End Sub
-
-    Private Shared Function Valor(ByVal sql As String, ByVal ParamArray p() As SqlParameter) As Object
-        Dim banco As New ClConBanco
-        Dim t As DataTable = banco.RetornaDataSet(sql, p).Tables(0)
-        If t.Rows.Count = 0 Then Return Nothing
-        Return t.Rows(0)(0)
-    End Function
 
     Private Shared Function NovoCliente(ByVal nome As String) As String
         Executa("INSERT INTO cliente (Data, Nome, cpf_cnpj, evento, cidade) VALUES (@data, @nome, @doc, 'FORMATURA', 'SANTOS')",
@@ -43,33 +30,6 @@ Public Class ClientesTestes
         f.txtNomes.Text = nome
         Dispara(f.dgv, "OnClick")
         Return f
-    End Function
-
-    Private Shared Sub Dispara(ByVal controle As Control, ByVal evento As String)
-        controle.GetType().GetMethod(evento, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(EventArgs)}, Nothing).Invoke(controle, {EventArgs.Empty})
-    End Sub
-
-    ''' <summary>Runs the action answering every message box with resposta; returns their texts.</summary>
-    Private Shared Function Responde(ByVal resposta As DialogResult, ByVal acao As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim vistas As New HashSet(Of Form)
-        Dim relogio As New Timer With {.Interval = 50}
-        AddHandler relogio.Tick,
-            Sub()
-                For Each caixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If caixa.GetType().Name = "MessageBoxForm" AndAlso vistas.Add(caixa) Then
-                        textos.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
-                        caixa.DialogResult = resposta
-                    End If
-                Next
-            End Sub
-        relogio.Start()
-        Try
-            acao()
-        Finally
-            relogio.Stop()
-        End Try
-        Return textos
     End Function
 
     <Fact>
@@ -99,9 +59,9 @@ Public Class ClientesTestes
             f.mskCPF_CNPJ.Text = "12345678909"
             f.txtEvento.Text = "Casamento"
             f.txtCredito.Text = "12,50"
-            Assert.Empty(Responde(DialogResult.OK, Sub() Formularios.Clica(f.btnGravar)))
+            Assert.Empty(Responde(DialogResult.OK, Nothing, Sub() Formularios.Clica(f.btnGravar)))
             Assert.Equal(1, f.dgv.RowCount)
-            Dim t As DataTable = (New ClConBanco).RetornaDataSet("SELECT evento, credito, tipo_pessoa FROM cliente WHERE Nome = 'CLINOVO BEATRIZ'").Tables(0)
+            Dim t As DataTable = Tabela("SELECT evento, credito, tipo_pessoa FROM cliente WHERE Nome = 'CLINOVO BEATRIZ'")
             Assert.Equal(1, t.Rows.Count)
             Assert.Equal(12.5D, CDec(t.Rows(0)("credito")))
             Assert.Equal("F", t.Rows(0)("tipo_pessoa"))
@@ -133,10 +93,10 @@ Public Class ClientesTestes
         NovoCliente("CLIEXC QUITE")
         Dim f As Clientes = Abre("CLIEXC DEVEDOR")
         Try
-            Assert.Equal({"Exclusão não permitida"}, Responde(DialogResult.Yes, Sub() Formularios.Clica(f.btnExcluir)))
+            Assert.Equal({"Exclusão não permitida"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnExcluir)))
             f.txtNomes.Text = "CLIEXC QUITE"
             Dispara(f.dgv, "OnClick")
-            Assert.Equal(2, Responde(DialogResult.Yes, Sub() Formularios.Clica(f.btnExcluir)).Count)
+            Assert.Equal(2, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnExcluir)).Count)
             Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM cliente WHERE Nome LIKE 'CLIEXC%'")))
             Assert.Equal(0, f.dgv.RowCount)
         Finally
@@ -158,10 +118,10 @@ Public Class ClientesTestes
             Assert.Equal("100", f.txtValDoc.Text)
             f.cmbForma.SelectedItem = "71  PIX CLIENTES"
             f.txtValRec.Text = "100,00"
-            Assert.Empty(Responde(DialogResult.Yes, Sub() Formularios.Clica(f.btnConfirma)))
+            Assert.Empty(Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnConfirma)))
             Assert.Equal(0, f.dgvContasR.RowCount)
             Assert.Equal(1, f.dgvCtaPagas.RowCount)
-            Dim t As DataTable = (New ClConBanco).RetornaDataSet("SELECT controle, valorpg, obs FROM ContasR WHERE codigo = @c", New SqlParameter("@c", CInt(cod))).Tables(0)
+            Dim t As DataTable = Tabela("SELECT controle, valorpg, obs FROM ContasR WHERE codigo = @c", New SqlParameter("@c", CInt(cod)))
             Assert.Equal("P", t.Rows(0)("controle"))
             Assert.Equal(100D, CDec(t.Rows(0)("valorpg")))
             Assert.Equal("71  PIX CLIENTES", t.Rows(0)("obs"))
@@ -186,9 +146,9 @@ Public Class ClientesTestes
             Next
             Formularios.Clica(f.btnPgtoPar)
             f.txtValRec.Text = "150,50"
-            Dim textos As List(Of String) = Responde(DialogResult.Yes, Sub() Formularios.Clica(f.btnConfirma))
+            Dim textos As List(Of String) = Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnConfirma))
             Assert.Equal({"A Diferença ficará em aberto? 29,5"}, textos)
-            Dim pagos As DataTable = (New ClConBanco).RetornaDataSet("SELECT valorpg FROM ContasR WHERE codigo = @c AND controle = 'P' ORDER BY documento", New SqlParameter("@c", CInt(cod))).Tables(0)
+            Dim pagos As DataTable = Tabela("SELECT valorpg FROM ContasR WHERE codigo = @c AND controle = 'P' ORDER BY documento", New SqlParameter("@c", CInt(cod)))
             Assert.Equal({100D, 50.5D}, pagos.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray())
             Assert.Equal(1, f.dgvContasR.RowCount)
             Assert.Equal(29.5D, CDec(f.dgvContasR.Rows(0).Cells("valor").Value))
@@ -205,7 +165,7 @@ Public Class ClientesTestes
         Try
             Assert.Equal(1, f.dgvCtaPagas.RowCount)
             Assert.Equal({"Deseja reabrir este Pagamento? ", "Pagamento Reaberto..Cancelar no Caixa.."},
-                Responde(DialogResult.Yes, Sub() Dispara(f.dgvCtaPagas, "OnDoubleClick")))
+                Responde(DialogResult.Yes, Nothing, Sub() Dispara(f.dgvCtaPagas, "OnDoubleClick")))
             Assert.Equal(0, f.dgvCtaPagas.RowCount)
             Assert.Equal(1, f.dgvContasR.RowCount)
             Assert.Equal(0D, CDec(Valor("SELECT valorpg FROM ContasR WHERE codigo = @c AND controle = 'A'", New SqlParameter("@c", CInt(cod)))))
@@ -242,7 +202,7 @@ Public Class ClientesTestes
         Dim f As Clientes = Abre("CLIANOT")
         Try
             f.txtHistorico.Text = "Prefere contato por e-mail"
-            Assert.Equal({"Histórico Atualizado"}, Responde(DialogResult.OK, Sub() Formularios.Clica(f.Button1)))
+            Assert.Equal({"Histórico Atualizado"}, Responde(DialogResult.OK, Nothing, Sub() Formularios.Clica(f.Button1)))
             Assert.Equal("Prefere contato por e-mail", Valor("SELECT Historico FROM cliente WHERE Nome = 'CLIANOT'"))
         Finally
             f.Close()

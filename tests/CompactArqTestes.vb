@@ -13,7 +13,7 @@ Public Class CompactArqTestes
     End Function
 
     Private Shared Sub NovaNFe(ByVal seq As Integer, ByVal emissao As Date, ByVal valor As Decimal)
-        Call New ClConBanco().ExecutaComando("INSERT INTO Pedido (data, nome, valor, estatus, NFe, TNFe, SeqNFe, DtNFe) VALUES (@d, 'CLIENTE NFE', @v, 'P', @n, 'V', @s, @d)",
+        Executa("INSERT INTO Pedido (data, nome, valor, estatus, NFe, TNFe, SeqNFe, DtNFe) VALUES (@d, 'CLIENTE NFE', @v, 'P', @n, 'V', @s, @d)",
             New SqlParameter("@d", emissao), New SqlParameter("@v", valor), New SqlParameter("@n", "NFe3519" & seq), New SqlParameter("@s", seq))
     End Sub
 
@@ -59,7 +59,7 @@ Public Class CompactArqTestes
         Try
             f.cmbAno.SelectedIndex = 2
             f.cmbMes.SelectedIndex = 4
-            Dim textos = Formularios.Mensagens(Sub() Aperta(f.Button1))
+            Dim textos = Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.Button1))
             Assert.Equal(3, textos.Count)
             Assert.StartsWith("Os arquivos SATs foram Transferidos para pasta: " & copia & "\", textos(0))
             Assert.Equal("Não foi possível enviar o arquivo", textos(2))

@@ -6,7 +6,7 @@ Imports PrivoVia
 Public Class ConfTestes
 
     Private Shared Function Abre(ByVal nome As String) As Conf
-        Call New ClConBanco().ExecutaComando("UPDATE Empresa SET Nome = @nome, Razao = 'Loja Sonda Ltda', cnpj = '12.345.678/0001-90', Telefone = '(11) 2345-6789', " &
+        Executa("UPDATE Empresa SET Nome = @nome, Razao = 'Loja Sonda Ltda', cnpj = '12.345.678/0001-90', Telefone = '(11) 2345-6789', " &
             "unidade = '01', enderecoIP = '10.0.0.5', SenhaEmail = @senha, Email = 'loja@empresa.example', icms = '00'",
             New SqlParameter("@nome", nome), New SqlParameter("@senha", Formularios.Login.Crypt("segredo")))
         Dim f As Conf = Global.PrivoVia.My.MyProject.Forms.Conf
@@ -15,7 +15,7 @@ Public Class ConfTestes
     End Function
 
     Private Shared Function Empresa() As DataRow
-        Return New ClConBanco().RetornaDataSet("SELECT * FROM Empresa").Tables(0).Rows(0)
+        Return Tabela("SELECT * FROM Empresa").Rows(0)
     End Function
 
     <Fact>

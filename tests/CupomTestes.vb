@@ -50,23 +50,12 @@ Public Class CupomTestes
         End Get
     End Property
 
-    Private Shared Sub Executa(ByVal sql As String, ByVal ParamArray p() As SqlParameter)
-        Call New ClConBanco().ExecutaComando(sql, p)
-    End Sub
-
-    Private Shared Function Le(ByVal sql As String, ByVal ParamArray p() As SqlParameter) As String
-        Dim r As SqlDataReader = New ClConBanco().RetornaDataReader(sql, p)
-        r.Read()
-        Le = CStr(r(0))
-        r.Close()
-    End Function
-
     Private Shared Function NovoPedido(ByVal doc As String, ByVal data As Date, ByVal impresso As String, ByVal valor As Decimal,
                                        Optional ByVal desconto As Decimal = 0, Optional ByVal nfe As String = Nothing) As String
         Executa("INSERT INTO Pedido (data, nome, cpf_cnpj, impresso, valor, descontoval, tipopedido, NFe) VALUES (@d, 'CLIENTE TESTE', @doc, @i, @v, @desc, 'N', @nfe)",
                 New SqlParameter("@d", data), New SqlParameter("@doc", doc), New SqlParameter("@i", impresso), New SqlParameter("@v", valor),
                 New SqlParameter("@desc", desconto), New SqlParameter("@nfe", If(nfe, CObj(DBNull.Value))))
-        Return Le("SELECT MAX(numPedido) FROM Pedido")
+        Return CStr(Dados.Valor("SELECT MAX(numPedido) FROM Pedido"))
     End Function
 
     ''' <summary>An item of a new product (CFOP 5102) with its own NCM and the NCM's tax rate.</summary>
@@ -75,7 +64,7 @@ Public Class CupomTestes
         Executa("INSERT INTO NCM (cod_ncm, impost1) VALUES (@n, @t); INSERT INTO Produtos (descricao, unidade, cod_ncm, cfop) VALUES ('PRODUTO', 'UN', @n, '5102')",
                 New SqlParameter("@n", ncm), New SqlParameter("@t", taxa))
         Executa("INSERT INTO Det_Pedido (numPedido, cod_pro, qtd, valor, descontov) VALUES (@p, @c, @q, @v, @d)",
-                New SqlParameter("@p", CInt(pedido)), New SqlParameter("@c", CInt(Le("SELECT MAX(codigo) FROM Produtos"))),
+                New SqlParameter("@p", CInt(pedido)), New SqlParameter("@c", CInt(Valor("SELECT MAX(codigo) FROM Produtos"))),
                 New SqlParameter("@q", qtd), New SqlParameter("@v", preco), New SqlParameter("@d", descontov))
     End Sub
 
@@ -85,56 +74,16 @@ Public Class CupomTestes
     End Sub
 
     Private Shared Function UltimaOcorrencia() As String
-        Return Le("SELECT ocorrencia FROM Ocorrencias WHERE sequencia = (SELECT MAX(sequencia) FROM Ocorrencias)")
-    End Function
-
-    ''' <summary>Raises a control's event through its protected On... method.</summary>
-    Private Shared Sub Dispara(ByVal alvo As Object, ByVal metodo As String, ByVal args As EventArgs)
-        Dim t As Type = alvo.GetType()
-        Do While t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly) Is Nothing
-            t = t.BaseType
-        Loop
-        t.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly).Invoke(alvo, {args})
-    End Sub
-
-    ''' <summary>
-    ''' Runs the action answering Yes to every message box, typing texto into an InputBox and
-    ''' closing any other dialog (listed as "[Form]"); returns the message texts.
-    ''' </summary>
-    Private Shared Function Responde(ByVal acao As Action, Optional ByVal texto As String = "") As List(Of String)
-        Dim textos As New List(Of String)
-        Dim relogio As New Timer With {.Interval = 50}
-        AddHandler relogio.Tick,
-            Sub()
-                For Each caixa In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                    If caixa.GetType().Name = "MessageBoxForm" Then
-                        textos.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
-                        caixa.DialogResult = DialogResult.Yes
-                    ElseIf caixa.GetType() Is GetType(Form) Then
-                        caixa.Controls.OfType(Of TextBox)().First().Text = texto
-                        caixa.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-                    Else
-                        textos.Add("[" & caixa.GetType().Name & "]")
-                        caixa.Close()
-                    End If
-                Next
-            End Sub
-        relogio.Start()
-        Try
-            acao()
-        Finally
-            relogio.Stop()
-        End Try
-        Return textos
+        Return CStr(Valor("SELECT ocorrencia FROM Ocorrencias WHERE sequencia = (SELECT MAX(sequencia) FROM Ocorrencias)"))
     End Function
 
     Private Shared Function Clica(ByVal botao As Button) As List(Of String)
-        Return Formularios.Mensagens(Sub() Formularios.Clica(botao))
+        Return Responde(DialogResult.Cancel, Nothing, Sub() Formularios.Clica(botao))
     End Function
 
     ''' <summary>Opens the screen and, given an order number, types it and Enter.</summary>
     Private Shared Function Abre(Optional ByVal pedido As String = Nothing) As List(Of String)
-        Dim msgs = Formularios.Mensagens(Sub() Tela.Show())
+        Dim msgs = Responde(DialogResult.Cancel, Nothing, Sub() Tela.Show())
         If pedido IsNot Nothing Then
             Formularios.Clica(Tela.btnLPedido)
             Tela.txtPedido.Text = pedido
@@ -270,7 +219,7 @@ Public Class CupomTestes
     <Fact>
     Public Sub MunicipioAbreComoDialogo()
         Abre()
-        Assert.Equal({"[Municipios]"}, Responde(Sub() Formularios.Clica(Tela.btnMunicipio)))
+        Assert.Equal({"[Municipios]"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnMunicipio)))
     End Sub
 
     <Fact>
@@ -319,8 +268,8 @@ Public Class CupomTestes
         Assert.Equal("7", No(doc, "nNF"))
         Assert.Equal("100.00", No(doc, "vProd"))
         Assert.Equal(File.ReadAllText(arquivo), File.ReadAllText(Path.Combine(Application.StartupPath, "NFe" & chave & ".xml")))
-        Assert.Equal("NFe" & chave, Le("SELECT NFe FROM Pedido WHERE numPedido = @p", New SqlParameter("@p", CInt(numero))))
-        Assert.Equal("7", Le("SELECT numnfe FROM Empresa"))
+        Assert.Equal("NFe" & chave, CStr(Valor("SELECT NFe FROM Pedido WHERE numPedido = @p", New SqlParameter("@p", CInt(numero)))))
+        Assert.Equal("7", CStr(Valor("SELECT numnfe FROM Empresa")))
         Assert.Equal("8", Tela.txtNumNota.Text)
         Assert.Equal("NFe 000000007 Gerada por caixa1", UltimaOcorrencia())
     End Sub
@@ -388,7 +337,7 @@ Public Class CupomTestes
         Tela.txtProtAutorizacao.Text = "135250000012345"
         Tela.txtMotCancelamento.Text = "Pedido digitado em duplicidade"
         noPrograma.Add("NFe" & chave & "-ped-can.txt")
-        Assert.Equal("NFe NFe" & chave & " Cancelada", Responde(Sub() Formularios.Clica(Tela.btnCancNFe)).Last)
+        Assert.Equal("NFe NFe" & chave & " Cancelada", Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnCancNFe)).Last)
         Dim linhas = File.ReadAllLines(Path.Combine(pasta, "nfe", "NFe" & chave & "-ped-can.txt"))
         Assert.Contains("Id|ID110111" & chave & "01", linhas)
         Assert.Contains("CNPJ|" & CNPJ, linhas)
@@ -401,7 +350,7 @@ Public Class CupomTestes
     Public Sub CartaDeCorrecaoGravaEventoParaUniNFe()
         Dim chave = EmitidoNaTela("52998224725")
         noPrograma.Add("NFe" & chave & "-01-env-cce.txt")
-        Responde(Sub() Formularios.Clica(Tela.btnCarCor), "Numero do endereco e 100")
+        Responde(DialogResult.Yes, "Numero do endereco e 100", Sub() Formularios.Clica(Tela.btnCarCor))
         Dim linhas = File.ReadAllLines(Path.Combine(pasta, "nfe", "NFe" & chave & "-01-env-cce.txt"))
         Assert.Contains("Id|ID110110" & chave & "01", linhas)
         Assert.Contains("CNPJ|" & CNPJ, linhas)
@@ -422,7 +371,7 @@ Public Class CupomTestes
     <Fact>
     Public Sub ReceberXmlChegaAoFtp()
         EmitidoNaTela("93541134780")
-        Assert.StartsWith("Erro durante a realização do FTP", Responde(Sub() Formularios.Clica(Tela.btnRecXML)).Last)
+        Assert.StartsWith("Erro durante a realização do FTP", Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnRecXML)).Last)
     End Sub
 
     <Fact>
@@ -434,7 +383,7 @@ Public Class CupomTestes
         Tela.dtpDataImpF.Value = dia
         Tela.dtpDataImpI.Value = dia
         ' impre.bat (the printer) is not here: the job stops at it
-        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Responde(Sub() Formularios.Clica(Tela.btnImpSat)))
+        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnImpSat)))
         Assert.IsType(Of FileNotFoundException)(erro.InnerException)
         Dim texto = File.ReadAllLines(Path.Combine(pasta, "imp", "Texto.txt"))
         Assert.Contains(a & " N R$ 12,00", texto)
@@ -444,7 +393,7 @@ Public Class CupomTestes
     <Fact>
     Public Sub EnvioDeCopiasAbreComoDialogo()
         Abre()
-        Assert.Equal({"[CompactArq]"}, Responde(Sub() Formularios.Clica(Tela.btnTCup)))
+        Assert.Equal({"[CompactArq]"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnTCup)))
     End Sub
 
     <Fact>

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports PrivoVia
 
 ''' <summary>The instalment generators GerPar (receivables, opened from ContasR) and GerParCP (payables,
@@ -8,38 +7,14 @@ Imports PrivoVia
 Public Class GerParTestes
 
     Private Shared Function Linhas(ByVal sql As String, ByVal codigo As Integer) As DataTable
-        Return (New ClConBanco).RetornaDataSet(sql, New SqlParameter("@c", codigo)).Tables(0)
-    End Function
-
-    ''' <summary>Runs the action answering every message box with Yes; returns their texts.</summary>
-    Private Shared Function Sim(ByVal acao As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim vistas As New HashSet(Of Form)
-        Dim relogio As New Timer With {.Interval = 50}
-        AddHandler relogio.Tick,
-            Sub()
-                For Each caixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If caixa.GetType().Name = "MessageBoxForm" AndAlso vistas.Add(caixa) Then
-                        textos.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
-                        caixa.DialogResult = DialogResult.Yes
-                    End If
-                Next
-            End Sub
-        relogio.Start()
-        Try
-            acao()
-        Finally
-            relogio.Stop()
-        End Try
-        Return textos
+        Return Tabela(sql, New SqlParameter("@c", codigo))
     End Function
 
     ''' <summary>3 monthly instalments of 150,50 for the customer current in ContasR.</summary>
     <Fact>
     Public Sub GerParGeraParcelasMensais()
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("INSERT INTO cliente (Nome, cpf_cnpj) VALUES ('GERPAR CLIENTE', '999')")
-        Dim cod As Integer = CInt(banco.RetornaDataSet("SELECT MAX(cod_cli) FROM cliente WHERE Nome = 'GERPAR CLIENTE'").Tables(0).Rows(0)(0))
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj) VALUES ('GERPAR CLIENTE', '999')")
+        Dim cod As Integer = CInt(Valor("SELECT MAX(cod_cli) FROM cliente WHERE Nome = 'GERPAR CLIENTE'"))
         Dim pai As ContasR = Global.PrivoVia.My.MyProject.Forms.ContasR
         pai.Show()
         pai.dgvClientes.DataSource = (New clnClientes).ListaCli("GERPAR CLIENTE").Tables(0)
@@ -52,7 +27,7 @@ Public Class GerParTestes
             f.txtQtd.Text = "3"
             f.txtParcela.Text = "150,50"
             f.dtpData.Value = New Date(2025, 1, 31)
-            Assert.Equal({"Confirma os Dados para Gerar as Parcelas? ", "Parcelas Geradas"}, Sim(Sub() Formularios.Clica(f.btnGerarPar)))
+            Assert.Equal({"Confirma os Dados para Gerar as Parcelas? ", "Parcelas Geradas"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
             Assert.True(f.IsDisposed)
             Dim t As DataTable = Linhas("SELECT data, valor, documento, descricao, tipodoc, controle FROM ContasR WHERE codigo = @c ORDER BY data", cod)
             Assert.Equal({New Date(2025, 1, 31), New Date(2025, 2, 28), New Date(2025, 3, 31)}, t.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("data"))).ToArray())
@@ -67,9 +42,8 @@ Public Class GerParTestes
     ''' <summary>GerParCP refuses a blank description; with one it writes the supplier's instalments.</summary>
     <Fact>
     Public Sub GerParCPExigeDescricaoEGeraParcelas()
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("INSERT INTO Fornecedor (nome) VALUES ('GERPARCP FORNECEDOR')")
-        Dim cod As Integer = CInt(banco.RetornaDataSet("SELECT MAX(codigo) FROM Fornecedor WHERE nome = 'GERPARCP FORNECEDOR'").Tables(0).Rows(0)(0))
+        Executa("INSERT INTO Fornecedor (nome) VALUES ('GERPARCP FORNECEDOR')")
+        Dim cod As Integer = CInt(Valor("SELECT MAX(codigo) FROM Fornecedor WHERE nome = 'GERPARCP FORNECEDOR'"))
         Dim pai As ContasP = Global.PrivoVia.My.MyProject.Forms.ContasP
         pai.Show()
         pai.dgvFornecedor.DataSource = (New ClnFornecedor).Lista("GERPARCP FORNECEDOR").Tables(0)
@@ -77,7 +51,7 @@ Public Class GerParTestes
         Try
             f.Show()
             Assert.Equal("GERPARCP FORNECEDOR", f.lblCliente.Text)
-            Assert.Equal({"É necessário informar a descrição"}, Sim(Sub() Formularios.Clica(f.btnGerarPar)))
+            Assert.Equal({"É necessário informar a descrição"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
             f = Global.PrivoVia.My.MyProject.Forms.GerParCP
             f.Show()
             f.txtDocumento.Text = "NF 12"
@@ -85,7 +59,7 @@ Public Class GerParTestes
             f.txtQtd.Text = "2"
             f.txtParcela.Text = "1200,50"
             f.dtpData.Value = New Date(2025, 6, 10)
-            Sim(Sub() Formularios.Clica(f.btnGerarPar))
+            Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar))
             Dim t As DataTable = Linhas("SELECT data, valor, tipodoc FROM ContasP WHERE codigo = @c ORDER BY data", cod)
             Assert.Equal(2, t.Rows.Count)
             Assert.Equal(New Date(2025, 7, 10), CDate(t.Rows(1)("data")))

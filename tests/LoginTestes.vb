@@ -6,15 +6,14 @@ Imports PrivoVia
 Public Class LoginTestes
 
     Private Shared Sub NovoUsuario(ByVal usuario As String, ByVal senha As String, ByVal data As Date)
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("DELETE FROM Usuarios WHERE login = @login; INSERT INTO Usuarios (login, senha, acesso, data) VALUES (@login, @senha, 5, @data)",
+        Executa("DELETE FROM Usuarios WHERE login = @login; INSERT INTO Usuarios (login, senha, acesso, data) VALUES (@login, @senha, 5, @data)",
             New SqlParameter("@login", usuario), New SqlParameter("@senha", Formularios.Login.Crypt(senha)), New SqlParameter("@data", data))
     End Sub
 
     Private Shared Function Entra(ByVal usuario As String, ByVal senha As String) As List(Of String)
         Formularios.Login.UsernameTextBox.Text = usuario
         Formularios.Login.PasswordTextBox.Text = senha
-        Return Formularios.Mensagens(Sub() Formularios.Clica(Formularios.Login.btnOk))
+        Return Responde(DialogResult.Cancel, Nothing, Sub() Formularios.Clica(Formularios.Login.btnOk))
     End Function
 
     <Fact>

@@ -13,7 +13,7 @@ Public Class PedidoTestes
     Public Sub New()
         Formularios.Login.wAcesso = "5"
         Formularios.Login.wBloqPe = ""
-        Banco("DELETE FROM FormaPgto WHERE codigo IN (71, 72, 73); INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma) " &
+        Executa("DELETE FROM FormaPgto WHERE codigo IN (71, 72, 73); INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma) " &
               "VALUES (71, 'Dinheiro Ped', 'A', 'V'), (72, 'Inativa Ped', 'I', 'V'), (73, 'Compra Ped', 'A', 'C')")
         Abre()
     End Sub
@@ -27,75 +27,38 @@ Public Class PedidoTestes
         tela.Show()
     End Sub
 
-    Private Shared Sub Banco(ByVal sql As String, ByVal ParamArray p() As SqlParameter)
-        Call New ClConBanco().ExecutaComando(sql, p)
-    End Sub
-
-    ''' <summary>First value of the query, with @n as the given order number.</summary>
-    Private Shared Function Valor(ByVal sql As String, Optional ByVal n As String = "0") As Object
-        Return New ClConBanco().RetornaDataSet(sql, New SqlParameter("@n", n)).Tables(0).Rows(0)(0)
-    End Function
-
-    Private Shared Function Num(ByVal sql As String, Optional ByVal n As String = "0") As Decimal
-        Return CDec(Valor(sql, n))
+    ''' <summary>@n as the given order or product number (as text).</summary>
+    Private Shared Function ParN(ByVal numero As String) As SqlParameter
+        Return New SqlParameter("@n", numero)
     End Function
 
     ''' <summary>A product with 10% (margemvenda) off each unit above qtdminima, up to three times it.</summary>
     Private Shared Function NovoProduto(ByVal descricao As String, ByVal venda As Decimal, Optional ByVal minima As Decimal = 1000,
                                         Optional ByVal calculo As String = "0", Optional ByVal campo3 As Decimal = 0) As String
-        Banco("INSERT INTO Produtos (descricao, unidade, venda, qtd, qtdminima, margemvenda, formacalculo, campo3) " &
+        Executa("INSERT INTO Produtos (descricao, unidade, venda, qtd, qtdminima, margemvenda, formacalculo, campo3) " &
               "VALUES (@d, 'UN', @v, 100, @m, 10, @f, @c3)", New SqlParameter("@d", descricao), New SqlParameter("@v", venda),
               New SqlParameter("@m", minima), New SqlParameter("@f", calculo), New SqlParameter("@c3", campo3))
         Return CStr(Valor("SELECT MAX(codigo) FROM Produtos"))
     End Function
 
     Private Shared Sub NovoCliente(ByVal nome As String, ByVal cpf As String, ByVal credito As Decimal)
-        Banco("INSERT INTO cliente (Nome, cpf_cnpj, credito, endereco, bairro) VALUES (@n, @c, @cr, 'Rua A, 1', 'Centro')",
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj, credito, endereco, bairro) VALUES (@n, @c, @cr, 'Rua A, 1', 'Centro')",
               New SqlParameter("@n", nome), New SqlParameter("@c", cpf), New SqlParameter("@cr", credito))
     End Sub
 
-    Private Shared Sub Evento(ByVal c As Control, ByVal nome As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(nome, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
-
     Private Shared Sub Enter(ByVal c As Control)
-        Evento(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Dispara(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
 
     ''' <summary>A key press (the box's own KeyPress runs first), then the text.</summary>
     Private Shared Sub Digita(ByVal c As Control, ByVal texto As String)
-        Evento(c, "OnKeyPress", New KeyPressEventArgs(texto.Last()))
+        Dispara(c, "OnKeyPress", New KeyPressEventArgs(texto.Last()))
         c.Text = texto
     End Sub
 
-    ''' <summary>Runs the action answering Yes to every message box and each InputBox with the next answer.</summary>
-    Private Shared Function Dialogos(ByVal acao As Action, ByVal ParamArray respostas() As String) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim fila As New Queue(Of String)(respostas)
-        Dim relogio As New Timer With {.Interval = 50}
-        AddHandler relogio.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        textos.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                        f.GetType().GetMethod("YesClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
-                    ElseIf f.GetType() Is GetType(Form) AndAlso f.Visible AndAlso fila.Count > 0 Then
-                        f.Controls.OfType(Of TextBox)().First().Text = fila.Dequeue()
-                        f.DialogResult = DialogResult.OK
-                    End If
-                Next
-            End Sub
-        relogio.Start()
-        Try
-            acao()
-        Finally
-            relogio.Stop()
-        End Try
-        Return textos
-    End Function
-
-    Private Shared Function Clica(ByVal b As Button, ByVal ParamArray respostas() As String) As List(Of String)
-        Return Dialogos(Sub() Formularios.Clica(b), respostas)
+    ''' <summary>Presses the button answering Yes to every message box and resposta to an InputBox.</summary>
+    Private Shared Function Clica(ByVal b As Button, Optional ByVal resposta As String = Nothing) As List(Of String)
+        Return Responde(DialogResult.Yes, resposta, Sub() Formularios.Clica(b))
     End Function
 
     ''' <summary>A new order (number 0 and Enter), with one item of each (code, quantity) pair.</summary>
@@ -112,15 +75,15 @@ Public Class PedidoTestes
     Private Sub PoeItem(ByVal codigo As String, ByVal qtd As String)
         tela.txtCodigo.Text = codigo
         Digita(tela.txtQtd, qtd)
-        Evento(tela.txtQtd, "OnValidating", New CancelEventArgs())
-        Dialogos(Sub() Enter(tela.txtObservacao))
+        Dispara(tela.txtQtd, "OnValidating", New CancelEventArgs())
+        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtObservacao))
     End Sub
 
     Private Function Reabre(ByVal numero As String) As List(Of String)
         tela.Close()
         Abre()
         tela.txtPedido.Text = numero
-        Return Dialogos(Sub() Enter(tela.txtPedido))
+        Return Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtPedido))
     End Function
 
     ''' <summary>Fechar Evento, then one payment in form 71 of the amount typed.</summary>
@@ -130,7 +93,7 @@ Public Class PedidoTestes
         Enter(tela.cmbForma)
         tela.txtValPago.Focus()
         tela.txtValPago.Text = pago
-        Dialogos(Sub() Enter(tela.txtValPago))
+        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtValPago))
     End Sub
 
     <Fact>
@@ -148,8 +111,8 @@ Public Class PedidoTestes
         tela.txtEvento.Text = "Festa Novo"
         Dim n As String = NovoPedido()
         Assert.Equal(n, tela.txtContrato.Text)
-        Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", n))
-        Assert.Equal("Festa Novo", Valor("SELECT evento FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
+        Assert.Equal("Festa Novo", Valor("SELECT evento FROM Pedido WHERE numPedido = @n", ParN(n)))
     End Sub
 
     <Fact>
@@ -170,9 +133,9 @@ Public Class PedidoTestes
         Dim segunda As New Pedido()
         segunda.Show()
         segunda.txtPedido.Text = n
-        Assert.Equal({"Pedido já esta Aberto"}, Dialogos(Sub() Enter(segunda.txtPedido)))
+        Assert.Equal({"Pedido já esta Aberto"}, Responde(DialogResult.Yes, Nothing, Sub() Enter(segunda.txtPedido)))
         Formularios.Clica(tela.btnSair)
-        Assert.Equal("", Valor("SELECT PedidoAbre FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal("", Valor("SELECT PedidoAbre FROM Pedido WHERE numPedido = @n", ParN(n)))
     End Sub
 
     <Fact>
@@ -185,7 +148,7 @@ Public Class PedidoTestes
         Assert.Equal(40D, CDec(tela.lblCredito.Text))
         tela.mskCPF.Text = ""
         tela.txtNome.Text = "Zuleica"
-        Evento(tela.dgv, "OnDoubleClick", EventArgs.Empty)
+        Dispara(tela.dgv, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal("111.222.333-44", tela.mskCPF.Text)
         Assert.Equal("Centro", tela.txtBairro.Text)
     End Sub
@@ -198,11 +161,11 @@ Public Class PedidoTestes
         Digita(tela.txtProduto, "FATOR PISO")
         tela.txtFator1.Text = "4"
         tela.txtFator2.Text = "2,5"
-        Evento(tela.txtFator2, "OnValidating", New CancelEventArgs())
+        Dispara(tela.txtFator2, "OnValidating", New CancelEventArgs())
         Assert.Equal("10", tela.txtQtd.Text)
         Digita(tela.txtProduto, "FATOR CAIXA")
         tela.txtFator2.Text = "11"
-        Evento(tela.txtFator2, "OnValidating", New CancelEventArgs())
+        Dispara(tela.txtFator2, "OnValidating", New CancelEventArgs())
         Assert.Equal("12,5", tela.txtQtd.Text)
         Assert.Equal("5 Caixa de 2,50 M2", tela.txtObservacao.Text)
     End Sub
@@ -211,16 +174,16 @@ Public Class PedidoTestes
     Public Sub ItemIncluidoComDescontoDeFaixaEAtualizaTotal()
         Dim cod As String = NovoProduto("INCLUI CIMENTO", 20D, 5)
         Dim n As String = NovoPedido(cod, "2", cod, "10")
-        Assert.Equal(2D, Num("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 10", n))
+        Assert.Equal(2D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 10", ParN(n))))
         Assert.Equal("220,00", tela.lblTotalNota.Text)
-        Assert.Equal(220D, Num("SELECT valor FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal(220D, CDec(Valor("SELECT valor FROM Pedido WHERE numPedido = @n", ParN(n))))
     End Sub
 
     <Fact>
     Public Sub ItemExcluido()
         Dim n As String = NovoPedido(NovoProduto("EXCLUI AREIA", 5D), "3")
         Assert.Equal({"Deseja excluir o Item? EXCLUI AREIA", "Registro excluído com sucesso"}, Clica(tela.btnExcluir))
-        Assert.Equal(0D, Num("SELECT COUNT(*) FROM Det_Pedido WHERE numPedido = @n", n))
+        Assert.Equal(0D, CDec(Valor("SELECT COUNT(*) FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
     End Sub
 
     <Fact>
@@ -228,15 +191,15 @@ Public Class PedidoTestes
         Dim n As String = NovoPedido(NovoProduto("DESCITEM BLOCO", 8D), "5")
         Assert.Equal({"Desconto Igual ou Superior ao Valor do Produto"}, Clica(tela.btnAlterar, "8"))
         Clica(tela.btnAlterar, "1,50")
-        Assert.Equal(1.5D, Num("SELECT descontov FROM Det_Pedido WHERE numPedido = @n", n))
+        Assert.Equal(1.5D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
         Assert.Equal("32,50", tela.lblTotalNota.Text)
     End Sub
 
     <Fact>
     Public Sub QuantidadeDoItemAlteradaNoDuploClique()
         Dim n As String = NovoPedido(NovoProduto("QTDITEM CAL", 2D), "5")
-        Dialogos(Sub() Evento(tela.dgvItens, "OnDoubleClick", EventArgs.Empty), "7,5")
-        Assert.Equal(7.5D, Num("SELECT qtd FROM Det_Pedido WHERE numPedido = @n", n))
+        Responde(DialogResult.Yes, "7,5", Sub() Dispara(tela.dgvItens, "OnDoubleClick", EventArgs.Empty))
+        Assert.Equal(7.5D, CDec(Valor("SELECT qtd FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
         Assert.Equal("15,00", tela.lblTotalNota.Text)
     End Sub
 
@@ -244,9 +207,9 @@ Public Class PedidoTestes
     Public Sub DescontoNoPedidoAteOLimite()
         Dim n As String = NovoPedido(NovoProduto("DESCPED TELHA", 10D), "10")
         Clica(tela.btnDesconto, "25")
-        Assert.Equal(0D, Num("SELECT descontoval FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal(0D, CDec(Valor("SELECT descontoval FROM Pedido WHERE numPedido = @n", ParN(n))))
         Clica(tela.btnDesconto, "12,5")
-        Assert.Equal(12.5D, Num("SELECT descontoval FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal(12.5D, CDec(Valor("SELECT descontoval FROM Pedido WHERE numPedido = @n", ParN(n))))
         Assert.Equal("87,50", tela.lblTotalNota.Text)
     End Sub
 
@@ -258,7 +221,7 @@ Public Class PedidoTestes
         Enter(tela.mskCPF)
         Clica(tela.btnCred)
         Assert.Equal("20,00", tela.lblTotalNota.Text)
-        Assert.Equal(0D, Num("SELECT credito FROM cliente WHERE cpf_cnpj = '999.888.777-66'"))
+        Assert.Equal(0D, CDec(Valor("SELECT credito FROM cliente WHERE cpf_cnpj = '999.888.777-66'")))
     End Sub
 
     <Fact>
@@ -268,7 +231,7 @@ Public Class PedidoTestes
         tela.mskCPF.Text = "123.123.123-12"
         tela.cmbCondicao.SelectedItem = "30/60"
         Formularios.Clica(tela.btnAtualiza)
-        Assert.Equal("30/60", Valor("SELECT condicao FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal("30/60", Valor("SELECT condicao FROM Pedido WHERE numPedido = @n", ParN(n)))
         tela.txtBairro.Text = "Lapa"
         Formularios.Clica(tela.btnAtualiza)
         Assert.Equal("CLIENTE ATUALIZA", Valor("SELECT Nome FROM cliente WHERE cpf_cnpj = '123.123.123-12' AND bairro = 'Lapa'"))
@@ -280,11 +243,11 @@ Public Class PedidoTestes
         Dim n As String = NovoPedido(cod, "10")
         tela.mskCPF.Text = "321.321.321-32"
         FechaEPaga("30,00")
-        Assert.Equal(5D, Num("SELECT troco FROM Caixa WHERE numpedido = @n AND formapgto = 71", n))
+        Assert.Equal(5D, CDec(Valor("SELECT troco FROM Caixa WHERE numpedido = @n AND formapgto = 71", ParN(n))))
         Assert.Equal(5D, CDec(tela.Label4.Text.Replace("R$", "")))
-        Assert.Equal("P", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", n))
-        Assert.Equal(90D, Num("SELECT qtd FROM Produtos WHERE codigo = @n", cod))
-        Assert.Equal(10D, Num("SELECT qtd FROM Entregas WHERE numpedido = @n AND motorista = 'Programado'", n))
+        Assert.Equal("P", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
+        Assert.Equal(90D, CDec(Valor("SELECT qtd FROM Produtos WHERE codigo = @n", ParN(cod))))
+        Assert.Equal(10D, CDec(Valor("SELECT qtd FROM Entregas WHERE numpedido = @n AND motorista = 'Programado'", ParN(n))))
     End Sub
 
     <Fact>
@@ -295,9 +258,9 @@ Public Class PedidoTestes
         Reabre(n)
         Assert.Equal("Pedido Fechado", tela.lblEstatus.Text)
         Clica(tela.btnPgto)
-        Assert.Equal(0D, Num("SELECT COUNT(*) FROM Caixa WHERE numpedido = @n", n))
-        Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", n))
-        Assert.Equal(100D, Num("SELECT qtd FROM Produtos WHERE codigo = @n", cod))
+        Assert.Equal(0D, CDec(Valor("SELECT COUNT(*) FROM Caixa WHERE numpedido = @n", ParN(n))))
+        Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
+        Assert.Equal(100D, CDec(Valor("SELECT qtd FROM Produtos WHERE codigo = @n", ParN(cod))))
     End Sub
 
     <Fact>
@@ -305,14 +268,14 @@ Public Class PedidoTestes
         Dim cod As String = NovoProduto("CANCENT BLOCO", 4D)
         Dim n As String = NovoPedido(cod, "5")
         FechaEPaga("20,00")
-        Banco("DELETE FROM Entregas WHERE numpedido = @n; UPDATE Det_Pedido SET qtdent = 5 WHERE numPedido = @n; " &
+        Executa("DELETE FROM Entregas WHERE numpedido = @n; UPDATE Det_Pedido SET qtdent = 5 WHERE numPedido = @n; " &
               "INSERT INTO Entregas (estatus, data, numpedido, qtd, cod_pro, seqped) SELECT '/', dataentrega, numPedido, 2, cod_pro, sequencia FROM Det_Pedido WHERE numPedido = @n; " &
               "INSERT INTO Entregas (estatus, data, numpedido, qtd, cod_pro, seqped) SELECT '/', dataentrega, numPedido, 3, cod_pro, sequencia FROM Det_Pedido WHERE numPedido = @n",
               New SqlParameter("@n", n))
         Reabre(n)
         Clica(tela.btnPgto)
-        Assert.Equal(0D, Num("SELECT qtdent FROM Det_Pedido WHERE numPedido = @n", n))
-        Assert.Equal(0D, Num("SELECT COUNT(*) FROM Entregas WHERE numpedido = @n", n))
+        Assert.Equal(0D, CDec(Valor("SELECT qtdent FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
+        Assert.Equal(0D, CDec(Valor("SELECT COUNT(*) FROM Entregas WHERE numpedido = @n", ParN(n))))
     End Sub
 
     <Fact>
@@ -325,7 +288,7 @@ Public Class PedidoTestes
         Abre()
         Dim n As String = NovoPedido(cod, "1")
         Clica(tela.btnCancelar)
-        Assert.Equal("C", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", n))
+        Assert.Equal("C", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
         Assert.True(tela.IsDisposed)
     End Sub
 
@@ -337,7 +300,7 @@ Public Class PedidoTestes
         tela.dtpDatEntrega.Value = Date.Today.AddDays(2)
         Clica(tela.btnAjuste)
         Clica(tela.btnAjuste)
-        Assert.Equal(6D, Num("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n", n))
+        Assert.Equal(6D, CDec(Valor("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n", ParN(n))))
         Assert.Equal("Pedido Ok.", tela.lblStatPed.Text)
     End Sub
 
@@ -346,11 +309,11 @@ Public Class PedidoTestes
         Dim n As String = NovoPedido(NovoProduto("PROGPAR LAJE", 3D), "6")
         Formularios.Clica(tela.btnProgItem)
         tela.txtQtdItem.Text = "4"
-        Dialogos(Sub() Enter(tela.txtQtdItem))
+        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem))
         Formularios.Clica(tela.btnProgItem)
         tela.txtQtdItem.Text = "3"
-        Assert.Equal({"Não Será possível Realizar esta programação.."}, Dialogos(Sub() Enter(tela.txtQtdItem)))
-        Assert.Equal(4D, Num("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n", n))
+        Assert.Equal({"Não Será possível Realizar esta programação.."}, Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem)))
+        Assert.Equal(4D, CDec(Valor("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n", ParN(n))))
     End Sub
 
     <Fact>
@@ -359,7 +322,7 @@ Public Class PedidoTestes
         Clica(tela.btnAguardaItem)
         Assert.Equal("E", tela.dgvItens.Rows(0).Cells(8).Value)
         Clica(tela.btnAguardaItem)
-        Assert.Equal(" ", Valor("SELECT estatus FROM Det_Pedido WHERE numPedido = @n", n))
+        Assert.Equal(" ", Valor("SELECT estatus FROM Det_Pedido WHERE numPedido = @n", ParN(n)))
     End Sub
 
     <Fact>

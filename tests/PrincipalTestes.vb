@@ -1,44 +1,4 @@
-Imports System.Reflection
 Imports PrivoVia
-
-''' <summary>Answers the dialogs the program shows while an action runs (shared by the screen tests).</summary>
-Friend Module Dialogos
-
-    ''' <summary>Runs the action; each message box gets the button given, each InputBox the text given
-    ''' (Nothing = Cancel). Returns the message box texts.</summary>
-    Public Function Responde(ByVal botao As DialogResult, ByVal texto As String, ByVal acao As Action) As List(Of String)
-        Dim textos As New List(Of String)
-        Dim relogio As New Timer With {.Interval = 50}
-        AddHandler relogio.Tick,
-            Sub()
-                For Each caixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If caixa.GetType().Name = "MessageBoxForm" Then
-                        textos.Add(CStr(caixa.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(caixa)))
-                        caixa.DialogResult = botao
-                    ElseIf caixa.GetType() Is GetType(Form) AndAlso caixa.Visible Then
-                        If texto IsNot Nothing Then caixa.Controls.OfType(Of TextBox)().First().Text = texto
-                        caixa.DialogResult = If(texto Is Nothing, DialogResult.Cancel, DialogResult.OK)
-                    End If
-                Next
-            End Sub
-        relogio.Start()
-        acao()
-        relogio.Stop()
-        Return textos
-    End Function
-
-    ''' <summary>Presses a button as a user can: only while it is enabled.</summary>
-    Public Sub Aperta(ByVal botao As Button)
-        Assert.True(botao.Enabled, botao.Name & " is disabled")
-        Formularios.Clica(botao)
-    End Sub
-
-    ''' <summary>Raises a control's event as the user's action does (OnDoubleClick, OnValidating...).</summary>
-    Public Sub Dispara(ByVal controle As Control, ByVal evento As String, ByVal args As EventArgs)
-        controle.GetType().GetMethod(evento, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(controle, {args})
-    End Sub
-
-End Module
 
 ''' <summary>Principal's own jobs: order and delivery grids, date change, refresh, backups, unlock,
 ''' order to quote, exit.</summary>
@@ -61,14 +21,13 @@ Public Class PrincipalTestes
 
     ''' <summary>An order of that date and name; returns its number.</summary>
     Private Shared Function NovoPedido(ByVal data As Date, ByVal nome As String, Optional ByVal estatus As String = "O", Optional ByVal abre As String = "") As String
-        Dim cb As New ClConBanco
-        cb.ExecutaComando("INSERT INTO Pedido (data, nome, valor, tipopedido, impresso, estatus, PedidoAbre) VALUES (@d, @n, 150.5, 'V', 'I', @e, @a)",
+        Executa("INSERT INTO Pedido (data, nome, valor, tipopedido, impresso, estatus, PedidoAbre) VALUES (@d, @n, 150.5, 'V', 'I', @e, @a)",
             New SqlClient.SqlParameter("@d", data), New SqlClient.SqlParameter("@n", nome), New SqlClient.SqlParameter("@e", estatus), New SqlClient.SqlParameter("@a", abre))
-        Return CStr(cb.RetornaDataSet("SELECT MAX(numPedido) FROM Pedido").Tables(0).Rows(0)(0))
+        Return CStr(Valor("SELECT MAX(numPedido) FROM Pedido"))
     End Function
 
     Private Shared Function Pedido(ByVal numero As String, ByVal coluna As String) As Object
-        Return New ClConBanco().RetornaDataSet("SELECT " & coluna & " FROM Pedido WHERE numPedido = " & CInt(numero)).Tables(0).Rows(0)(0)
+        Return Valor("SELECT " & coluna & " FROM Pedido WHERE numPedido = " & CInt(numero))
     End Function
 
     Private Shared Function Linha(ByVal grade As DataGridView, ByVal numero As String) As DataGridViewRow
@@ -78,9 +37,8 @@ Public Class PrincipalTestes
     <Fact>
     Public Sub AbreMostraPedidosEEntregasDaLinha()
         Dim numero As String = NovoPedido(Date.Today.AddDays(-2), "CLIENTE PRINCIPAL")
-        Dim cb As New ClConBanco
-        cb.ExecutaComando("INSERT INTO Produtos (descricao) VALUES ('AREIA PRINCIPAL')")
-        cb.ExecutaComando("INSERT INTO Entregas (data, numpedido, qtd, cod_pro, motorista, estatus) SELECT @d, @p, 2, MAX(codigo), 'ZECA', 'E' FROM Produtos",
+        Executa("INSERT INTO Produtos (descricao) VALUES ('AREIA PRINCIPAL')")
+        Executa("INSERT INTO Entregas (data, numpedido, qtd, cod_pro, motorista, estatus) SELECT @d, @p, 2, MAX(codigo), 'ZECA', 'E' FROM Produtos",
             New SqlClient.SqlParameter("@d", Date.Today), New SqlClient.SqlParameter("@p", CInt(numero)))
         Dim f As Principal = Abre()
         Try
@@ -106,12 +64,11 @@ Public Class PrincipalTestes
             f.dtpData.Value = Date.Today.AddDays(-35)
             Assert.NotNull(Linha(f.dgvPedidos, antigo))
             Dim novo As String = NovoPedido(Date.Today.AddDays(-36), "CLIENTE NOVO")
-            Dim tique = GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             For i As Integer = 1 To 19
-                tique.Invoke(f.Timer1, {EventArgs.Empty})
+                Dispara(f.Timer1, "OnTick")
             Next
             Assert.Null(Linha(f.dgvPedidos, novo))
-            tique.Invoke(f.Timer1, {EventArgs.Empty})
+            Dispara(f.Timer1, "OnTick")
             Assert.NotNull(Linha(f.dgvPedidos, novo))
         Finally
             f.Hide()
@@ -153,8 +110,8 @@ Public Class PrincipalTestes
             Formularios.Login.UsernameTextBox.Text = "caixa"
             Responde(DialogResult.OK, numero, Sub() f.TrocarPedidoPOrcamentoToolStripMenuItem.PerformClick())
             Assert.Equal("O", Pedido(numero, "estatus"))
-            Assert.Equal("caixa", New ClConBanco().RetornaDataSet("SELECT usuario FROM Ocorrencias WHERE ocorrencia = @o",
-                New SqlClient.SqlParameter("@o", "Pedido " & numero & " foi transformado em Orçamento")).Tables(0).Rows(0)(0))
+            Assert.Equal("caixa", Valor("SELECT usuario FROM Ocorrencias WHERE ocorrencia = @o",
+                New SqlClient.SqlParameter("@o", "Pedido " & numero & " foi transformado em Orçamento")))
         Finally
             f.Hide()
         End Try

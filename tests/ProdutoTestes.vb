@@ -13,19 +13,17 @@ Public Class ProdutoTestes
     Private Shared Function NovoProduto(ByVal grupo As String, ByVal descricao As String) As String
         Dim gru As New ClnGrupos With {.cod_gru = grupo, .grupo = "GRUPO " & grupo}
         gru.Gravar()
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("INSERT INTO Produtos (descricao, cod_gru, unidade, codbarras, referencia, cod_ncm, custo, venda, cfop, tproduto, estoqueneg, formacalculo, estatus) " &
+        Executa("INSERT INTO Produtos (descricao, cod_gru, unidade, codbarras, referencia, cod_ncm, custo, venda, cfop, tproduto, estoqueneg, formacalculo, estatus) " &
             "VALUES (@descricao, @grupo, 'CX', @barras, @ref, '12345678', 10, 12.5, '5102', 'I', 'N', '1', 'A')",
             New SqlParameter("@descricao", descricao), New SqlParameter("@grupo", grupo),
             New SqlParameter("@barras", "789" & grupo), New SqlParameter("@ref", "R" & grupo))
-        Return CStr(banco.RetornaDataSet("SELECT MAX(codigo) FROM Produtos").Tables(0).Rows(0)(0))
+        Return CStr(Valor("SELECT MAX(codigo) FROM Produtos"))
     End Function
 
     ''' <summary>A purchase of the product on that day.</summary>
     Private Shared Sub Entrada(ByVal codigo As String, ByVal data As Date, ByVal qtd As Integer)
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("INSERT INTO Compra (data) VALUES (@d)", New SqlParameter("@d", data))
-        banco.ExecutaComando("INSERT INTO Det_Compra (numCompra, cod_pro, qtd) SELECT MAX(numCompra), @c, @q FROM Compra", New SqlParameter("@c", CInt(codigo)), New SqlParameter("@q", qtd))
+        Executa("INSERT INTO Compra (data) VALUES (@d)", New SqlParameter("@d", data))
+        Executa("INSERT INTO Det_Compra (numCompra, cod_pro, qtd) SELECT MAX(numCompra), @c, @q FROM Compra", New SqlParameter("@c", CInt(codigo)), New SqlParameter("@q", qtd))
     End Sub
 
     Private Shared Function Abre(ByVal descricao As String) As Produto
@@ -37,16 +35,15 @@ Public Class ProdutoTestes
     End Function
 
     Private Shared Function Campo(ByVal codigo As String, ByVal coluna As String) As Object
-        Return New ClConBanco().RetornaDataSet("SELECT " & coluna & " FROM Produtos WHERE codigo = @c", New SqlParameter("@c", CInt(codigo))).Tables(0).Rows(0)(0)
+        Return Valor("SELECT " & coluna & " FROM Produtos WHERE codigo = @c", New SqlParameter("@c", CInt(codigo)))
     End Function
 
     <Fact>
     Public Sub PesquisaMostraProdutoEMovimentos()
         Dim codigo As String = NovoProduto("P1", "PARAFUSO TESTE")
         Entrada(codigo, Date.Today, 5)
-        Dim banco As New ClConBanco
-        banco.ExecutaComando("INSERT INTO Pedido (data, estatus) VALUES (@d, 'P')", New SqlParameter("@d", Date.Today))
-        banco.ExecutaComando("INSERT INTO Det_Pedido (numPedido, cod_pro, qtd) SELECT MAX(numPedido), @c, 3 FROM Pedido", New SqlParameter("@c", CInt(codigo)))
+        Executa("INSERT INTO Pedido (data, estatus) VALUES (@d, 'P')", New SqlParameter("@d", Date.Today))
+        Executa("INSERT INTO Det_Pedido (numPedido, cod_pro, qtd) SELECT MAX(numPedido), @c, 3 FROM Pedido", New SqlParameter("@c", CInt(codigo)))
         Dim f As Produto = Abre("PARAFUSO TESTE")
         Try
             Assert.Equal(1, f.dgv.RowCount)
@@ -114,7 +111,7 @@ Public Class ProdutoTestes
             f.txtVenda.Text = "4,75"
             f.txtQtd.Text = "12"
             Aperta(f.btnGravar)
-            Dim dados As DataRow = New ClConBanco().RetornaDataSet("SELECT cod_gru, unidade, custo, venda, qtd, cfop, tproduto FROM Produtos WHERE descricao = 'BROCA TESTE NOVA'").Tables(0).Rows(0)
+            Dim dados As DataRow = Tabela("SELECT cod_gru, unidade, custo, venda, qtd, cfop, tproduto FROM Produtos WHERE descricao = 'BROCA TESTE NOVA'").Rows(0)
             Assert.Equal({"P5", "PCT", "2.50", "4.75", "12.00", "5101", "N"}, dados.ItemArray.Select(Function(x) Convert.ToString(x, Globalization.CultureInfo.InvariantCulture)).ToArray())
             Assert.Equal("4,75", f.txtVenda.Text)
             Assert.False(f.btnGravar.Enabled)
@@ -148,7 +145,7 @@ Public Class ProdutoTestes
             Aperta(f.btnDuplicar)
             f.txtDescricao.Text = "LIXA TESTE 2"
             Aperta(f.btnGravar)
-            Dim copia As DataRow = New ClConBanco().RetornaDataSet("SELECT codigo, cod_gru, venda FROM Produtos WHERE descricao = 'LIXA TESTE 2'").Tables(0).Rows(0)
+            Dim copia As DataRow = Tabela("SELECT codigo, cod_gru, venda FROM Produtos WHERE descricao = 'LIXA TESTE 2'").Rows(0)
             Assert.NotEqual(CInt(codigo), copia("codigo"))
             Assert.Equal("P7", copia("cod_gru"))
             Assert.Equal(12.5D, CDec(copia("venda")))
@@ -165,9 +162,9 @@ Public Class ProdutoTestes
             Formularios.Login.UsernameTextBox.Text = "gerente"
             Dim textos = Responde(DialogResult.Yes, Nothing, Sub() Aperta(f.btnExcluir))
             Assert.Equal({"Deseja excluir o registro? " & codigo, "Registro excluído com sucesso"}, textos)
-            Assert.Equal(0, New ClConBanco().RetornaDataSet("SELECT codigo FROM Produtos WHERE codigo = " & codigo).Tables(0).Rows.Count)
-            Assert.Equal("gerente", New ClConBanco().RetornaDataSet("SELECT usuario FROM Ocorrencias WHERE ocorrencia = @o",
-                New SqlParameter("@o", "Produto Código.: " & codigo & " foi Excluido")).Tables(0).Rows(0)(0))
+            Assert.Equal(0, Tabela("SELECT codigo FROM Produtos WHERE codigo = " & codigo).Rows.Count)
+            Assert.Equal("gerente", Valor("SELECT usuario FROM Ocorrencias WHERE ocorrencia = @o",
+                New SqlParameter("@o", "Produto Código.: " & codigo & " foi Excluido")))
         Finally
             f.Close()
         End Try
@@ -237,11 +234,11 @@ Public Class ProdutoTestes
         Dim f As Produto = Abre("TINTA TESTE")
         Try
             Aperta(f.btnNovo)
-            Assert.Equal({"Digite um Descrição do Produto"}, Formularios.Mensagens(Sub() Aperta(f.btnGravar)))
+            Assert.Equal({"Digite um Descrição do Produto"}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
             f.txtDescricao.Text = "TINTA TESTE AZUL"
             f.txtNcm.Text = "3208"
-            Assert.Equal({"Código incorreto"}, Formularios.Mensagens(Sub() Aperta(f.btnGravar)))
-            Assert.Equal(0, New ClConBanco().RetornaDataSet("SELECT codigo FROM Produtos WHERE descricao = 'TINTA TESTE AZUL'").Tables(0).Rows.Count)
+            Assert.Equal({"Código incorreto"}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
+            Assert.Equal(0, Tabela("SELECT codigo FROM Produtos WHERE descricao = 'TINTA TESTE AZUL'").Rows.Count)
         Finally
             f.Close()
         End Try

@@ -16,8 +16,8 @@ Public Class UsuariosTestes
     End Function
 
     Private Shared Function Usuario(ByVal login As String) As DataRow
-        Dim tabela As DataTable = New ClConBanco().RetornaDataSet("SELECT cod_usu, senha, acesso FROM Usuarios WHERE login = @l", New SqlParameter("@l", login)).Tables(0)
-        Return If(tabela.Rows.Count = 0, Nothing, tabela.Rows(0))
+        Dim linhas As DataTable = Tabela("SELECT cod_usu, senha, acesso FROM Usuarios WHERE login = @l", New SqlParameter("@l", login))
+        Return If(linhas.Rows.Count = 0, Nothing, linhas.Rows(0))
     End Function
 
     <Fact>
@@ -44,15 +44,15 @@ Public Class UsuariosTestes
         Dim f As Usuarios = Abre()
         Try
             f.TextBox1.Text = ""
-            Assert.Equal({"Digite um nome"}, Formularios.Mensagens(Sub() Aperta(f.btnGravar)))
+            Assert.Equal({"Digite um nome"}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
             f.TextBox1.Text = "edu"
-            Assert.Equal({"Digite um Senha"}, Formularios.Mensagens(Sub() Aperta(f.btnGravar)))
+            Assert.Equal({"Digite um Senha"}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
             Assert.Null(Usuario("edu"))
             f.TextBox3.Text = "x"
             Aperta(f.btnGravar)
             f.TextBox1.Text = "edu"
             f.TextBox3.Text = "y"
-            Assert.Equal({"Usuário Cadastrado.."}, Formularios.Mensagens(Sub() Aperta(f.btnGravar)))
+            Assert.Equal({"Usuário Cadastrado.."}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
             Assert.True(f.IsDisposed)
             Assert.Equal(Formularios.Login.Crypt("x"), Usuario("edu")("senha"))
         Finally
@@ -72,7 +72,7 @@ Public Class UsuariosTestes
             Assert.Equal("fabi", f.Label5.Text)
             Assert.True(f.btnExcluir.Enabled)
             Formularios.Login.wAcesso = "2"
-            Assert.Equal({"NÃO TEM PERMISSÃO PARA EXCLUIR..."}, Formularios.Mensagens(Sub() Aperta(f.btnExcluir)))
+            Assert.Equal({"NÃO TEM PERMISSÃO PARA EXCLUIR..."}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnExcluir)))
             Formularios.Login.wAcesso = "5"
             Dim textos = Responde(DialogResult.Yes, Nothing, Sub() Aperta(f.btnExcluir))
             Assert.Equal({"Deseja excluir o registro? fabi", "Registro excluído com sucesso"}, textos)
