@@ -17,6 +17,7 @@ unset XAUTHORITY
 set +e
 LANG=pt_BR.UTF-8 MONO_IOMAP=all mono "$runner" tests/bin/Debug/net48/PrivoVia.Tests.dll -noshadow -parallel none | tee "$log"
 rc=${PIPESTATUS[0]}
+[ $rc -eq 0 ] || { echo "Xvfb on $DISPLAY said:"; cat "$xlog"; }
 sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" | tail -1 | {
   read total erros falhas pulados && echo "$((total - falhas - pulados)) passed, $((falhas + erros)) failed, $pulados skipped"; }
 exit $rc
