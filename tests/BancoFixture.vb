@@ -3,6 +3,7 @@ Imports System.Diagnostics
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -18,34 +19,11 @@ Public Class BancoFixture
     Public ReadOnly Pasta As String
 
     Public Sub New()
-        Dim raiz As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(raiz, "stubs", "SqlServer"))
-            raiz = Path.GetDirectoryName(raiz.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        Dim escuta As New TcpListener(IPAddress.Loopback, 0)
-        escuta.Start()
-        Dim porta As Integer = CType(escuta.LocalEndpoint, IPEndPoint).Port
-        escuta.Stop()
+        Dim porta As Integer = PortaLivre()
         Pasta = Path.Combine(Path.GetTempPath(), "privovia-testes-" & Guid.NewGuid.ToString("N"))
-        Dim inicio As New ProcessStartInfo("dotnet", String.Format("""{0}"" {1} ""{2}"" ""{3}""",
-            Path.Combine(raiz, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll"), porta, Pasta,
-            Path.Combine(raiz, "src", "Banco", "DB_Eventos.sql")))
-        inicio.UseShellExecute = False
-        inicio.RedirectStandardOutput = True
-        servidor = Process.Start(inicio)
-        Try
-            Dim linha As String
-            Do
-                linha = servidor.StandardOutput.ReadLine()
-                If linha Is Nothing Then Throw New InvalidOperationException("the SQL Server stand-in stopped")
-            Loop Until linha.Contains("listening")
-            Formularios.Login.wLinha1 = "127.0.0.1," & porta & ";Initial Catalog=DB_Eventos;"
-            Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & "user id=sa;pwd=SENHA_SA"
-        Catch
-            ' Dispose does not run when the constructor throws: stop the stand-in here.
-            If Not servidor.HasExited Then servidor.Kill()
-            Throw
-        End Try
+        servidor = Inicia(Dotnet("SqlServer", String.Format("{0} ""{1}"" ""{2}""", porta, Pasta, Path.Combine(Raiz, "src", "Banco", "DB_Eventos.sql"))), "listening")
+        Formularios.Login.wLinha1 = "127.0.0.1," & porta & ";Initial Catalog=DB_Eventos;"
+        Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & "user id=sa;pwd=SENHA_SA"
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -54,11 +32,137 @@ Public Class BancoFixture
     End Sub
 End Class
 
-<CollectionDefinition("Banco")>
-Public Class BancoColecao
-    Implements ICollectionFixture(Of BancoFixture)
+''' <summary>
+''' The outside parties the program reaches, for the whole run: the mail stand-in (messages in
+''' Servidores.Correio, port Servidores.PortaSmtp), the CEP service stand-in (named in http_proxy,
+''' as start.sh does) and the FTP server (pyftpdlib on 127.0.0.1:21, its files in Servidores.Ftp).
+''' </summary>
+Public Class ServidoresFixture
+    Implements IDisposable
+
+    Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "privovia-servidores-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly servidores As New List(Of Process)
+
+    Public Sub New()
+        Try
+            Correio = Path.Combine(pasta, "correio")
+            PortaSmtp = PortaLivre()
+            Dim certificado As String = Path.Combine(Raiz, "stubs", "Smtp", "bin", "localhost")
+            Dim smtp As ProcessStartInfo = Dotnet("Smtp", String.Format("{0} ""{1}"" ""{2}.pem"" ""{2}.key""", PortaSmtp, Correio, certificado))
+            smtp.EnvironmentVariables("OPENSSL_CONF") = Path.Combine(Raiz, "stubs", "Smtp", "openssl.cnf")
+            servidores.Add(Inicia(smtp, "listening"))
+            Dim portaCep As Integer = PortaLivre()
+            servidores.Add(Inicia(Dotnet("Cep", String.Format("{0} ""{1}""", portaCep, Path.Combine(Raiz, "stubs", "Cep", "ceps.txt"))), "listening"))
+            Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & portaCep & "/")
+            Ftp = Path.Combine(pasta, "ftp")
+            Directory.CreateDirectory(Path.Combine(Ftp, "NFe"))
+            servidores.Add(Inicia(New ProcessStartInfo("/usr/bin/python3", String.Format("-m pyftpdlib -i 127.0.0.1 -p 21 -w -d ""{0}"" -u USUARIO_FTP -P SENHA_FTP", Ftp)), "starting FTP server"))
+        Catch
+            Dispose()   ' Dispose does not run when the constructor throws
+            Throw
+        End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each servidor As Process In servidores.Where(Function(p) Not p.HasExited)
+            servidor.Kill()
+            servidor.WaitForExit()
+        Next
+        If Directory.Exists(pasta) Then Directory.Delete(pasta, True)
+    End Sub
 End Class
 
+<CollectionDefinition("Banco")>
+Public Class BancoColecao
+    Implements ICollectionFixture(Of BancoFixture), ICollectionFixture(Of ServidoresFixture)
+End Class
+
+''' <summary>The checkout and the stand-ins of stubs/, started as the tests need them.</summary>
+Public Module Servidores
+    Public ReadOnly Raiz As String = AchaRaiz()
+    Public Correio, Ftp As String
+    Public PortaSmtp As Integer
+
+    Private Function AchaRaiz() As String
+        AchaRaiz = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(AchaRaiz, "stubs", "SqlServer"))
+            AchaRaiz = Path.GetDirectoryName(AchaRaiz.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+    End Function
+
+    Public Function PortaLivre() As Integer
+        Dim escuta As New TcpListener(IPAddress.Loopback, 0)
+        escuta.Start()
+        PortaLivre = CType(escuta.LocalEndpoint, IPEndPoint).Port
+        escuta.Stop()
+    End Function
+
+    ''' <summary>A stand-in of stubs/ (VB on .NET 10), as built by tests/run.sh.</summary>
+    Public Function Dotnet(ByVal nome As String, ByVal argumentos As String) As ProcessStartInfo
+        Return New ProcessStartInfo("dotnet", String.Format("""{0}"" {1}", Path.Combine(Raiz, "stubs", nome, "bin", "Debug", "net10.0", nome & ".dll"), argumentos))
+    End Function
+
+    ''' <summary>Starts a server and waits until a line of its output holds pronto; the output is read
+    ''' to the end, so the server never blocks on it.</summary>
+    Public Function Inicia(ByVal inicio As ProcessStartInfo, ByVal pronto As String) As Process
+        inicio.UseShellExecute = False
+        inicio.RedirectStandardOutput = True
+        inicio.RedirectStandardError = True
+        Dim visto As New Threading.ManualResetEventSlim
+        Dim servidor As Process = Process.Start(inicio)
+        Dim le As DataReceivedEventHandler = Sub(s, e) If e.Data IsNot Nothing AndAlso e.Data.Contains(pronto) Then visto.Set()
+        AddHandler servidor.OutputDataReceived, le
+        AddHandler servidor.ErrorDataReceived, le
+        servidor.BeginOutputReadLine()
+        servidor.BeginErrorReadLine()
+        Do Until visto.Wait(100)
+            If servidor.HasExited Then Throw New InvalidOperationException(inicio.FileName & " " & inicio.Arguments & " stopped")
+        Loop
+        Return servidor
+    End Function
+
+    ''' <summary>Runs the action and returns the message it leaves with the mail stand-in, decoded: the
+    ''' headers, then each part's headers and its body in its own charset (attachments too).</summary>
+    Public Function Mensagem(ByVal acao As Action) As String
+        Dim antes As String() = If(Directory.Exists(Correio), Directory.GetFiles(Correio, "*.eml"), {})
+        acao()
+        Return Decodifica(File.ReadAllText(Directory.GetFiles(Correio, "*.eml").Except(antes).Single(), Text.Encoding.GetEncoding("ISO-8859-1")))
+    End Function
+
+    Private Function Decodifica(ByVal mime As String) As String
+        Dim corte As Integer = mime.IndexOf(vbCrLf & vbCrLf)
+        Dim cabecalho As String = Regex.Replace(mime.Substring(0, corte), "=\?([^?]+)\?[Qq]\?([^?]*)\?=",
+            Function(m) Text.Encoding.GetEncoding(m.Groups(1).Value).GetString(Imprimivel(m.Groups(2).Value.Replace("_", " "))))
+        Dim corpo As String = mime.Substring(corte + 4)
+        Dim limite As Match = Regex.Match(cabecalho, "boundary=""?([^"";\r\n]+)")
+        If limite.Success Then
+            Return cabecalho & vbCrLf & String.Join(vbCrLf, corpo.Split({"--" & limite.Groups(1).Value}, StringSplitOptions.None).
+                Where(Function(p) p.Contains(vbCrLf & vbCrLf)).Select(Function(p) Decodifica(p.TrimStart())))
+        End If
+        Dim bytes As Byte() = Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(corpo)
+        If Regex.IsMatch(cabecalho, "transfer-encoding: base64", RegexOptions.IgnoreCase) Then bytes = Convert.FromBase64String(corpo)
+        If Regex.IsMatch(cabecalho, "transfer-encoding: quoted-printable", RegexOptions.IgnoreCase) Then bytes = Imprimivel(corpo)
+        Dim charset As Match = Regex.Match(cabecalho, "charset=""?([\w-]+)")
+        Return cabecalho & vbCrLf & vbCrLf & Text.Encoding.GetEncoding(If(charset.Success, charset.Groups(1).Value, "utf-8")).GetString(bytes)
+    End Function
+
+    ''' <summary>Quoted-printable text to bytes.</summary>
+    Private Function Imprimivel(ByVal texto As String) As Byte()
+        Dim bytes As New List(Of Byte)
+        texto = texto.Replace("=" & vbCrLf, "")
+        Dim i As Integer = 0
+        Do While i < texto.Length
+            If texto(i) = "="c AndAlso i + 2 < texto.Length Then
+                bytes.Add(Convert.ToByte(texto.Substring(i + 1, 2), 16))
+                i += 3
+            Else
+                bytes.Add(CByte(AscW(texto(i))))
+                i += 1
+            End If
+        Loop
+        Return bytes.ToArray()
+    End Function
+End Module
 ''' <summary>The program's default form instances (My.Forms), as its own code reaches them.</summary>
 Public Module Formularios
     Public ReadOnly Property Login As Global.PrivoVia.Login
@@ -122,6 +226,31 @@ Public Module Formularios
             relogio.Stop()
         End Try
         Return textos
+    End Function
+End Module
+
+''' <summary>The printer (CUPS's PDF queue, started by tests/run.sh): pages land as PDF files in ~/PDF.</summary>
+Public Module Impressora
+    ''' <summary>Runs the action and returns the text (pdftotext) of the PDF that the printer writes for it.</summary>
+    Public Function Impresso(ByVal acao As Action) As String
+        Dim pasta As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Dim inicio As Date = Date.Now.AddSeconds(-1)
+        acao()
+        For i As Integer = 1 To 300
+            If Directory.Exists(pasta) Then
+                For Each pdf As String In Directory.GetFiles(pasta, "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= inicio)
+                    Dim leitor As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim texto As String = leitor.StandardOutput.ReadToEnd()
+                    leitor.WaitForExit()
+                    If leitor.ExitCode = 0 Then
+                        File.Delete(pdf)
+                        Return texto
+                    End If
+                Next
+            End If
+            Threading.Thread.Sleep(100)
+        Next
+        Throw New TimeoutException("no PDF reached " & pasta)
     End Function
 End Module
 
