@@ -319,6 +319,8 @@ Public Class Login
                 wLinha = reader.ReadLine
             Loop
             reader.Close()
+            ' UniNFe keeps the authorised XMLs beside its request folder, as CompactArq reads them.
+            wLocalNFeXML = Mid(wLocalNFe, 1, 33) & "Enviado\Autorizados"
         Else
             Dim writer As New System.IO.StreamWriter(Application.StartupPath & "\ArqNFe.Prn", False)
             writer.WriteLine(Application.StartupPath)
