@@ -237,4 +237,22 @@ Public Class ClientesTestes
         End Try
     End Sub
 
+    ''' <summary>The CEP service (its stand-in, through http_proxy) fills the address of a known CEP
+    ''' and answers an unknown one with empty fields.</summary>
+    <Fact>
+    Public Sub CepPreencheEndereco()
+        Dim f As Clientes = Abre("CLICEP")
+        Try
+            Formularios.Clica(f.btnNovo)
+            f.mskCEP.Text = "01001000"
+            Assert.Equal({"Deseja localizar o Endereço pelo CEP? "}, Responde(DialogResult.Yes, Nothing, Sub() Aperta(f.btnCEP)))
+            Assert.Equal({"da Sé", "Sé", "São Paulo"}, {f.txtEndereco.Text, f.txtBairro.Text, f.txtCidade.Text})
+            f.mskCEP.Text = "99999999"
+            Assert.Equal({"Deseja localizar o Endereço pelo CEP? "}, Responde(DialogResult.Yes, Nothing, Sub() Aperta(f.btnCEP)))
+            Assert.Equal({"", "", ""}, {f.txtEndereco.Text, f.txtBairro.Text, f.txtCidade.Text})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Net
 Imports PrivoVia
 
 ''' <summary>The CompactArq jobs: the month's NF-e list and the monthly archive of SAT/NF-e files.</summary>
@@ -34,19 +33,16 @@ Public Class CompactArqTestes
     End Sub
 
     ''' <summary>Copies the month's CF-e files next to the drive root, zips them and the UniNFe month
-    ''' folder, and mails both; the mail server here refuses the connection.</summary>
+    ''' folder, and mails both to the accountant (line 2 of ArqFiscal.Txt).</summary>
     <Fact>
-    Public Sub TransmitirCompactaEFalhaNoEnvio()
+    Public Sub TransmitirCompactaEEnviaAoContador()
         NovaNFe(601, New Date(2020, 5, 7), 99.9D)
         Dim programa As String = Application.StartupPath
         Dim cfes As String = Path.Combine(programa, "CFes")
         Dim copia As String = programa.Substring(0, 3) & "05-Maio20"
         Dim nfe As String = "/tmp/privovia-nfe-" & Guid.NewGuid.ToString("N").Substring(0, 14) & "/"
-        Dim escuta As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        escuta.Start()
-        Formularios.Login.wwwtxtPorta = CStr(CType(escuta.LocalEndpoint, IPEndPoint).Port)
-        escuta.Stop()
-        Formularios.Login.wwwSerSMTP = "127.0.0.1"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Formularios.Login.wwwSerSMTP = "localhost"
         Formularios.Login.wwwtxtEmail = "loja@empresa.example"
         Formularios.Login.wEmailFiscal = "contador@empresa.example"
         Formularios.Login.wLocalNFe = nfe & "Envio"
@@ -59,16 +55,22 @@ Public Class CompactArqTestes
         Try
             f.cmbAno.SelectedIndex = 2
             f.cmbMes.SelectedIndex = 4
-            Dim textos = Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.Button1))
+            Dim textos As List(Of String) = Nothing
+            Dim email As String = Mensagem(Sub() textos = Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.Button1)))
             Assert.Equal(3, textos.Count)
             Assert.StartsWith("Os arquivos SATs foram Transferidos para pasta: " & copia & "\", textos(0))
-            Assert.Equal("Não foi possível enviar o arquivo", textos(2))
+            Assert.Equal("Arquivo Enviado com sucesso", textos(2))
             Assert.True(File.Exists(Path.Combine(copia, "CFE352005teste.xml")))
             Dim zips As String() = Directory.GetFiles(programa, "SU*.zip").Except(antes).ToArray()
             Assert.Equal(2, zips.Length)
             Using cfe As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zips.Single(Function(z) Path.GetFileName(z).StartsWith("SUCFe")))
                 Assert.Equal({"CFE352005teste.xml"}, cfe.EntryFileNames.ToArray())
             End Using
+            For Each zip As String In zips
+                Assert.Contains("filename=" & Path.GetFileName(zip), email)
+            Next
+            Assert.Contains("X-Envelope-To: <contador@empresa.example>", email)
+            Assert.Contains("<td>V<td>601<td>NFe3519601<td>", email)
             Assert.True(f.IsDisposed)
         Finally
             f.Close()

@@ -123,4 +123,40 @@ Public Class ConsultaPedTestes
         End Try
     End Sub
 
+    ''' <summary>Yes prints the day's schedule straight to the printer.</summary>
+    <Fact>
+    Public Sub ImprimirProgramacaoDoDia()
+        Dim dia As Date = Date.Today.AddDays(351)
+        NovaEntrega("CPED IMPRESSA", 7D, dia)
+        Dim f As ConsultaPed = Abre(dia)
+        Try
+            Dim texto As String = Impresso(Sub() Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnImprimir)))
+            Assert.Contains("CPED IMPRESSA", texto)
+            Assert.Contains("RUA DAS FLORES 10", texto)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>No opens page setup, then the preview, which draws the day's schedule on one page.
+    ''' (Mono's preview has no working print button of its own.)</summary>
+    <Fact>
+    Public Sub VisualizarProgramacaoDoDia()
+        Dim dia As Date = Date.Today.AddDays(361)
+        NovaEntrega("CPED VISUALIZADA", 7D, dia)
+        Dim f As ConsultaPed = Abre(dia)
+        Try
+            Dim paginas As Array = Nothing
+            AddHandler f.PrintPreviewDialog1.Shown,
+                Sub()
+                    f.PrintPreviewDialog1.PrintPreviewControl.Refresh()
+                    paginas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.PrintPreviewDialog1.PrintPreviewControl)
+                End Sub
+            Assert.Equal({"Deseja Imprimir? ", "[DialogForm]", "[PrintPreviewDialog]"}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(f.btnImprimir)))
+            Assert.Equal(1, paginas.Length)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class

@@ -305,9 +305,73 @@ Public Class CupomTestes
         Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
         Tela.Timer1.Stop()   ' its next tick would print the DANFE again over the PDF command
         Tela.txtEmailCli.Text = "cliente@example.com"
-        ' no SMTP server here: the job stops at the send
-        Assert.Equal({"Email Inválido ou Falha na Conexão com Internet..."}, Clica(Tela.btnValidar))
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Dim email = Mensagem(Sub() Assert.Equal({"Arquivo Enviado com sucesso"}, Clica(Tela.btnValidar)))
         Assert.Equal("NFE.ImprimirDanfePDF(" & ProcNFe(chave) & ")", Ent())
+        Assert.Contains("X-Envelope-To: <cliente@example.com>", email)
+        Assert.Contains("filename=NFe" & chave & "-procNFe.xml" & vbCrLf & vbCrLf & "<nfeProc/>", email)
+    End Sub
+
+    ''' <summary>An order made in Pedido, issued as NF-e to the folders that ArqNFe.Prn and
+    ''' ArqNFeRet.Prn name, is answered by UniNFe's stand-in: the returns grid shows the reason and,
+    ''' once the authorised XML is found, the DANFE goes to ACBr and the button turns to sending.</summary>
+    <Fact>
+    Public Sub NFeDoPedidoAutorizadaPeloUniNFe()
+        Dim uninfe As String = "/tmp/privovia-nfe-" & Guid.NewGuid.ToString("N").Substring(0, 14) & "/"
+        Dim programa As String = Path.Combine(pasta, "programa")
+        Directory.CreateDirectory(programa)
+        File.WriteAllText(Path.Combine(programa, "ArqNFe.Prn"), uninfe & "Envio")
+        File.WriteAllText(Path.Combine(programa, "ArqNFeRet.Prn"), uninfe & "Retorno")
+        Dim servidor As Process = Inicia(Dotnet("UniNFe", """" & programa & """"), "watching")
+        Try
+            With Formularios.Login   ' as Login_Load reads the two files
+                .wLocalNFe = uninfe & "Envio"
+                .wLocalNFeRet = uninfe & "Retorno"
+                .wLocalNFeXML = Mid(.wLocalNFe, 1, 33) & "Enviado\Autorizados"
+            End With
+            NovoCliente("15350946056", "COMPRADOR DO PEDIDO")
+            Executa("DELETE FROM FormaPgto WHERE codigo = 74; INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma) VALUES (74, 'Dinheiro NFe', 'A', 'V')")
+            Executa("INSERT INTO NCM (cod_ncm, impost1) VALUES ('73089010', 8); INSERT INTO Produtos (descricao, unidade, venda, qtd, qtdminima, cod_ncm, cfop) VALUES ('TELHA NFE', 'UN', 25, 100, 1000, '73089010', '5102')")
+            Dim pedido As Pedido = Global.PrivoVia.My.MyProject.Forms.Pedido
+            pedido.Show()
+            pedido.txtPedido.Text = "0"
+            Dispara(pedido.txtPedido, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            pedido.mskCPF.Text = "153.509.460-56"
+            Dispara(pedido.mskCPF, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+            pedido.txtCodigo.Text = CStr(Valor("SELECT MAX(codigo) FROM Produtos"))
+            pedido.txtQtd.Text = "4"
+            Dispara(pedido.txtQtd, "OnValidating", New ComponentModel.CancelEventArgs())
+            Responde(DialogResult.Yes, Nothing, Sub() Dispara(pedido.txtObservacao, "OnKeyPress", New KeyPressEventArgs(ChrW(13))))
+            Formularios.Clica(pedido.btnAtualiza)
+            Dim numero As String = pedido.txtPedido.Text
+            pedido.Close()
+
+            Abre(numero)
+            Tela.cmbTipCont.SelectedIndex = 2
+            EnterNoDocumento()
+            Tela.txtNFeCMu.Text = "3550308"
+            Tela.txtNFeMun.Text = "SAO PAULO"
+            Tela.txtNFeUF.Text = "SP"
+            Dim chave As String = Clica(Tela.btnGerNFe).Single().Split(" "c)(1)
+            Dim resposta As String = Path.Combine(uninfe, "Retorno", chave & "-pro-rec.xml")
+            For i = 1 To 100
+                If File.Exists(resposta) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Tela.Close()
+            Abre(numero)
+            Tela.dgvRetorno.CurrentCell = Tela.dgvRetorno.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Name").Value) = chave & "-pro-rec.xml").Cells(0)
+            Dispara(Tela.dgvRetorno, "OnClick", EventArgs.Empty)
+            Assert.Equal("Autorizado o uso da NF-e", Tela.txtRetornoNFe.Text)
+            Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+            Assert.Equal("Enviar NF-e", Tela.btnValidar.Text)
+            Assert.Equal("NFE.ImprimirDanfe(" & ProcNFe(chave) & ", , , ,1)", Ent())
+            Assert.Contains("<chNFe>" & chave & "</chNFe>", File.ReadAllText(ProcNFe(chave).Replace("\", "/")))
+        Finally
+            servidor.Kill()
+            Directory.Delete(uninfe, True)
+        End Try
     End Sub
 
     <Fact>
@@ -363,15 +427,16 @@ Public Class CupomTestes
         Dim chave = EmitidoNaTela("11144477735")
         noPrograma.Add("NFe" & chave & ".xml")
         File.WriteAllText(Path.Combine(Application.StartupPath, "NFe" & chave & ".xml"), "<NFe/>")
-        ' the vendor's FTP server cannot be reached here
-        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Formularios.Clica(Tela.btnEnvXML))
-        Assert.IsType(Of System.Net.WebException)(erro.InnerException)
+        Assert.Equal({"NF-e Encaminhada"}, Clica(Tela.btnEnvXML))
+        Assert.Equal("<NFe/>", File.ReadAllText(Path.Combine(Ftp, "NFe", "NFe" & chave & ".xml")))
     End Sub
 
     <Fact>
     Public Sub ReceberXmlChegaAoFtp()
-        EmitidoNaTela("93541134780")
-        Assert.StartsWith("Erro durante a realização do FTP", Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnRecXML)).Last)
+        Dim chave = EmitidoNaTela("93541134780")
+        File.WriteAllText(Path.Combine(Ftp, "NFe", "NFe" & chave & "-nfe.xml"), "<NFe>corrigida</NFe>")
+        Assert.Equal("Download completo! ", Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnRecXML)).Last)
+        Assert.Equal("<NFe>corrigida</NFe>", File.ReadAllText(Path.Combine(pasta, "nfe", "NFe" & chave & "-nfe.xml")))
     End Sub
 
     <Fact>
@@ -382,10 +447,10 @@ Public Class CupomTestes
         Abre()
         Tela.dtpDataImpF.Value = dia
         Tela.dtpDataImpI.Value = dia
-        ' impre.bat (the printer) is not here: the job stops at it
-        Dim erro = Assert.Throws(Of TargetInvocationException)(Sub() Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnImpSat)))
-        Assert.IsType(Of FileNotFoundException)(erro.InnerException)
-        Dim texto = File.ReadAllLines(Path.Combine(pasta, "imp", "Texto.txt"))
+        ' impre.bat prints Texto.txt from the folder named in ArqImp.Prn
+        noPrograma.Add("ArqImp.Prn")
+        File.WriteAllText(Path.Combine(Application.StartupPath, "ArqImp.Prn"), Formularios.Login.wLocalImp)
+        Dim texto = Impresso(Sub() Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnImpSat)))
         Assert.Contains(a & " N R$ 12,00", texto)
         Assert.Contains("TOTAL..(I).R$ 12,00", texto)
     End Sub

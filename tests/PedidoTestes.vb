@@ -336,11 +336,42 @@ Public Class PedidoTestes
     End Sub
 
     <Fact>
-    Public Sub EmailMontadoAteOServidor()
-        NovoPedido(NovoProduto("EMAIL CANO", 3D), "2")
-        Formularios.Login.wwwtxtEmail = "loja@exemplo.com"
-        Formularios.Login.wwwSerSMTP = "127.0.0.1"
-        Formularios.Login.wwwtxtPorta = "1"
-        Assert.Equal({"Message could not be sent."}, Clica(tela.btnEnviaPed, "cli@exemplo.com"))
+    Public Sub PropostaImpressaChegaAImpressora()
+        NovoCliente("Cliente Impresso", "222.333.444-05", 0D)
+        Dim n As String = NovoPedido(NovoProduto("IMPRESSO TIJOLO", 2D), "5")
+        tela.mskCPF.Text = "222.333.444-05"
+        Enter(tela.mskCPF)
+        FechaEPaga("4")   ' the proposal lists the payment selected in dgvPgto
+        Dim texto As String = Impresso(Sub() Clica(tela.btnImpPEnt))
+        Assert.Contains("Cliente: Cliente Impresso", texto)
+        Assert.Contains("IMPRESSO TIJOLO", texto)
     End Sub
+
+    <Fact>
+    Public Sub EmailDoPedidoChegaAoCliente()
+        NovoCliente("Cliente Email", "333.444.555-60", 0D)
+        Dim n As String = NovoPedido(NovoProduto("EMAIL CANO", 3D), "2")
+        tela.mskCPF.Text = "333.444.555-60"
+        Enter(tela.mskCPF)
+        Formularios.Login.wwwtxtEmail = "loja@exemplo.com"
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Dim email As String = Mensagem(Sub() Assert.Equal({"Pedido/Orçamento Enviado com Sucesso"}, Clica(tela.btnEnviaPed, "cli@exemplo.com")))
+        Assert.Contains("Subject: Orçamento N: " & n & vbCrLf, email)
+        Assert.Contains("X-Envelope-To: <cli@exemplo.com>", email)
+        Assert.Contains("<br />Cliente Email<br />", email)
+        Assert.Contains("EMAIL CANO<br />2,00 UN R$ 3,00 R$ 6,00", email)
+    End Sub
+
+    <Fact>
+    Public Sub CepPreencheEndereco()
+        NovoPedido()
+        tela.mskCEP.Text = "20040002"
+        Assert.Equal({"Deseja localizar o Endereço pelo CEP? "}, Clica(tela.btnCEP))
+        Assert.Equal({"da Assembléia", "Centro", "Rio de Janeiro"}, {tela.txtEndereco.Text, tela.txtBairro.Text, tela.txtCidade.Text})
+        tela.mskCEP.Text = "99999999"
+        Assert.Equal({"Deseja localizar o Endereço pelo CEP? "}, Clica(tela.btnCEP))
+        Assert.Equal({"", "", ""}, {tela.txtEndereco.Text, tela.txtBairro.Text, tela.txtCidade.Text})
+    End Sub
+
 End Class
