@@ -147,6 +147,8 @@ Partial Public Class Pedido
     ''' Records a nonzero payment with its change in the cash register and refreshes the grids.
     ''' </summary>
     Private Sub txtValPago_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtValPago.Validating
+        ' A disabled box holds the open balance, not a payment (Mono validates it on closing).
+        If Not txtValPago.Enabled Then Exit Sub
         Dim valor As String
         valor = txtValPago.Text
         valor = Replace(valor, ".", "")

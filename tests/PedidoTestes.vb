@@ -287,9 +287,11 @@ Public Class PedidoTestes
         tela.Close()
         Abre()
         Dim n As String = NovoPedido(cod, "1")
+        Reabre(n)
         Clica(tela.btnCancelar)
         Assert.Equal("C", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
         Assert.True(tela.IsDisposed)
+        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Caixa WHERE numpedido = 0")))   ' its balance is no payment
     End Sub
 
     <Fact>
@@ -372,6 +374,17 @@ Public Class PedidoTestes
         tela.mskCEP.Text = "99999999"
         Assert.Equal({"Deseja localizar o Endereço pelo CEP? "}, Clica(tela.btnCEP))
         Assert.Equal({"", "", ""}, {tela.txtEndereco.Text, tela.txtBairro.Text, tela.txtCidade.Text})
+    End Sub
+
+    ''' <summary>A reopened order shows its open balance in txtValPago; leaving it records no payment.</summary>
+    <Fact>
+    Public Sub SairNaoRegistraOSaldoComoPagamento()
+        Dim n As String = NovoPedido(NovoProduto("SALDO TELHA", 10D), "8")
+        FechaEPaga("30,00")
+        Reabre(n)
+        Assert.Equal("50,00", tela.txtValPago.Text)
+        Formularios.Clica(tela.btnSair)
+        Assert.Equal(30D, CDec(Valor("SELECT SUM(valorcred) FROM Caixa WHERE numpedido = @n", ParN(n))))
     End Sub
 
 End Class
