@@ -260,6 +260,23 @@ Partial Public Class Pedido
                     wgercred = "P"
                     wjurosV = valor
                 End If
+                ' The payment goes to Contas a Receber, due wparcelas days after the payment date.
+                Dim cr As New ClnContas
+                With cr
+                    .Data = Format(DtpData.Value.AddDays(wparcelas), "dd/MM/yyyy")
+                    .Valor = valor
+                    .Descricao = cmbForma.Text
+                    .Codigo = ww_Codcli
+                    .Controle = wgercred
+                    .Obs = ""
+                    .ValorPg = wjurosV
+                    .DataPg = DtpData.Text
+                    .Documento = txtPedido.Text
+                    .TipoDoc = ""
+                    .Empresa = 0
+                    .Referencia = ""
+                End With
+                cr.GravarCr()
             End If
         End If
         CarregaGrid()
