@@ -401,12 +401,12 @@ Partial Public Class Clientes
             txtValDoc.Text = 0
             txtValRec.Text = 0.0
             txtValRec.Focus()
+            lblMarcados.Text = 0
             For wdados = 0 To dgvContasR.RowCount - 1
 
                 ' Column 0 is the mark checkbox; only ticked rows enter the totals.
                 If dgvContasR.Rows.Item(wdados).Cells.Item(0).Value = True Then
-                    ' The count grows from whatever lblMarcados holds. It is set back to 0 only in
-                    ' Clientes_Load, dgv_Click and btnCancelar_Click.
+                    ' lblMarcados was set to 0 before the loop, so it ends as the number of ticked rows.
                     lblMarcados.Text = lblMarcados.Text + 1
 
                     ' Column 4 of every marked row is summed into txtValDoc and column 6 into
