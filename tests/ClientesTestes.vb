@@ -145,6 +145,9 @@ Public Class ClientesTestes
                 linha.Cells(0).Value = True
             Next
             Formularios.Clica(f.btnPgtoPar)
+            Formularios.Clica(f.btnPgtoPar)   ' pressed again, it counts the same marks
+            Assert.Equal("2", f.lblMarcados.Text)
+            Assert.Equal("180", f.txtValDoc.Text)
             f.txtValRec.Text = "150,50"
             Dim textos As List(Of String) = Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnConfirma))
             Assert.Equal({"A Diferença ficará em aberto? 29,5"}, textos)

@@ -387,4 +387,36 @@ Public Class PedidoTestes
         Assert.Equal(30D, CDec(Valor("SELECT SUM(valorcred) FROM Caixa WHERE numpedido = @n", ParN(n))))
     End Sub
 
+    ''' <summary>Part of an order paid in a form that generates credit (gercred S) stays open in
+    ''' Contas a Receber, due the days asked after the payment date, and Clientes lists it.</summary>
+    <Fact>
+    Public Sub PagamentoAPrazoGeraContaAReceber()
+        Executa("DELETE FROM FormaPgto WHERE codigo = 75; INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma, gercred) VALUES (75, 'Crediario', 'A', 'V', 'S')")
+        NovoCliente("Cliente Crediario", "444.555.666-70", 0D)
+        tela.Close()   ' the forms are listed when the window opens
+        Abre()
+        Dim n As String = NovoPedido(NovoProduto("PRAZO TELHA", 10D), "8")
+        tela.mskCPF.Text = "444.555.666-70"
+        Enter(tela.mskCPF)
+        Clica(tela.btnFechar)
+        tela.cmbForma.SelectedItem = "75  Crediario"
+        Enter(tela.cmbForma)
+        tela.txtValPago.Focus()
+        tela.txtValPago.Text = "30,00"
+        Responde(DialogResult.Yes, "15", Sub() Enter(tela.txtValPago))   ' 15 days in the InputBox
+        Dim conta As DataRow = Tabela("SELECT * FROM ContasR WHERE documento = @n", ParN(n)).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("A", conta("controle"))
+        Assert.Equal(30D, CDec(conta("valor")))
+        Assert.Equal(tela.DtpData.Value.Date.AddDays(15), CDate(conta("data")))
+        Dim clientes As Clientes = Global.PrivoVia.My.MyProject.Forms.Clientes
+        Try
+            clientes.Show()
+            clientes.txtNomes.Text = "Cliente Crediario"
+            Dispara(clientes.dgv, "OnClick")
+            Assert.Equal({n}, clientes.dgvContasR.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Contrato").Value)))
+        Finally
+            clientes.Close()
+        End Try
+    End Sub
+
 End Class
