@@ -187,6 +187,8 @@ Partial Public Class Cupom
                     ' Shows the item total plus the order discount.
                     txtDesconto.Text = Format(CDbl(wTotalNota) + CDbl(wwDescPed), "##,##0.00")
                     wdados = 0
+                    ' The sum starts from zero: Gerar and Validar leave their own sum in wTotTrib.
+                    wTotTrib = 0
                     Do While wdados <= dgvItens.RowCount() - 1
                         Dim wncm As New ClnProduto
                         Dim readncm As SqlClient.SqlDataReader = wncm.PesqNCM(dgvItens.Rows(wdados).Cells(12).Value)
@@ -203,7 +205,7 @@ Partial Public Class Cupom
                         wdados = wdados + 1
                     Loop
                     txtNFeObs.Text = "Tributo aprox.: " + FormatCurrency(wTotTrib, 2) & " Estadual e R$ 0.00 Federal - Fonte: IBPT "
-                    ' Reset so the next sale's tax estimate starts from zero.
+                    ' Cleared once the note is written; each load starts its own sum from zero.
                     wTotTrib = 0
                     mskCPF.Focus()
                 Else

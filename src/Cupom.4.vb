@@ -77,6 +77,7 @@ Partial Public Class Cupom
                         txtNFeIE.Text = dr("ins_estadual")
                         txtNFeIM.Text = dr("ins_municipal")
                         txtNFeTel.Text = dr("telefone")
+                        txtEmailCli.Text = dr("email")
                     Catch ex As Exception
                         txtNome.Text = ""
                         txtNFeEnd.Text = ""
@@ -85,9 +86,12 @@ Partial Public Class Cupom
                         txtNFeIE.Text = ""
                         txtNFeIM.Text = ""
                         txtNFeTel.Text = ""
+                        txtEmailCli.Text = Login.wwwtxtEmail
                     End Try
                 End If
                 wdados = 0
+                ' The sum starts from zero: Gerar and Validar leave their own sum in wTotTrib.
+                wTotTrib = 0
                 Do Until wdados > dgvItens.RowCount - 1
                     Dim ClnProduto As New ClnProduto()
                     Dim cmd As SqlDataReader
@@ -110,8 +114,7 @@ Partial Public Class Cupom
                 Loop
                 txtNFeObs.Text = "Tributo aprox.: " & FormatCurrency(wTotTrib, 2) & " Estadual e R$ 0.00 Federal - Fonte: IBPT "
 
-                ' Resets the running tax sum after it has been shown, so the next order loaded
-                ' starts from zero.
+                ' Cleared once the note is written; each load starts its own sum from zero.
                 wTotTrib = 0
                 Dim wDescP As String
                 wdados = 0
@@ -195,7 +198,6 @@ Partial Public Class Cupom
     End Sub
 
     Private Sub btnImpSat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImpSat.Click
-        wdados = 0
         Dim resp As Integer
         resp = MessageBox.Show("Deseja Imprimir? ", "Pedidos", MessageBoxButtons.YesNo)
         ' 6 is the value of DialogResult.Yes.
@@ -218,6 +220,8 @@ Partial Public Class Cupom
             texto = texto & "----------  Relação de Pedidos   ---------" & Chr(13) & Chr(10)
             texto = texto & "         : " & dtpData.Text & "  :       " & Chr(13) & Chr(10)
             texto = texto & "------------------------------------------" & Chr(13) & Chr(10)
+            ' Set after the answer: while the box is open, the timer's reload moves wdados.
+            wdados = 0
             Do Until wdados > dgvPedidos.RowCount - 1
                 tipo = dgvPedidos.Rows(wdados).Cells(3).Value
                 ' Only orders with status "I" are listed and added to the total.

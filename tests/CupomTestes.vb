@@ -177,12 +177,14 @@ Public Class CupomTestes
         NovoCliente("45678912000155", "EMPRESA COMPRADORA")
         Dim numero = NovoPedido("45678912000155", Date.Today, "", 40)
         Abre()
+        Tela.txtEmailCli.Text = "anterior@example.com"
         Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
         Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
         Assert.Equal(numero, Tela.txtPedido.Text)
         Assert.Equal("CNPJ", Tela.cmbCPF_CNPJ.Text)
         Assert.Equal("EMPRESA COMPRADORA", Tela.txtNome.Text)
         Assert.Equal("123456789012", Tela.txtNFeIE.Text)
+        Assert.Equal("CLIENTE@EXAMPLE.COM", Tela.txtEmailCli.Text.ToUpper)
     End Sub
 
     <Fact>
@@ -200,6 +202,21 @@ Public Class CupomTestes
             Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
         Next
         Assert.Equal("R$ 30,00", Tela.Label9.Text)
+    End Sub
+
+    ''' <summary>Validar leaves its own sum of the approximate tax; an order loaded after it, by
+    ''' double-click or by number, shows its own note.</summary>
+    <Fact>
+    Public Sub NotaDeTributosNaoAcumulaAoRecarregar()
+        Dim numero = PedidoNaTela("27474468085", "200600")
+        Assert.StartsWith("Tributo aprox.: R$ 8,00 ", Tela.txtNFeObs.Text)   ' 60 x 10% + 40 x 5%
+        Assert.Empty(Clica(Tela.btnValidar))
+        Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
+        Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
+        Assert.StartsWith("Tributo aprox.: R$ 8,00 ", Tela.txtNFeObs.Text)
+        Assert.Empty(Clica(Tela.btnValidar))
+        Abre(numero)
+        Assert.StartsWith("Tributo aprox.: R$ 8,00 ", Tela.txtNFeObs.Text)
     End Sub
 
     <Fact>
@@ -450,6 +467,17 @@ Public Class CupomTestes
         ' impre.bat prints Texto.txt from the folder named in ArqImp.Prn
         noPrograma.Add("ArqImp.Prn")
         File.WriteAllText(Path.Combine(Application.StartupPath, "ArqImp.Prn"), Formularios.Login.wLocalImp)
+        ' the window's timer reloads the list while "Deseja Imprimir?" is open
+        Dim relogio As New Timer With {.Interval = 10}
+        AddHandler relogio.Tick,
+            Sub()
+                If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = "MessageBoxForm") Then Return
+                relogio.Stop()
+                For i = 1 To 20
+                    Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
+                Next
+            End Sub
+        relogio.Start()
         Dim texto = Impresso(Sub() Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnImpSat)))
         Assert.Contains(a & " N R$ 12,00", texto)
         Assert.Contains("TOTAL..(I).R$ 12,00", texto)
