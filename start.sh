@@ -4,6 +4,7 @@
 # from src/Banco/DB_Eventos.sql in ./data the first time; the printer (CUPS, PDF queue), the mail
 # stand-in on localhost:2525, the CEP service stand-in as the program's http_proxy, the FTP server
 # on 127.0.0.1:21 and the UniNFe stand-in. Settings files missing next to the program are written.
+# stubs/Calc on the PATH gives the program a calc (Debian's galculator).
 set -e
 cd "$(dirname "$0")"
 for stub in SqlServer Smtp Cep UniNFe; do dotnet build stubs/$stub -v q -nologo; done
@@ -26,5 +27,6 @@ dotnet stubs/Cep/bin/Debug/net10.0/Cep.dll 3128 stubs/Cep/ceps.txt & servidores+
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 21 -w -d data/ftp -u USUARIO_FTP -P SENHA_FTP 2>/dev/null & servidores+=($!)
 dotnet stubs/UniNFe/bin/Debug/net10.0/UniNFe.dll $programa & servidores+=($!)
 for porta in 1433 2525 3128 21; do until (exec 3<>/dev/tcp/127.0.0.1/$porta) 2>/dev/null; do sleep 1; done; done
+export PATH="$PWD/stubs/Calc:$PATH" http_proxy=http://127.0.0.1:3128/
 cd $programa
-http_proxy=http://127.0.0.1:3128/ LANG=pt_BR.UTF-8 MONO_IOMAP=all mono PrivoVia.exe
+LANG=pt_BR.UTF-8 MONO_IOMAP=all mono PrivoVia.exe
