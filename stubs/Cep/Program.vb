@@ -2,11 +2,8 @@
 ' an HTTP proxy that answers web_cep.php?cep=...&formato=xml from a data file. It is not the real service.
 ' Usage: Cep <port> <ceps file>
 Imports System.IO
-Imports System.Net
 Imports System.Net.Sockets
-Imports System.Runtime.InteropServices
 Imports System.Text
-Imports System.Threading
 Imports System.Xml
 
 Module Program
@@ -26,30 +23,7 @@ Module Program
             Ceps(Digits(parts(0))) = parts.Skip(1).Select(Function(p) p.Trim()).ToArray()
         Next
 
-        Dim listener As New TcpListener(IPAddress.Loopback, Integer.Parse(args(0)))
-        listener.Start()
-        Dim stopping As Boolean = False
-        Dim onSignal As Action(Of PosixSignalContext) =
-            Sub(ctx)
-                ctx.Cancel = True
-                stopping = True
-                listener.Stop()
-            End Sub
-        Using term = PosixSignalRegistration.Create(PosixSignal.SIGTERM, onSignal),
-              int = PosixSignalRegistration.Create(PosixSignal.SIGINT, onSignal)
-            Console.WriteLine("listening on 127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
-            Do
-                Dim client As TcpClient
-                Try
-                    client = listener.AcceptTcpClient()
-                Catch ex As Exception When stopping
-                    Exit Do
-                End Try
-                Dim t As New Thread(Sub() Serve(client)) With {.IsBackground = True}
-                t.Start()
-            Loop
-        End Using
-        Console.WriteLine("stopped")
+        Escuta.Serve(Integer.Parse(args(0)), AddressOf Serve)
         Return 0
     End Function
 

@@ -2,9 +2,6 @@
 ' for Mono's System.Net.Mail.SmtpClient and saves each message as an .eml file. It is not a real mail server.
 ' Usage: Smtp <port> <mail folder> <certificate.pem> <key.pem>   (run with OPENSSL_CONF=stubs/Smtp/openssl.cnf)
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Runtime.InteropServices
 Imports System.Security.Cryptography.X509Certificates
 Imports System.Threading
 
@@ -22,30 +19,7 @@ Module Program
         Directory.CreateDirectory(MailFolder)
         Certificate = X509Certificate2.CreateFromPemFile(args(2), args(3))
 
-        Dim listener As New TcpListener(IPAddress.Loopback, Integer.Parse(args(0)))
-        listener.Start()
-        Dim stopping As Boolean = False
-        Dim onSignal As Action(Of PosixSignalContext) =
-            Sub(ctx)
-                ctx.Cancel = True
-                stopping = True
-                listener.Stop()
-            End Sub
-        Using term = PosixSignalRegistration.Create(PosixSignal.SIGTERM, onSignal),
-              int = PosixSignalRegistration.Create(PosixSignal.SIGINT, onSignal)
-            Console.WriteLine("listening on 127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
-            Do
-                Dim client As TcpClient
-                Try
-                    client = listener.AcceptTcpClient()
-                Catch ex As Exception When stopping
-                    Exit Do
-                End Try
-                Dim t As New Thread(Sub() Call New SmtpSession(client).Run()) With {.IsBackground = True}
-                t.Start()
-            Loop
-        End Using
-        Console.WriteLine("stopped")
+        Escuta.Serve(Integer.Parse(args(0)), Sub(client) Call New SmtpSession(client).Run())
         Return 0
     End Function
 

@@ -2,11 +2,7 @@
 ' Mono's System.Data.SqlClient and runs the statements on SQLite. It is not the real product.
 ' Usage: SqlServer <port> <datafolder> <schema.sql>
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions
-Imports System.Threading
 
 Module Program
     Public DataFolder As String
@@ -23,30 +19,7 @@ Module Program
         Directory.CreateDirectory(DataFolder)
         Text.Encoding.RegisterProvider(Text.CodePagesEncodingProvider.Instance)
 
-        Dim listener As New TcpListener(IPAddress.Loopback, Integer.Parse(args(0)))
-        listener.Start()
-        Dim stopping As Boolean = False
-        Dim onSignal As Action(Of PosixSignalContext) =
-            Sub(ctx)
-                ctx.Cancel = True
-                stopping = True
-                listener.Stop()
-            End Sub
-        Using term = PosixSignalRegistration.Create(PosixSignal.SIGTERM, onSignal),
-              int = PosixSignalRegistration.Create(PosixSignal.SIGINT, onSignal)
-            Console.WriteLine("listening on 127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port)
-            Do
-                Dim client As TcpClient
-                Try
-                    client = listener.AcceptTcpClient()
-                Catch ex As Exception When stopping
-                    Exit Do
-                End Try
-                Dim t As New Thread(Sub() Call New TdsSession(client).Run()) With {.IsBackground = True}
-                t.Start()
-            Loop
-        End Using
-        Console.WriteLine("stopped")
+        Escuta.Serve(Integer.Parse(args(0)), Sub(client) Call New TdsSession(client).Run())
         Return 0
     End Function
 
