@@ -97,23 +97,25 @@ Public Class CupomTestes
         Dispara(Tela.mskCPF, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
-    ''' <summary>
-    ''' A registered buyer's new order (2 x 30.00 and 1 x 40.00) loaded with the buyer's address,
-    ''' the municipality set as the Municipios dialog sets it.
-    ''' </summary>
+    ''' <summary>A registered buyer's new order (2 x 30.00 and 1 x 40.00), loaded as ParaEmitir does.</summary>
     Private Shared Function PedidoNaTela(ByVal cpf As String, ByVal ncm As String) As String
         NovoCliente(cpf, "COMPRADOR " & cpf)
         Dim numero = NovoPedido(cpf, Date.Today, "I", 100)
         NovoItem(numero, ncm & "1", 10, 2, 30)
         NovoItem(numero, ncm & "2", 5, 1, 40)
+        ParaEmitir(numero)
+        Return numero
+    End Function
+
+    ''' <summary>Loads the order with its buyer's address, the municipality set as the Municipios dialog sets it.</summary>
+    Private Shared Sub ParaEmitir(ByVal numero As String)
         Abre(numero)
         Tela.cmbTipCont.SelectedIndex = 2
         EnterNoDocumento()
         Tela.txtNFeCMu.Text = "3550308"
         Tela.txtNFeMun.Text = "SAO PAULO"
         Tela.txtNFeUF.Text = "SP"
-        Return numero
-    End Function
+    End Sub
 
     ''' <summary>An order issued as NF-e this month, loaded on screen; returns the 44-digit key.</summary>
     Private Shared Function EmitidoNaTela(ByVal cpf As String) As String
@@ -364,12 +366,7 @@ Public Class CupomTestes
             Dim numero As String = pedido.txtPedido.Text
             pedido.Close()
 
-            Abre(numero)
-            Tela.cmbTipCont.SelectedIndex = 2
-            EnterNoDocumento()
-            Tela.txtNFeCMu.Text = "3550308"
-            Tela.txtNFeMun.Text = "SAO PAULO"
-            Tela.txtNFeUF.Text = "SP"
+            ParaEmitir(numero)
             Dim chave As String = Clica(Tela.btnGerNFe).Single().Split(" "c)(1)
             Dim resposta As String = Path.Combine(uninfe, "Retorno", chave & "-pro-rec.xml")
             For i = 1 To 100

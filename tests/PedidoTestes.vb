@@ -46,6 +46,15 @@ Public Class PedidoTestes
               New SqlParameter("@n", nome), New SqlParameter("@c", cpf), New SqlParameter("@cr", credito))
     End Sub
 
+    ''' <summary>A new registered customer's new order of qtd of a new product, the customer picked by CPF.</summary>
+    Private Function PedidoDoCliente(ByVal nome As String, ByVal cpf As String, ByVal produto As String, ByVal preco As Decimal,
+                                     ByVal qtd As String, Optional ByVal credito As Decimal = 0) As String
+        NovoCliente(nome, cpf, credito)
+        PedidoDoCliente = NovoPedido(NovoProduto(produto, preco), qtd)
+        tela.mskCPF.Text = cpf
+        Enter(tela.mskCPF)
+    End Function
+
     Private Shared Sub Enter(ByVal c As Control)
         Dispara(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
     End Sub
@@ -215,10 +224,7 @@ Public Class PedidoTestes
 
     <Fact>
     Public Sub CreditoDoClienteViraDesconto()
-        NovoCliente("Cliente Credito", "999.888.777-66", 30D)
-        Dim n As String = NovoPedido(NovoProduto("CRED PEDRA", 10D), "5")
-        tela.mskCPF.Text = "999.888.777-66"
-        Enter(tela.mskCPF)
+        Dim n As String = PedidoDoCliente("Cliente Credito", "999.888.777-66", "CRED PEDRA", 10D, "5", 30D)
         Clica(tela.btnCred)
         Assert.Equal("20,00", tela.lblTotalNota.Text)
         Assert.Equal(0D, CDec(Valor("SELECT credito FROM cliente WHERE cpf_cnpj = '999.888.777-66'")))
@@ -288,10 +294,12 @@ Public Class PedidoTestes
         Abre()
         Dim n As String = NovoPedido(cod, "1")
         Reabre(n)
+        Dim zero As String = "SELECT COUNT(*) FROM Caixa WHERE numpedido = 0"
+        Dim antes As Integer = CInt(Valor(zero))
         Clica(tela.btnCancelar)
         Assert.Equal("C", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
         Assert.True(tela.IsDisposed)
-        Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Caixa WHERE numpedido = 0")))   ' its balance is no payment
+        Assert.Equal(antes, CInt(Valor(zero)))   ' its balance is no payment of order 0
     End Sub
 
     <Fact>
@@ -339,10 +347,7 @@ Public Class PedidoTestes
 
     <Fact>
     Public Sub PropostaImpressaChegaAImpressora()
-        NovoCliente("Cliente Impresso", "222.333.444-05", 0D)
-        Dim n As String = NovoPedido(NovoProduto("IMPRESSO TIJOLO", 2D), "5")
-        tela.mskCPF.Text = "222.333.444-05"
-        Enter(tela.mskCPF)
+        PedidoDoCliente("Cliente Impresso", "222.333.444-05", "IMPRESSO TIJOLO", 2D, "5")
         FechaEPaga("4")   ' the proposal lists the payment selected in dgvPgto
         Dim texto As String = Impresso(Sub() Clica(tela.btnImpPEnt))
         Assert.Contains("Cliente: Cliente Impresso", texto)
@@ -351,10 +356,7 @@ Public Class PedidoTestes
 
     <Fact>
     Public Sub EmailDoPedidoChegaAoCliente()
-        NovoCliente("Cliente Email", "333.444.555-60", 0D)
-        Dim n As String = NovoPedido(NovoProduto("EMAIL CANO", 3D), "2")
-        tela.mskCPF.Text = "333.444.555-60"
-        Enter(tela.mskCPF)
+        Dim n As String = PedidoDoCliente("Cliente Email", "333.444.555-60", "EMAIL CANO", 3D, "2")
         Formularios.Login.wwwtxtEmail = "loja@exemplo.com"
         Formularios.Login.wwwSerSMTP = "localhost"
         Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
@@ -392,12 +394,9 @@ Public Class PedidoTestes
     <Fact>
     Public Sub PagamentoAPrazoGeraContaAReceber()
         Executa("DELETE FROM FormaPgto WHERE codigo = 75; INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma, gercred) VALUES (75, 'Crediario', 'A', 'V', 'S')")
-        NovoCliente("Cliente Crediario", "444.555.666-70", 0D)
         tela.Close()   ' the forms are listed when the window opens
         Abre()
-        Dim n As String = NovoPedido(NovoProduto("PRAZO TELHA", 10D), "8")
-        tela.mskCPF.Text = "444.555.666-70"
-        Enter(tela.mskCPF)
+        Dim n As String = PedidoDoCliente("Cliente Crediario", "444.555.666-70", "PRAZO TELHA", 10D, "8")
         Clica(tela.btnFechar)
         tela.cmbForma.SelectedItem = "75  Crediario"
         Enter(tela.cmbForma)
