@@ -22,8 +22,14 @@ Public Class BancoFixture
         Dim porta As Integer = PortaLivre()
         Pasta = Path.Combine(Path.GetTempPath(), "privovia-testes-" & Guid.NewGuid.ToString("N"))
         servidor = Inicia(Dotnet("SqlServer", String.Format("{0} ""{1}"" ""{2}""", porta, Pasta, Path.Combine(Raiz, "src", "Banco", "DB_Eventos.sql"))), "listening")
-        Formularios.Login.wLinha1 = "127.0.0.1," & porta & ";Initial Catalog=DB_Eventos;"
-        Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & "user id=sa;pwd=SENHA_SA"
+        Try
+            Formularios.Login.wLinha1 = "127.0.0.1," & porta & ";Initial Catalog=DB_Eventos;"
+            Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & "user id=sa;pwd=SENHA_SA"
+        Catch
+            ' Dispose does not run when the constructor throws: stop the stand-in here.
+            servidor.Kill()
+            Throw
+        End Try
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -163,6 +169,7 @@ Public Module Servidores
         Return bytes.ToArray()
     End Function
 End Module
+
 ''' <summary>The program's default form instances (My.Forms), as its own code reaches them.</summary>
 Public Module Formularios
     Public ReadOnly Property Login As Global.PrivoVia.Login
