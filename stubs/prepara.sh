@@ -12,4 +12,7 @@ grep -q " ftp.nfe-servidor.example" /etc/hosts || echo "127.0.0.1 ftp.nfe-servid
 certificado=stubs/Smtp/bin/localhost
 [ -f $certificado.pem ] || openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=localhost \
   -addext subjectAltName=DNS:localhost -keyout $certificado.key -out $certificado.pem 2>/dev/null
+# Twice: after a change of certificate, cert-sync's first run drops the new one from Mono's BTLS
+# store (both have the same subject, so the same file name there); the second run adds it back.
+cert-sync --user $certificado.pem >/dev/null
 cert-sync --user $certificado.pem >/dev/null
