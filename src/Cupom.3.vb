@@ -12,7 +12,7 @@ Partial Public Class Cupom
     ''' </summary>
     Private Sub CarregaGrid3()
         Dim wpedi As New ClnVendas
-        wpedi.Data = dtpDataImpF.Text
+        wpedi.Data = Format(dtpDataImpF.Value, "dd/MM/yyyy")
         dgvPedidos.DataSource = wpedi.LstStatusPedido(Trim(Format(dtpDataImpI.Value, "dd/MM/yyyy"))).Tables(0)
         dgvPedidos.AlternatingRowsDefaultCellStyle.BackColor = Color.LightCyan
         dgvPedidos.Columns("Pedido").Width = 70
@@ -125,6 +125,10 @@ Partial Public Class Cupom
             e.Handled = True
             Dim wTotalNota As String
             wwDescPed = 0
+            ' Another order: the validation state starts over, as for a new buyer.
+            wvisualizaPDF = 0
+            btnValidar.ForeColor = Color.Red
+            btnValidar.Text = "Validar NF-e"
             btnGerNFe.Enabled = True
             txtComplemento.Clear()
             txtNFRef1.Clear()

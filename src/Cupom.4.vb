@@ -8,6 +8,10 @@ Partial Public Class Cupom
     Private Sub dgvPedidos_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvPedidos.DoubleClick
         If Me.dgvPedidos.RowCount < 1 Then Exit Sub
         wwDescPed = 0
+        ' Another order: the validation state starts over, as for a new buyer.
+        wvisualizaPDF = 0
+        btnValidar.ForeColor = Color.Red
+        btnValidar.Text = "Validar NF-e"
         btnGerNFe.Enabled = True
         txtComplemento.Clear()
         txtNFRef1.Clear()

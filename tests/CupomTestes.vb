@@ -486,6 +486,77 @@ Public Class CupomTestes
         Assert.Equal({"[CompactArq]"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnTCup)))
     End Sub
 
+    ''' <summary>Principal opens the window as a dialog: Sair only hides it and its timer goes on,
+    ''' list refresh included. Opened again, its clock and list run.</summary>
+    <Fact>
+    Public Sub SairDoDialogoEReabrir()
+        Dim numero As String = Nothing
+        Dim hora As String = Nothing
+        Dim inicio As Date
+        Dim relogio As New Timer With {.Interval = 100}
+        AddHandler relogio.Tick,
+            Sub()
+                If Not Tela.Visible Then Return
+                If numero Is Nothing Then
+                    numero = NovoPedido("11144477735", Date.Today, "I", 7)
+                    hora = Tela.Label10.Text
+                    inicio = Date.Now
+                ElseIf Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = numero) OrElse Date.Now > inicio.AddSeconds(10) Then
+                    relogio.Stop()
+                    Formularios.Clica(Tela.Button1)
+                End If
+            End Sub
+        relogio.Start()
+        Dispara(Formularios.Principal.PlNFe, "OnClick")
+        For i = 1 To 20
+            Dispara(Tela.Timer1, "OnTick")
+        Next
+        numero = Nothing
+        relogio.Start()
+        Dispara(Formularios.Principal.PlNFe, "OnClick")
+        Assert.Contains(Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(0).Value) = numero)
+        Assert.NotEqual(hora, Tela.Label10.Text)
+        Tela.Dispose()
+    End Sub
+
+    ''' <summary>After an authorised order, another order loaded by number or by double-click is
+    ''' validated again; the authorised one, reloaded, is sent by mail.</summary>
+    <Fact>
+    Public Sub OutroPedidoDepoisDoAutorizadoVoltaAValidar()
+        NovoCliente("39053344705", "COMPRADOR SEGUINTE")
+        Dim outro = NovoPedido("39053344705", Date.Today, "I", 60)
+        NovoItem(outro, "2008001", 10, 2, 30)
+        Dim chave = EmitidoNaTela("28461937546")
+        Dim autorizado = Tela.txtPedido.Text
+        Autoriza(chave)
+        Dispara(Tela.Timer1, "OnTick")
+        Abre(outro)
+        Assert.Equal("Validar NF-e", Tela.btnValidar.Text)
+        Dim duploClique = Sub(numero As String)
+                              Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
+                              Dispara(Tela.dgvPedidos, "OnDoubleClick")
+                          End Sub
+        duploClique(autorizado)
+        Dispara(Tela.Timer1, "OnTick")
+        Assert.Equal("Enviar NF-e", Tela.btnValidar.Text)
+        duploClique(outro)
+        Assert.Equal(Drawing.Color.Red, Tela.btnValidar.ForeColor)
+        Assert.Equal("Validar NF-e", Tela.btnValidar.Text)
+        Tela.txtNFeCMu.Text = "3550308"
+        Tela.txtNFeMun.Text = "SAO PAULO"
+        Tela.txtNFeUF.Text = "SP"
+        Assert.Empty(Clica(Tela.btnValidar))
+        Assert.Equal("39053344705", No(Xml(Directory.GetFiles(Path.Combine(pasta, "vali")).Single()), "CPF"))
+        duploClique(autorizado)
+        Dispara(Tela.Timer1, "OnTick")
+        Tela.Timer1.Stop()
+        Tela.txtEmailCli.Text = "cliente@example.com"
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Dim email = Mensagem(Sub() Assert.Equal({"Arquivo Enviado com sucesso"}, Clica(Tela.btnValidar)))
+        Assert.Contains("filename=NFe" & chave & "-procNFe.xml", email)
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
