@@ -497,7 +497,7 @@ Partial Public Class Pedido
             If mskCPF.Text <> "   .   .   -" Then
                 Dim cc As New clnClientes
                 Dim dr As SqlClient.SqlDataReader
-                dr = cc.TotalCredito(mskCPF.Text)
+                dr = cc.PesqCliente(mskCPF.Text)
                 If dr.Read Then
 
                     ' A missing or null column throws and leaves the credit at 0. Fields filled
@@ -509,8 +509,7 @@ Partial Public Class Pedido
                         txtBairro.Text = dr.Item("bairro")
                         mskCEP.Text = dr.Item("cep")
                         mskTelefone.Text = dr.Item("telefone")
-                        ' A found record never supplies the city. It gets this fixed value.
-                        txtCidade.Text = "sao paulo"
+                        txtCidade.Text = dr.Item("cidade")
                         ww_Codcli = dr.Item("cod_cli")
                     Catch ex As Exception
                         lblCredito.Text = 0.0

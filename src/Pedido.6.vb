@@ -145,7 +145,7 @@ Partial Public Class Pedido
                     txtBairro.Text = Clientes("bairro")
                     mskCEP.Text = Clientes("cep")
                     mskTelefone.Text = Clientes("telefone")
-                    txtCidade.Text = "sao paulo"
+                    txtCidade.Text = Clientes("cidade")
                     mskCPF.Text = Clientes("cpf_cnpj")
 
                     ww_Codcli = Clientes("cod_cli")

@@ -482,7 +482,7 @@ Partial Public Class Pedido
 
         Dim SmtpClient As New System.Net.Mail.SmtpClient(Login.wwwSerSMTP) 'Url envio
 
-        SmtpClient.Credentials = New System.Net.NetworkCredential("envio@empresa.example", "SMTP_SENHA_AQUI")
+        SmtpClient.Credentials = New System.Net.NetworkCredential(wOrigem, wSenha)
         SmtpClient.EnableSsl = True
         SmtpClient.Port = Login.wwwtxtPorta
         ' The value is in milliseconds, so sending may block the form for up to 200 seconds.

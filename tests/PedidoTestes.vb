@@ -162,6 +162,23 @@ Public Class PedidoTestes
         Assert.Equal("Centro", tela.txtBairro.Text)
     End Sub
 
+    ''' <summary>A registered customer picked by CPF or from the list brings his own city, and
+    ''' closing the order keeps it in his record.</summary>
+    <Fact>
+    Public Sub CidadeDoClienteVemDoCadastroEFicaAoFechar()
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj, endereco, bairro, cidade) VALUES ('Cliente Carioca', '555.666.777-81', 'Rua B, 2', 'Lapa', 'RIO DE JANEIRO')")
+        NovoPedido(NovoProduto("CIDADE TELHA", 5D), "2")
+        tela.mskCPF.Text = "555.666.777-81"
+        Enter(tela.mskCPF)
+        Assert.Equal("RIO DE JANEIRO", tela.txtCidade.Text)
+        tela.txtCidade.Text = ""
+        tela.txtNome.Text = "Cliente Carioc"
+        Dispara(tela.dgv, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("RIO DE JANEIRO", tela.txtCidade.Text)
+        Clica(tela.btnFechar)
+        Assert.Equal("RIO DE JANEIRO", Valor("SELECT cidade FROM cliente WHERE cpf_cnpj = '555.666.777-81'"))
+    End Sub
+
     <Fact>
     Public Sub FatoresDaFormaDeCalculoDaoAQuantidade()
         NovoProduto("FATOR PISO", 1D, 1000, "1")
@@ -362,6 +379,7 @@ Public Class PedidoTestes
         Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
         Dim email As String = Mensagem(Sub() Assert.Equal({"Pedido/Orçamento Enviado com Sucesso"}, Clica(tela.btnEnviaPed, "cli@exemplo.com")))
         Assert.Contains("Subject: Orçamento N: " & n & vbCrLf, email)
+        Assert.Contains("X-Auth-User: loja@exemplo.com" & vbCrLf, email)   ' the company's login
         Assert.Contains("X-Envelope-To: <cli@exemplo.com>", email)
         Assert.Contains("<br />Cliente Email<br />", email)
         Assert.Contains("EMAIL CANO<br />2,00 UN R$ 3,00 R$ 6,00", email)

@@ -13,6 +13,7 @@ Public Class SmtpSession
     Private BufStart, BufEnd As Integer
     Private Tls As Boolean
     Private From As String
+    Private AuthUser As String
     Private ReadOnly Recipients As New List(Of String)
 
     Sub New(client As TcpClient)
@@ -95,23 +96,29 @@ Public Class SmtpSession
         Reset()
     End Sub
 
-    ''' <summary>AUTH PLAIN [initial] and AUTH LOGIN [user]: every user name and password is accepted.</summary>
+    ''' <summary>AUTH PLAIN [initial] and AUTH LOGIN [user]: every user name and password is accepted;
+    ''' the user name is kept for the X-Auth-User line of the messages that follow.</summary>
     Private Sub Auth(arg As String)
         Dim parts = arg.Split(" "c, StringSplitOptions.RemoveEmptyEntries)
         Dim mech = If(parts.Length > 0, parts(0).ToUpperInvariant(), "")
+        Dim answer = If(parts.Length > 1, parts(1), Nothing)
         Select Case mech
             Case "PLAIN"
-                If parts.Length < 2 Then
+                If answer Is Nothing Then
                     Reply("334 ")
-                    If ReadText() = "*" Then Reply("501 Authentication cancelled") : Return
+                    answer = ReadText()
+                    If answer = "*" Then Reply("501 Authentication cancelled") : Return
                 End If
+                AuthUser = Encoding.UTF8.GetString(Convert.FromBase64String(answer)).Split(ChrW(0))(1)   ' authzid NUL user NUL password
             Case "LOGIN"
-                If parts.Length < 2 Then
+                If answer Is Nothing Then
                     Reply("334 VXNlcm5hbWU6")
-                    If ReadText() = "*" Then Reply("501 Authentication cancelled") : Return
+                    answer = ReadText()
+                    If answer = "*" Then Reply("501 Authentication cancelled") : Return
                 End If
                 Reply("334 UGFzc3dvcmQ6")
                 If ReadText() = "*" Then Reply("501 Authentication cancelled") : Return
+                AuthUser = Encoding.UTF8.GetString(Convert.FromBase64String(answer))
             Case Else
                 Reply("504 Unrecognized authentication type") : Return
         End Select
@@ -119,10 +126,12 @@ Public Class SmtpSession
     End Sub
 
     ''' <summary>Reads the message up to the line with a single dot, undoes the dot-stuffing and saves it,
-    ''' with the envelope as X-Envelope-From / X-Envelope-To header lines in front.</summary>
+    ''' with the login as an X-Auth-User line and the envelope as X-Envelope-From / X-Envelope-To
+    ''' header lines in front.</summary>
     Private Sub Data()
         Dim msg As New MemoryStream
         Dim head As New StringBuilder
+        If AuthUser IsNot Nothing Then head.Append("X-Auth-User: " & AuthUser & vbCrLf)
         head.Append("X-Envelope-From: <" & From & ">" & vbCrLf)
         For Each r In Recipients
             head.Append("X-Envelope-To: <" & r & ">" & vbCrLf)
