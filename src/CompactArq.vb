@@ -75,6 +75,11 @@ Public Class CompactArq
             wNomeEmpresa = "Contoso Sistemas Ltda"
         End Try
 
+        ' The designer lists the years up to 22; the ones after it, up to this year, are added here.
+        For wAno As Integer = CInt(cmbAno.Items(cmbAno.Items.Count - 1)) + 1 To Date.Now.Year Mod 100
+            cmbAno.Items.Add(CStr(wAno))
+        Next
+
         ' Each SelectedIndex change fires SelectedIndexChanged and reloads the grid, the first time with an
         ' empty year ("20").
         cmbMes.SelectedIndex = 0

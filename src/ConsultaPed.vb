@@ -483,14 +483,14 @@ Public Class ConsultaPed
             vblLinePrinted = vblLinePrinted + 20
             e.Graphics.DrawString(vProduto + " - " + vDatProg, fntNumPag, Brushes.Black, lngLeftMargin + 80, vblLinePrinted, New StringFormat())
 
-            ' After 40 lines the "more pages" note is printed, and the count is forced to the
+            ' After 40 lines the "more pages" note is printed, and the count is forced up to the
             ' cutoff so the loop ends this page.
             If intLineCount > 40 Then
                 intLineCount = intLineCount + 1
                 vblLinePrinted = vblLinePrinted + 20
 
                 e.Graphics.DrawString("...Existem mais folha a serem impressas", fntPrintFont, Brushes.Black, lngLeftMargin + 370, vblLinePrinted, New StringFormat())
-                intLineCount = intCutOff
+                intLineCount = Math.Ceiling(intCutOff)
             End If
             ' The cursor moves on after each row, so the next page starts with the first row not
             ' yet printed.

@@ -32,14 +32,13 @@ Public Class CompactArqTestes
         Assert.True(f.IsDisposed)
     End Sub
 
-    ''' <summary>Copies the month's CF-e files next to the drive root, zips them and the UniNFe month
+    ''' <summary>Copies this month's CF-e files next to the drive root, zips them and the UniNFe month
     ''' folder, and mails both to the accountant (line 2 of ArqFiscal.Txt).</summary>
     <Fact>
     Public Sub TransmitirCompactaEEnviaAoContador()
-        NovaNFe(601, New Date(2020, 5, 7), 99.9D)
+        NovaNFe(601, Date.Today, 99.9D)
         Dim programa As String = Application.StartupPath
         Dim cfes As String = Path.Combine(programa, "CFes")
-        Dim copia As String = programa.Substring(0, 3) & "05-Maio20"
         Dim nfe As String = "/tmp/privovia-nfe-" & Guid.NewGuid.ToString("N").Substring(0, 14) & "/"
         Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
         Formularios.Login.wwwSerSMTP = "localhost"
@@ -48,23 +47,29 @@ Public Class CompactArqTestes
         Formularios.Login.wLocalNFe = nfe & "Envio"
         Dim antes As String() = Directory.GetFiles(programa, "SU*.zip")
         Directory.CreateDirectory(cfes)
-        File.WriteAllText(Path.Combine(cfes, "CFE352005teste.xml"), "<CFe/>")
-        Directory.CreateDirectory(nfe & "Enviado/Autorizados/202005")
-        File.WriteAllText(nfe & "Enviado/Autorizados/202005/nota-procNFe.xml", "<nfeProc/>")
+        Dim cfe As String = "CFE35" & Format(Date.Today, "yyMM") & "teste.xml"
+        File.WriteAllText(Path.Combine(cfes, cfe), "<CFe/>")
+        Directory.CreateDirectory(nfe & "Enviado/Autorizados/" & Format(Date.Today, "yyyyMM"))
+        File.WriteAllText(nfe & "Enviado/Autorizados/" & Format(Date.Today, "yyyyMM") & "/nota-procNFe.xml", "<nfeProc/>")
         Dim f As CompactArq = Abre()
+        Dim copia As String = Nothing
         Try
-            f.cmbAno.SelectedIndex = 2
-            f.cmbMes.SelectedIndex = 4
+            f.cmbAno.SelectedItem = Format(Date.Today, "yy")
+            f.cmbMes.SelectedIndex = Date.Today.Month - 1
+            copia = programa.Substring(0, 3) & f.cmbMes.Text & Format(Date.Today, "yy")
             Dim textos As List(Of String) = Nothing
             Dim email As String = Mensagem(Sub() textos = Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.Button1)))
             Assert.Equal(3, textos.Count)
             Assert.StartsWith("Os arquivos SATs foram Transferidos para pasta: " & copia & "\", textos(0))
             Assert.Equal("Arquivo Enviado com sucesso", textos(2))
-            Assert.True(File.Exists(Path.Combine(copia, "CFE352005teste.xml")))
+            Assert.True(File.Exists(Path.Combine(copia, cfe)))
             Dim zips As String() = Directory.GetFiles(programa, "SU*.zip").Except(antes).ToArray()
             Assert.Equal(2, zips.Length)
-            Using cfe As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zips.Single(Function(z) Path.GetFileName(z).StartsWith("SUCFe")))
-                Assert.Equal({"CFE352005teste.xml"}, cfe.EntryFileNames.ToArray())
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zips.Single(Function(z) Path.GetFileName(z).StartsWith("SUCFe")))
+                Assert.Equal({cfe}, zip.EntryFileNames.ToArray())
+            End Using
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zips.Single(Function(z) Path.GetFileName(z).StartsWith("SUNFe")))
+                Assert.Equal({"nota-procNFe.xml"}, zip.EntryFileNames.ToArray())
             End Using
             For Each zip As String In zips
                 Assert.Contains("filename=" & Path.GetFileName(zip), email)
@@ -75,7 +80,7 @@ Public Class CompactArqTestes
         Finally
             f.Close()
             Directory.Delete(cfes, True)
-            If Directory.Exists(copia) Then Directory.Delete(copia, True)
+            If copia IsNot Nothing AndAlso Directory.Exists(copia) Then Directory.Delete(copia, True)
             Directory.Delete(nfe, True)
             For Each zip As String In Directory.GetFiles(programa, "SU*.zip").Except(antes)
                 File.Delete(zip)

@@ -138,12 +138,15 @@ Public Class ConsultaPedTestes
         End Try
     End Sub
 
-    ''' <summary>No opens page setup, then the preview, which draws the day's schedule on one page.
-    ''' (Mono's preview has no working print button of its own.)</summary>
+    ''' <summary>No opens page setup, then the preview: 20 deliveries of 10 orders take two pages, the
+    ''' first ending at the note of more pages. (Mono's preview has no working print button of its own.)</summary>
     <Fact>
     Public Sub VisualizarProgramacaoDoDia()
         Dim dia As Date = Date.Today.AddDays(361)
-        NovaEntrega("CPED VISUALIZADA", 7D, dia)
+        For i As Integer = 1 To 10   ' a second delivery of each order's item
+            Executa("INSERT INTO Entregas (estatus, data, numpedido, qtd, cod_pro, motorista, seqped, ordem) SELECT estatus, data, numpedido, 2, cod_pro, motorista, seqped, ordem FROM Entregas WHERE sequencia = @s",
+                New SqlParameter("@s", NovaEntrega("CPED VISUALIZADA " & i, 7D, dia)(0)))
+        Next
         Dim f As ConsultaPed = Abre(dia)
         Try
             Dim paginas As Array = Nothing
@@ -153,7 +156,8 @@ Public Class ConsultaPedTestes
                     paginas = GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.PrintPreviewDialog1.PrintPreviewControl)
                 End Sub
             Assert.Equal({"Deseja Imprimir? ", "[DialogForm]", "[PrintPreviewDialog]"}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(f.btnImprimir)))
-            Assert.Equal(1, paginas.Length)
+            Assert.Equal(20, f.dgv.RowCount)
+            Assert.Equal(2, paginas.Length)
         Finally
             f.Close()
         End Try
