@@ -11,7 +11,9 @@ source stubs/prepara.sh
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* tests/bin/Debug/net48/
 log=$(mktemp); xlog=$(mktemp); tela=$(mktemp)
 # A virtual display of its own: Xvfb picks a free number and writes it once it takes connections.
-Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$tela" 2>"$xlog" &
+# -noreset: Mono's WinForms opens and closes a first connection; a server that resets when its last
+# client leaves could refuse the next one, and every test then fails with "Could not open display".
+Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp -noreset 3>"$tela" 2>"$xlog" &
 xvfb=$!
 trap 'kill $xvfb 2>/dev/null; rm -f "$log" "$xlog" "$tela"' EXIT
 for i in $(seq 150); do [ -s "$tela" ] || ! kill -0 $xvfb 2>/dev/null && break; sleep 0.2; done
