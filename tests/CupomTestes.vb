@@ -133,6 +133,27 @@ Public Class CupomTestes
         File.WriteAllText(ProcNFe(chave), "<nfeProc/>")
     End Sub
 
+    ''' <summary>The order's row in the list of the period, or Nothing.</summary>
+    Private Shared Function Linha(ByVal numero As String) As DataGridViewRow
+        Return Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) CStr(r.Cells(0).Value) = numero)
+    End Function
+
+    Private Shared Sub DuploClique(ByVal numero As String)
+        Tela.dgvPedidos.CurrentCell = Linha(numero).Cells(0)
+        Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Enviar NF-e of the authorised order on screen, to cliente@example.com through the mail
+    ''' stand-in; returns the message. The timer stops first: its next tick would print the DANFE
+    ''' again over the PDF command.</summary>
+    Private Shared Function EnviaNFe() As String
+        Tela.Timer1.Stop()
+        Tela.txtEmailCli.Text = "cliente@example.com"
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Return Mensagem(Sub() Assert.Equal({"Arquivo Enviado com sucesso"}, Clica(Tela.btnValidar)))
+    End Function
+
     Private Function Ent() As String
         Return File.ReadAllText(Path.Combine(pasta, "acbr", "ENT.Txt")).TrimEnd()
     End Function
@@ -180,8 +201,7 @@ Public Class CupomTestes
         Dim numero = NovoPedido("45678912000155", Date.Today, "", 40)
         Abre()
         Tela.txtEmailCli.Text = "anterior@example.com"
-        Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
-        Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
+        DuploClique(numero)
         Assert.Equal(numero, Tela.txtPedido.Text)
         Assert.Equal("CNPJ", Tela.cmbCPF_CNPJ.Text)
         Assert.Equal("EMPRESA COMPRADORA", Tela.txtNome.Text)
@@ -213,8 +233,7 @@ Public Class CupomTestes
         Dim numero = PedidoNaTela("27474468085", "200600")
         Assert.StartsWith("Tributo aprox.: R$ 8,00 ", Tela.txtNFeObs.Text)   ' 60 x 10% + 40 x 5%
         Assert.Empty(Clica(Tela.btnValidar))
-        Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
-        Dispara(Tela.dgvPedidos, "OnDoubleClick", EventArgs.Empty)
+        DuploClique(numero)
         Assert.StartsWith("Tributo aprox.: R$ 8,00 ", Tela.txtNFeObs.Text)
         Assert.Empty(Clica(Tela.btnValidar))
         Abre(numero)
@@ -322,11 +341,7 @@ Public Class CupomTestes
         Dim chave = EmitidoNaTela("28461937546")
         Autoriza(chave)
         Dispara(Tela.Timer1, "OnTick", EventArgs.Empty)
-        Tela.Timer1.Stop()   ' its next tick would print the DANFE again over the PDF command
-        Tela.txtEmailCli.Text = "cliente@example.com"
-        Formularios.Login.wwwSerSMTP = "localhost"
-        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
-        Dim email = Mensagem(Sub() Assert.Equal({"Arquivo Enviado com sucesso"}, Clica(Tela.btnValidar)))
+        Dim email = EnviaNFe()
         Assert.Equal("NFE.ImprimirDanfePDF(" & ProcNFe(chave) & ")", Ent())
         Assert.Contains("X-Envelope-To: <cliente@example.com>", email)
         Assert.Contains("filename=NFe" & chave & "-procNFe.xml" & vbCrLf & vbCrLf & "<nfeProc/>", email)
@@ -501,7 +516,7 @@ Public Class CupomTestes
                     numero = NovoPedido("11144477735", Date.Today, "I", 7)
                     hora = Tela.Label10.Text
                     inicio = Date.Now
-                ElseIf Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().Any(Function(r) CStr(r.Cells(0).Value) = numero) OrElse Date.Now > inicio.AddSeconds(10) Then
+                ElseIf Linha(numero) IsNot Nothing OrElse Date.Now > inicio.AddSeconds(10) Then
                     relogio.Stop()
                     Formularios.Clica(Tela.Button1)
                 End If
@@ -514,7 +529,7 @@ Public Class CupomTestes
         numero = Nothing
         relogio.Start()
         Dispara(Formularios.Principal.PlNFe, "OnClick")
-        Assert.Contains(Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)(), Function(r) CStr(r.Cells(0).Value) = numero)
+        Assert.NotNull(Linha(numero))
         Assert.NotEqual(hora, Tela.Label10.Text)
         Tela.Dispose()
     End Sub
@@ -532,14 +547,10 @@ Public Class CupomTestes
         Dispara(Tela.Timer1, "OnTick")
         Abre(outro)
         Assert.Equal("Validar NF-e", Tela.btnValidar.Text)
-        Dim duploClique = Sub(numero As String)
-                              Tela.dgvPedidos.CurrentCell = Tela.dgvPedidos.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = numero).Cells(0)
-                              Dispara(Tela.dgvPedidos, "OnDoubleClick")
-                          End Sub
-        duploClique(autorizado)
+        DuploClique(autorizado)
         Dispara(Tela.Timer1, "OnTick")
         Assert.Equal("Enviar NF-e", Tela.btnValidar.Text)
-        duploClique(outro)
+        DuploClique(outro)
         Assert.Equal(Drawing.Color.Red, Tela.btnValidar.ForeColor)
         Assert.Equal("Validar NF-e", Tela.btnValidar.Text)
         Tela.txtNFeCMu.Text = "3550308"
@@ -547,14 +558,9 @@ Public Class CupomTestes
         Tela.txtNFeUF.Text = "SP"
         Assert.Empty(Clica(Tela.btnValidar))
         Assert.Equal("39053344705", No(Xml(Directory.GetFiles(Path.Combine(pasta, "vali")).Single()), "CPF"))
-        duploClique(autorizado)
+        DuploClique(autorizado)
         Dispara(Tela.Timer1, "OnTick")
-        Tela.Timer1.Stop()
-        Tela.txtEmailCli.Text = "cliente@example.com"
-        Formularios.Login.wwwSerSMTP = "localhost"
-        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
-        Dim email = Mensagem(Sub() Assert.Equal({"Arquivo Enviado com sucesso"}, Clica(Tela.btnValidar)))
-        Assert.Contains("filename=NFe" & chave & "-procNFe.xml", email)
+        Assert.Contains("filename=NFe" & chave & "-procNFe.xml", EnviaNFe())
     End Sub
 
     <Fact>
