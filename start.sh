@@ -3,7 +3,8 @@
 # the SQL Server stand-in on 127.0.0.1:1433 (as src/Banco.txt names it), creating a fresh database
 # from src/Banco/DB_Eventos.sql in ./data the first time; the printer (CUPS, PDF queue), the mail
 # stand-in on localhost:2525, the CEP service stand-in as the program's http_proxy, the FTP server
-# on 127.0.0.1:21 and the UniNFe stand-in. Settings files missing next to the program are written.
+# on 127.0.0.1:21 and the UniNFe stand-in. Settings files and the CFes folder missing next to the
+# program are written.
 # stubs/Calc on the PATH gives the program a calc (Debian's galculator).
 set -e
 cd "$(dirname "$0")"
@@ -17,7 +18,7 @@ uninfe=/tmp/UniNFe-local/11222333000181
 [ -f $programa/ArqNFeRet.Prn ] || echo "$uninfe\\Retorno" > $programa/ArqNFeRet.Prn
 [ -f $programa/ArqNFeVali.Prn ] || echo "$uninfe\\Validar" > $programa/ArqNFeVali.Prn
 [ -f $programa/ArqFiscal.Txt ] || printf '%s\n' "$PWD/$programa" suporte@empresa.example BEE "" S > $programa/ArqFiscal.Txt
-mkdir -p data/ftp/NFe "$uninfe/Validar"
+mkdir -p data/ftp/NFe "$uninfe/Validar" $programa/CFes
 servidores=()
 trap 'kill ${servidores[*]} 2>/dev/null' EXIT
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll 1433 "$PWD/data" "$PWD/src/Banco/DB_Eventos.sql" & servidores+=($!)
