@@ -104,26 +104,27 @@ Public Class SmtpSession
         Dim answer = If(parts.Length > 1, parts(1), Nothing)
         Select Case mech
             Case "PLAIN"
-                If answer Is Nothing Then
-                    Reply("334 ")
-                    answer = ReadText()
-                    If answer = "*" Then Reply("501 Authentication cancelled") : Return
-                End If
+                If answer Is Nothing Then answer = Ask("")
+                If answer Is Nothing Then Return
                 AuthUser = Encoding.UTF8.GetString(Convert.FromBase64String(answer)).Split(ChrW(0))(1)   ' authzid NUL user NUL password
             Case "LOGIN"
-                If answer Is Nothing Then
-                    Reply("334 VXNlcm5hbWU6")
-                    answer = ReadText()
-                    If answer = "*" Then Reply("501 Authentication cancelled") : Return
-                End If
-                Reply("334 UGFzc3dvcmQ6")
-                If ReadText() = "*" Then Reply("501 Authentication cancelled") : Return
+                If answer Is Nothing Then answer = Ask("VXNlcm5hbWU6")
+                If answer Is Nothing OrElse Ask("UGFzc3dvcmQ6") Is Nothing Then Return
                 AuthUser = Encoding.UTF8.GetString(Convert.FromBase64String(answer))
             Case Else
                 Reply("504 Unrecognized authentication type") : Return
         End Select
         Reply("235 Authentication successful")
     End Sub
+
+    ''' <summary>One 334 challenge of AUTH; Nothing when the client cancels it with "*".</summary>
+    Private Function Ask(prompt As String) As String
+        Reply("334 " & prompt)
+        Dim text = ReadText()
+        If text <> "*" Then Return text
+        Reply("501 Authentication cancelled")
+        Return Nothing
+    End Function
 
     ''' <summary>Reads the message up to the line with a single dot, undoes the dot-stuffing and saves it,
     ''' with the login as an X-Auth-User line and the envelope as X-Envelope-From / X-Envelope-To
