@@ -276,3 +276,22 @@ Public Module Dados
         Return Tabela(sql, p).Rows(0)(0)
     End Function
 End Module
+
+''' <summary>Readers left open: each keeps its connection from the pool.</summary>
+Public Module Conexoes
+    ''' <summary>Runs the action the given number of times on a fresh pool of three connections, then one
+    ''' query more: a reader that the action leaves open holds its connection, the pool runs dry and
+    ''' that query times out (after 2 s).</summary>
+    Public Sub SemVazamento(ByVal vezes As Integer, ByVal acao As Action)
+        Dim conexao As String = Global.PrivoVia.Login.wcxbanco
+        Global.PrivoVia.Login.wcxbanco = conexao & ";Max Pool Size=3;Connect Timeout=2;Application Name=" & Guid.NewGuid.ToString("N")
+        Try
+            For i As Integer = 1 To vezes
+                acao()
+            Next
+            Valor("SELECT 1")
+        Finally
+            Global.PrivoVia.Login.wcxbanco = conexao
+        End Try
+    End Sub
+End Module
