@@ -40,7 +40,7 @@ Partial Public Class Cupom
             FTPRequestObj = System.Net.FtpWebRequest.Create("ftp://ftp.nfe-servidor.example/NFe/" + Login.wChaveCli + "\" + txtChavNFe.Text + ".xml")
 
             With FTPRequestObj
-                .Credentials = New System.Net.NetworkCredential("USUARIO_FTP", "SENHA_FTP")
+                .Credentials = New System.Net.NetworkCredential(Login.wUsuarioFTP, Login.wSenhaFTP)
                 .Proxy = Nothing
                 .Method = System.Net.WebRequestMethods.Ftp.UploadFile
             End With
@@ -128,7 +128,7 @@ Partial Public Class Cupom
                            "download via FTP...")
                 End If
 
-                DownloadViaFTP(arquivoFonte, "USUARIO_FTP", "SENHA_FTP")
+                DownloadViaFTP(arquivoFonte, Login.wUsuarioFTP, Login.wSenhaFTP)
 
 
             End If

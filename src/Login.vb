@@ -67,12 +67,18 @@ Public Class Login
     Public wLocalNFeRet As String
     Public wwwSTCont As String = "A"
     Public wwwSTFin As String = "S"
+    'ACESSOS LIDOS DE Acessos.txt, GUARDADOS NA CLASSE COMO A CONEXÃO
+    Public Shared wAcessoBanco As String = ""
+    Public Shared wSenhaSuporte As String = ""
+    Public Shared wSenhaManutencao As String = ""
+    Public Shared wUsuarioFTP As String = ""
+    Public Shared wSenhaFTP As String = ""
 
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim wsenha1 As String = PasswordTextBox.Text
-        Dim wsemhaadm1 As String = "SENHA_SUPORTE"
+        Dim wsemhaadm1 As String = wSenhaSuporte
 
-        If wsenha1 = wsemhaadm1 & Trim(Date.Now.Month.ToString) & "01" And UsernameTextBox.Text = "tecnico" Then
+        If wsemhaadm1 <> "" And wsenha1 = wsemhaadm1 & Trim(Date.Now.Month.ToString) & "01" And UsernameTextBox.Text = "tecnico" Then
             UsernameTextBox.Clear()
             PasswordTextBox.Clear()
             wAcesso = 10
@@ -80,8 +86,8 @@ Public Class Login
             Me.Hide()
         Else
             Dim wsenha2 As String = PasswordTextBox.Text
-            Dim wsemhaadm2 As String = "SENHA_MANUTENCAO"
-            If wsenha2 = wsemhaadm2 & Trim(Date.Now.Month.ToString) & "del" And UsernameTextBox.Text = "fim" Then
+            Dim wsemhaadm2 As String = wSenhaManutencao
+            If wsemhaadm2 <> "" And wsenha2 = wsemhaadm2 & Trim(Date.Now.Month.ToString) & "del" And UsernameTextBox.Text = "fim" Then
                 Try
                     Dim opcaoZerarPart As Integer = MessageBox.Show("Confirma Eliminar Registros do BD? ", "Procedimento para Zerar Dados Parcialmente", MessageBoxButtons.YesNo)
                     If opcaoZerarPart = vbYes Then
@@ -179,7 +185,7 @@ Public Class Login
                                 vds.AtunContrato(wEmpreCnpj)
                             Catch ex As Exception
                             End Try
-                            wcxbanco = "Data Source=" & wLinha1 & "user id=sa;pwd=SENHA_SA"
+                            wcxbanco = "Data Source=" & wLinha1 & wAcessoBanco
                             lblVeriServ.Visible = False
                             lblVeriServ.Refresh()
                             PasswordTextBox.Clear()
@@ -207,7 +213,7 @@ Public Class Login
                     Dim titulo As String = "Servidor não encontrado"
                     Dim valor As String = 0
                     Dim inputuser As Object = InputBox(instrucoes, titulo, valor, 30, 500)
-                    wcxbanco = "Server=" & Trim(inputuser) & ",1433;Initial Catalog=DB_Deposito; user id=sa;pwd=SENHA_SA"
+                    wcxbanco = "Server=" & Trim(inputuser) & ",1433;Initial Catalog=DB_Deposito; " & wAcessoBanco
                 End Try
             End If
         End If
@@ -390,6 +396,19 @@ Public Class Login
             MessageBox.Show("Não foi encontrado arquivo de Configuração")
             Me.Close()
         End If
+        '------------------------------LEITURA DO ARQUIVO DE ACESSOS: BANCO, SUPORTE, MANUTENÇÃO E FTP----------------------
+        If System.IO.File.Exists(Application.StartupPath & "\Acessos.txt") = True Then
+            Dim reader As New System.IO.StreamReader(Application.StartupPath & "\Acessos.txt")
+            wAcessoBanco = reader.ReadLine
+            wSenhaSuporte = reader.ReadLine
+            wSenhaManutencao = reader.ReadLine
+            wUsuarioFTP = reader.ReadLine
+            wSenhaFTP = reader.ReadLine
+            reader.Close()
+        Else
+            MessageBox.Show("Não foi encontrado arquivo de Acessos")
+            Me.Close()
+        End If
         '------------------------------LEITURA DO ARQUIVO DO LOCAL DO BANCO DE DADOS-------------------------------------
         Dim wLinha3 As String = ""
         wLinha3 = ""
@@ -405,7 +424,7 @@ Public Class Login
             Me.Close()
         End If
         'String de conexão com o banco de dados
-        wcxbanco = "Server=" & wLinha1 & "user id=sa;pwd=SENHA_SA"
+        wcxbanco = "Server=" & wLinha1 & wAcessoBanco
         'COMPARADOR DE CONEXÃO COM LOCALHOST OU COM OUTRO PC DA REDE para funcionar o acbrdll ai no pc
         If Mid(wLinha1, 1, 9) = "127.0.0.1" Then
             Dim wmac As String = ""

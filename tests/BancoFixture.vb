@@ -10,7 +10,7 @@ Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Starts the SQL Server stand-in on a free port with a fresh data folder made from the schema
 ''' script, and points the program's connection (Login.wLinha1 / Login.wcxbanco) at it, as
-''' Login_Load does with Banco.txt.
+''' Login_Load does with Banco.txt and Acessos.txt.
 ''' </summary>
 Public Class BancoFixture
     Implements IDisposable
@@ -24,7 +24,8 @@ Public Class BancoFixture
         servidor = Inicia(Dotnet("SqlServer", String.Format("{0} ""{1}"" ""{2}""", porta, Pasta, Path.Combine(Raiz, "src", "Banco", "DB_Eventos.sql"))), "listening")
         Try
             Formularios.Login.wLinha1 = "127.0.0.1," & porta & ";Initial Catalog=DB_Eventos;"
-            Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & "user id=sa;pwd=SENHA_SA"
+            Formularios.Login.wAcessoBanco = "user id=sa;pwd=SENHA_SA"
+            Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & Formularios.Login.wAcessoBanco
         Catch
             ' Dispose does not run when the constructor throws: stop the stand-in here.
             servidor.Kill()
@@ -41,7 +42,8 @@ End Class
 ''' <summary>
 ''' The outside parties the program reaches, for the whole run: the mail stand-in (messages in
 ''' Servidores.Correio, port Servidores.PortaSmtp), the CEP service stand-in (named in http_proxy,
-''' as start.sh does) and the FTP server (pyftpdlib on 127.0.0.1:21, its files in Servidores.Ftp).
+''' as start.sh does) and the FTP server (pyftpdlib on 127.0.0.1:21, its files in Servidores.Ftp, its
+''' user and password the program's, as Acessos.txt names them).
 ''' </summary>
 Public Class ServidoresFixture
     Implements IDisposable
@@ -63,6 +65,8 @@ Public Class ServidoresFixture
             Ftp = Path.Combine(pasta, "ftp")
             Directory.CreateDirectory(Path.Combine(Ftp, "NFe"))
             servidores.Add(Inicia(New ProcessStartInfo("/usr/bin/python3", String.Format("-m pyftpdlib -i 127.0.0.1 -p 21 -w -d ""{0}"" -u USUARIO_FTP -P SENHA_FTP", Ftp)), "starting FTP server"))
+            Formularios.Login.wUsuarioFTP = "USUARIO_FTP"
+            Formularios.Login.wSenhaFTP = "SENHA_FTP"
         Catch
             Dispose()   ' Dispose does not run when the constructor throws
             Throw

@@ -41,4 +41,33 @@ Public Class LoginTestes
         Assert.Equal({"Senha Inválidos ou Usuário sem permissão de acesso ao Sistema..!"}, Entra("caio", "abc123"))
         Assert.False(Formularios.Principal.Visible)
     End Sub
+
+    ''' <summary>The support (level 10) and maintenance (data wipe) logins take their password from
+    ''' Acessos.txt, with the month and 01 / del after it; an empty line turns that login off.</summary>
+    <Fact>
+    Public Sub SenhasDeSuporteEManutencaoVemDeAcessos()
+        Dim mes As String = Date.Now.Month.ToString
+        Formularios.Principal.Hide()
+        Try
+            Formularios.Login.wSenhaSuporte = "SUP"
+            Formularios.Login.wSenhaManutencao = "MAN"
+            Assert.Empty(Entra("tecnico", "SUP" & mes & "01"))
+            Assert.True(Formularios.Principal.Visible)
+            Assert.Equal("10", Formularios.Login.wAcesso)
+            Formularios.Principal.Hide()
+            Assert.Equal({"Usuário não Cadastrado..!!!"}, Entra("tecnico", "SENHA_SUPORTE" & mes & "01"))
+            Formularios.Login.UsernameTextBox.Text = "fim"
+            Formularios.Login.PasswordTextBox.Text = "MAN" & mes & "del"
+            Assert.Equal({"Confirma Eliminar Registros do BD? "}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(Formularios.Login.btnOk)))
+            Formularios.Login.wSenhaSuporte = ""
+            Formularios.Login.wSenhaManutencao = ""
+            Assert.Equal({"Usuário não Cadastrado..!!!"}, Entra("tecnico", mes & "01"))
+            Assert.Equal({"Usuário não Cadastrado..!!!"}, Entra("fim", mes & "del"))
+            Assert.False(Formularios.Principal.Visible)
+        Finally
+            Formularios.Principal.Close()
+            Formularios.Login.wSenhaSuporte = ""
+            Formularios.Login.wSenhaManutencao = ""
+        End Try
+    End Sub
 End Class
