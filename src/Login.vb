@@ -213,7 +213,8 @@ Public Class Login
                     Dim titulo As String = "Servidor não encontrado"
                     Dim valor As String = 0
                     Dim inputuser As Object = InputBox(instrucoes, titulo, valor, 30, 500)
-                    wcxbanco = "Server=" & Trim(inputuser) & ",1433;Initial Catalog=DB_Deposito; " & wAcessoBanco
+                    wLinha1 = Trim(inputuser) & ",1433;Initial Catalog=DB_Eventos;"
+                    wcxbanco = "Server=" & wLinha1 & wAcessoBanco
                 End Try
             End If
         End If
@@ -251,6 +252,7 @@ Public Class Login
         If System.IO.File.Exists(Application.StartupPath & "\PortaImpre.Prn") = True Then
             Dim reader As New System.IO.StreamReader(Application.StartupPath & "\PortaImpre.Prn")
             wLinha = reader.ReadLine
+            wPortaImpressora = ""
             Do While wLinha <> Nothing
                 wPortaImpressora = wPortaImpressora & wLinha
                 wLinha = reader.ReadLine
@@ -440,9 +442,9 @@ Public Class Login
             ldrVendas1 = vcxVendas1.VerifiEmp("")
             If ldrVendas1.Read Then
                 wEndMACServidor = Trim(ldrVendas1("EndServidor"))
+                wEmpreCVSAT = Trim(ldrVendas1("ChaveVincula"))
+                wEmpreCASAT = Trim(ldrVendas1("CodigoAtivSAT"))
             End If
-            wEmpreCVSAT = Trim(ldrVendas1("ChaveVincula"))
-            wEmpreCASAT = Trim(ldrVendas1("CodigoAtivSAT"))
             If wEndMACServidor <> Crypt(Trim(wmac)) Then
                 wChv_Key = "0000000000"
             End If

@@ -70,4 +70,69 @@ Public Class LoginTestes
             Formularios.Login.wSenhaManutencao = ""
         End Try
     End Sub
+
+    ''' <summary>When the server fails, the one typed in its place serves the login and stays the
+    ''' connection after it, with the program's database.</summary>
+    <Fact>
+    Public Sub ServidorInformadoDepoisDaFalhaFica()
+        Dim linha1 As String = Formularios.Login.wLinha1
+        Dim conexao As String = Formularios.Login.wcxbanco
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), "privovia-1433-" & Guid.NewGuid.ToString("N"))
+        Dim servidor As Process = Inicia(Dotnet("SqlServer", String.Format("1433 ""{0}"" ""{1}""", pasta, Path.Combine(Raiz, "src", "Banco", "DB_Eventos.sql"))), "listening")
+        Try
+            Formularios.Login.wcxbanco = "Server=127.0.0.1,1433;Initial Catalog=DB_Eventos;" & Formularios.Login.wAcessoBanco
+            NovoUsuario("davi", "abc123", Date.Today)
+            Formularios.Login.wLinha1 = "127.0.0.1,1;Initial Catalog=DB_Eventos;"
+            Formularios.Login.wcxbanco = "Server=" & Formularios.Login.wLinha1 & Formularios.Login.wAcessoBanco
+            Formularios.Principal.Hide()
+            Formularios.Login.UsernameTextBox.Text = "davi"
+            Formularios.Login.PasswordTextBox.Text = "abc123"
+            Assert.Equal({"Falha ao Estabelecer Conexão.."}, Responde(DialogResult.OK, "127.0.0.1", Sub() Formularios.Clica(Formularios.Login.btnOk)))
+            Assert.Empty(Entra("davi", "abc123"))
+            Assert.True(Formularios.Principal.Visible)
+            Assert.StartsWith("Data Source=127.0.0.1,1433;Initial Catalog=DB_Eventos;", Formularios.Login.wcxbanco)
+        Finally
+            Formularios.Principal.Close()
+            Formularios.Login.wLinha1 = linha1
+            Formularios.Login.wcxbanco = conexao
+            servidor.Kill()
+            servidor.WaitForExit()
+            Directory.Delete(pasta, True)
+        End Try
+    End Sub
+
+    ''' <summary>Login_Load on the server machine: the printer port file replaces the default, the
+    ''' connection's login comes from Acessos.txt, and a company table without a row is no error.</summary>
+    <Fact>
+    Public Sub CarregaArquivosNoServidor()
+        Dim pasta As String = Application.StartupPath
+        Dim antes As String() = Directory.GetFiles(pasta)
+        Dim acessos As String = File.ReadAllText(Path.Combine(pasta, "Acessos.txt"))
+        Dim banco As String = File.ReadAllText(Path.Combine(pasta, "Banco.txt"))
+        Dim conexao As String = Formularios.Login.wcxbanco
+        Dim servidor As String = Formularios.Login.wLinha1.Split(";"c)(0)
+        Dim f As New Login
+        Try
+            File.WriteAllText(Path.Combine(pasta, "PortaImpre.Prn"), "COM2" & vbNewLine)
+            File.WriteAllText(Path.Combine(pasta, "Acessos.txt"), "user id=loja;pwd=outra" & vbNewLine)
+            File.WriteAllText(Path.Combine(pasta, "Banco.txt"), servidor & ";Initial Catalog=DB_SemEmpresa;" & vbNewLine)
+            Formularios.Login.wcxbanco = "Server=" & servidor & ";Initial Catalog=DB_SemEmpresa;" & Formularios.Login.wAcessoBanco
+            Executa("DELETE FROM Empresa")
+            Responde(DialogResult.OK, Nothing, Sub() Dispara(f, "OnLoad"))
+            Assert.Equal("COM2", f.wPortaImpressora)
+            Assert.Equal("Server=" & servidor & ";Initial Catalog=DB_SemEmpresa;user id=loja;pwd=outra", Formularios.Login.wcxbanco)
+            Assert.Equal("", f.wEmpreCVSAT)
+        Finally
+            f.Dispose()
+            File.WriteAllText(Path.Combine(pasta, "Acessos.txt"), acessos)
+            File.WriteAllText(Path.Combine(pasta, "Banco.txt"), banco)
+            For Each novo As String In Directory.GetFiles(pasta).Except(antes)
+                File.Delete(novo)
+            Next
+            Formularios.Login.wcxbanco = conexao
+            Formularios.Login.wAcessoBanco = "user id=sa;pwd=SENHA_SA"
+            Formularios.Login.wUsuarioFTP = "USUARIO_FTP"
+            Formularios.Login.wSenhaFTP = "SENHA_FTP"
+        End Try
+    End Sub
 End Class
