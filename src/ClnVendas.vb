@@ -78,6 +78,8 @@ Public Class ClnVendas
     Private _PIS As String
     Private _COFINS As String
     Private _LayoutSat As String
+    Private _Unidade As String
+    Private _EnderecoIP As String
 
     ''' <summary>
     ''' Order number (Pedido.numPedido).
@@ -764,6 +766,24 @@ Public Class ClnVendas
         End Set
     End Property
 
+    Public Property Unidade() As String
+        Get
+            Return _Unidade
+        End Get
+        Set(ByVal value As String)
+            _Unidade = value
+        End Set
+    End Property
+
+    Public Property EnderecoIP() As String
+        Get
+            Return _EnderecoIP
+        End Get
+        Set(ByVal value As String)
+            _EnderecoIP = value
+        End Set
+    End Property
+
     '-------------------------------------------------------------------- Empresa
 
     ''' <summary>
@@ -791,6 +811,7 @@ Public Class ClnVendas
         strSQL.Append(", Email = @email, PortaEmail = @portaemail, ServidorSMTP = @servidorsmtp")
         strSQL.Append(", SenhaEmail = @senhaemail, CodigoAtivSAT = @codigoativ, ChaveVincula = @codigovinc")
         strSQL.Append(", icms = @icms, pis = @pis, cofins = @cofins, layoutsat = @layoutsat")
+        strSQL.Append(", unidade = @unidade, enderecoIP = @enderecoip")
 
         Dim lObjBanco As New ClConBanco
         lObjBanco.ExecutaComando(strSQL.ToString, _
@@ -801,7 +822,8 @@ Public Class ClnVendas
             ClConBanco.Par("@servidorsmtp", ClConBanco.Texto(_ServidorSMTP)), ClConBanco.Par("@senhaemail", ClConBanco.Texto(_SenhaEmail)), _
             ClConBanco.Par("@codigoativ", ClConBanco.Texto(_CodigoAtiv)), ClConBanco.Par("@codigovinc", ClConBanco.Texto(_CodigoVinc)), _
             ClConBanco.Par("@icms", ClConBanco.Texto(_ICMS)), ClConBanco.Par("@pis", ClConBanco.Texto(_PIS)), ClConBanco.Par("@cofins", ClConBanco.Texto(_COFINS)), _
-            ClConBanco.Par("@layoutsat", ClConBanco.Texto(_LayoutSat)))
+            ClConBanco.Par("@layoutsat", ClConBanco.Texto(_LayoutSat)), _
+            ClConBanco.Par("@unidade", ClConBanco.Texto(_Unidade)), ClConBanco.Par("@enderecoip", ClConBanco.Texto(_EnderecoIP)))
 
     End Sub
 

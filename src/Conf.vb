@@ -100,6 +100,8 @@ Public Class Conf
             .PIS = txtPis.Text
             .COFINS = txtCofins.Text
             .LayoutSat = ""
+            .Unidade = Trim(txtUnidade.Text)
+            .EnderecoIP = Trim(txtIPServidor.Text)
         End With
 
         objTrans.AtuDadosEmpresa()

@@ -43,6 +43,8 @@ Public Class ConfTestes
             f.mskCNPJ.Text = "98765432000110"
             f.txtSenhaEmail.Text = "outra"
             f.txtICMS.Text = "40"
+            f.txtUnidade.Text = "02"
+            f.txtIPServidor.Text = "10.0.0.9"
             Aperta(f.btnGravar)
             Dim dados As DataRow = Empresa()
             Assert.Equal("Loja Nova", dados("Nome"))
@@ -50,6 +52,8 @@ Public Class ConfTestes
             Assert.Equal("(11) 2345-6789", dados("Telefone"))
             Assert.Equal(Formularios.Login.Crypt("outra"), dados("SenhaEmail"))
             Assert.Equal("40", dados("icms"))
+            Assert.Equal("02", dados("unidade"))
+            Assert.Equal("10.0.0.9", dados("enderecoIP"))
             Assert.False(f.btnGravar.Enabled)
             Assert.False(f.txtNome.Enabled)
         Finally
