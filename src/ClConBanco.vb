@@ -28,13 +28,16 @@ Public Class ClConBanco
         Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
 
-    Public Sub ExecutaComando(ByVal strSQL As String, ByVal ParamArray parametros() As SqlParameter)
+    ''' <summary>
+    ''' Runs the command and returns the number of rows it changed.
+    ''' </summary>
+    Public Function ExecutaComando(ByVal strSQL As String, ByVal ParamArray parametros() As SqlParameter) As Integer
         Using cmd As SqlCommand = NovoComando(strSQL, parametros)
             cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
+            ExecutaComando = cmd.ExecuteNonQuery()
             cmd.Connection.Close()
         End Using
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Typed as Object so the (name, value) constructor is the one chosen.

@@ -1048,7 +1048,8 @@ Public Class ClnVendas
     End Sub
 
     ''' <summary>
-    ''' Turns the closed order NumPedido back into a quote. The argument is not used.
+    ''' Turns the closed order NumPedido back into a quote; throws when there is no such closed
+    ''' order. The argument is not used.
     ''' </summary>
     Public Sub TrPedidoXOracamento(ByVal x As String)
 
@@ -1056,7 +1057,9 @@ Public Class ClnVendas
         strSQL.Append(" UPDATE Pedido SET estatus = 'O' WHERE numPedido = @numpedido AND estatus = 'P'")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(_NumPedido)))
+        If lObjBanco.ExecutaComando(strSQL.ToString, ClConBanco.Par("@numpedido", Inteiro(_NumPedido))) = 0 Then
+            Throw New ArgumentException("Não há pedido fechado com o número " & _NumPedido)
+        End If
 
     End Sub
 

@@ -108,10 +108,11 @@ Public Class Principal
                 objCom.ExecuteNonQuery()
                 objCnn.Close()
                 ToolStripStatusLabel6.Text = " O Backup foi Realizado..."
-                While FormatDateTime(DateTime.Now.ToString(), DateFormat.ShortTime) = "13:01"
+                While FormatDateTime(DateTime.Now.ToString(), DateFormat.ShortTime) = "13:00"
                     ToolStripStatusLabel6.Text = " O Backup foi Realizado..."
                 End While
             Catch ex As Exception
+                ToolStripStatusLabel6.Text = " Erro ao efetuar cópia de segurança: " & ex.Message
             Finally
                 objCnn.Close()
             End Try
@@ -450,10 +451,10 @@ Public Class Principal
                 With objven
                     .NumPedido = vlr
                 End With
-                ' The occurrence below is recorded whether or not this conversion threw, because
-                ' its exception is caught here and execution continues.
                 objven.TrPedidoXOracamento("")
             Catch ex As Exception
+                MsgBox("Erro ao transformar o Pedido em Orçamento" & vbCrLf & ex.Message)
+                Exit Sub
             End Try
             Dim objLogin As New ClnLogin
             With objLogin

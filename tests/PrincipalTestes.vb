@@ -112,6 +112,11 @@ Public Class PrincipalTestes
             Assert.Equal("O", Pedido(numero, "estatus"))
             Assert.Equal("caixa", Valor("SELECT usuario FROM Ocorrencias WHERE ocorrencia = @o",
                 New SqlClient.SqlParameter("@o", "Pedido " & numero & " foi transformado em Orçamento")))
+            ' Now a quote, it is no closed order any more: the error shows and nothing more is recorded.
+            Assert.Equal({"Erro ao transformar o Pedido em Orçamento" & vbCrLf & "Não há pedido fechado com o número " & numero},
+                Responde(DialogResult.OK, numero, Sub() f.TrocarPedidoPOrcamentoToolStripMenuItem.PerformClick()))
+            Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM Ocorrencias WHERE ocorrencia = @o",
+                New SqlClient.SqlParameter("@o", "Pedido " & numero & " foi transformado em Orçamento"))))
         Finally
             f.Hide()
         End Try
