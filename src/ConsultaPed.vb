@@ -5,8 +5,8 @@ Imports System.Drawing.Printing
 Public Class ConsultaPed
 
     ''' <summary>
-    ''' Page number shown in the print footer. btnImprimir resets it to 1 before each print run, and
-    ''' each PrintPage call adds 1.
+    ''' Page number shown in the print footer. btnImprimir and the end of each print run reset it to
+    ''' 1, and each PrintPage call adds 1.
     ''' </summary>
     Dim paginaAtual As Integer = 1
 
@@ -14,7 +14,8 @@ Public Class ConsultaPed
 
     ''' <summary>
     ''' Row cursor shared by the confirm loop, the reprogram loop and printing. PrintPage keeps its
-    ''' place across pages here, so btnImprimir must reset it to 0 before printing starts.
+    ''' place across pages here, so btnImprimir resets it to 0 before printing starts, and the last
+    ''' page puts it back to 0 for the next run (printing from the preview).
     ''' </summary>
     Dim wdados As Integer = 0
     Dim wprog As Integer = 0
@@ -520,6 +521,8 @@ Public Class ConsultaPed
         ' More pages are requested only while rows remain after the cursor.
         If wdados >= Me.dgv.RowCount Then
             e.HasMorePages = False
+            wdados = 0
+            paginaAtual = 1
         Else
             e.HasMorePages = True
         End If
@@ -540,6 +543,8 @@ Public Class ConsultaPed
 
         Dim myDefault As String
 
+        ' A day with no delivery has no row to confirm.
+        If dgv.CurrentRow Is Nothing Then Exit Sub
         myDefault = dgv.CurrentRow.Cells(3).Value
 
         Dim qtdCont As String = dgv.CurrentRow.Cells(3).Value
@@ -555,6 +560,10 @@ Public Class ConsultaPed
         ' The typed quantity may be lower than the grid quantity but never higher. For example,
         ' grid 10 and typed 4 confirms 4 and leaves 6 pending.
         Dim qtdacon As String = conf
+        If Not IsNumeric(qtdacon) Then
+            MessageBox.Show("Quantidade Informada inválida..", "Erro de Registro")
+            Exit Sub
+        End If
 
         ' '-- Validar se qtd é superior a que existe no evento contratado
 

@@ -105,13 +105,17 @@ Public Class ConsultaPedTestes
         End Try
     End Sub
 
-    ''' <summary>More than the row's quantity is refused; 4 of 10 confirms 4 and leaves 6 pending.</summary>
+    ''' <summary>On a day with no delivery nothing happens; a quantity that is no number or more than the
+    ''' row's is refused; 4 of 10 confirms 4 and leaves 6 pending.</summary>
     <Fact>
     Public Sub ConfirmacaoParcial()
         Dim dia As Date = Date.Today.AddDays(341)
         Dim e As Integer() = NovaEntrega("CPED CONF PARCIAL", 10D, dia)
-        Dim f As ConsultaPed = Abre(dia)
+        Dim f As ConsultaPed = Abre(dia.AddDays(1))
         Try
+            Assert.Empty(Responde(DialogResult.OK, "4", Sub() Formularios.Clica(f.btnConfParcial)))
+            f.dtpData.Value = dia
+            Assert.Equal({"Quantidade Informada inválida.."}, Responde(DialogResult.OK, "dez", Sub() Formularios.Clica(f.btnConfParcial)))
             Assert.Equal({"Quantidade Informada superior.."}, Responde(DialogResult.OK, "12", Sub() Formularios.Clica(f.btnConfParcial)))
             Responde(DialogResult.OK, "4", Sub() Formularios.Clica(f.btnConfParcial))
             Assert.Equal(1, f.dgv.RowCount)
@@ -139,7 +143,8 @@ Public Class ConsultaPedTestes
     End Sub
 
     ''' <summary>No opens page setup, then the preview: 20 deliveries of 10 orders take two pages, the
-    ''' first ending at the note of more pages. (Mono's preview has no working print button of its own.)</summary>
+    ''' first ending at the note of more pages. Printing the previewed document (what the preview's print
+    ''' button does; Mono's has no working one) prints all the rows again.</summary>
     <Fact>
     Public Sub VisualizarProgramacaoDoDia()
         Dim dia As Date = Date.Today.AddDays(361)
@@ -158,6 +163,10 @@ Public Class ConsultaPedTestes
             Assert.Equal({"Deseja Imprimir? ", "[DialogForm]", "[PrintPreviewDialog]"}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(f.btnImprimir)))
             Assert.Equal(20, f.dgv.RowCount)
             Assert.Equal(2, paginas.Length)
+            f.PrintPreviewDialog1.Document.PrintController = New System.Drawing.Printing.StandardPrintController()   ' Mono's preview keeps its own
+            Dim texto As String = Impresso(Sub() f.PrintPreviewDialog1.Document.Print())
+            Assert.Contains("CPED VISUALIZADA 1" & vbLf, texto)
+            Assert.Contains("CPED VISUALIZADA 10", texto)
         Finally
             f.Close()
         End Try
