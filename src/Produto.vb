@@ -328,6 +328,7 @@ Public Class Produto
             ' same text to select the item.
             cmbGrupo.Items.Add(dr("cod_gru") & "   " & dr("grupo"))
         Loop
+        dr.Close()
 
         ' Needs at least one group. With none, index 0 throws here outside any Try and loading
         ' stops.
@@ -478,6 +479,7 @@ Public Class Produto
                 txtMin.Text = 0
                 txtMax.Text = 0
             End If
+            Ds.Close()
 
             ' These are enabled even when no product was found.
             btnExcluir.Enabled = True
@@ -496,6 +498,7 @@ Public Class Produto
             If Dsg.Read Then
                 cmbGrupo.Text = Dsg("cod_gru") & "   " & Dsg("grupo")
             End If
+            Dsg.Close()
         Catch ex As Exception
 
         End Try
@@ -771,6 +774,7 @@ Public Class Produto
                 txtMin.Text = 0
                 txtMax.Text = 0
             End If
+            Ds.Close()
 
             btnExcluir.Enabled = True
             btnAlterar.Enabled = True
@@ -788,6 +792,7 @@ Public Class Produto
             If Dsg.Read Then
                 cmbGrupo.Text = Dsg("cod_gru") & "   " & Dsg("grupo")
             End If
+            Dsg.Close()
         Catch ex As Exception
 
         End Try
@@ -941,6 +946,7 @@ Public Class Produto
                 txtMin.Text = 0
                 txtMax.Text = 0
             End If
+            Ds.Close()
 
             btnExcluir.Enabled = True
             btnAlterar.Enabled = True
@@ -958,6 +964,7 @@ Public Class Produto
             If Dsg.Read Then
                 cmbGrupo.Text = Dsg("cod_gru") & "   " & Dsg("grupo")
             End If
+            Dsg.Close()
         Catch ex As Exception
 
         End Try

@@ -65,6 +65,20 @@ Public Class ProdutoTestes
         End Try
     End Sub
 
+    ''' <summary>Opening, searching and clicking a row leave no reader holding a connection.</summary>
+    <Fact>
+    Public Sub PesquisaECliqueSemVazamento()
+        NovoProduto("PD", "ABRACADEIRA TESTE")
+        SemVazamento(2,
+            Sub()
+                Try
+                    Dispara(Abre("ABRACADEIRA TESTE").dgv, "OnClick", EventArgs.Empty)
+                Finally
+                    Tela().Close()
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub CliqueNaLinhaMostraOutroProduto()
         NovoProduto("P2", "ARRUELA TESTE A")
