@@ -496,7 +496,8 @@ Public Class ClnProduto
     End Sub
 
     ''' <summary>
-    ''' Inserts a product; codigo is an identity, so the Codigo property ("0") is not written.
+    ''' Inserts a product; codigo is an identity, so the Codigo property ("0") is not written and
+    ''' takes the new code after the insert.
     ''' </summary>
     Public Sub Gravar()
 
@@ -510,9 +511,10 @@ Public Class ClnProduto
         strSQL.Append(" (@descricao, @cod_gru, @unidade, @codbarras, @estatus, @observacao, @custo, @venda, @atacado, @icm, @iss, @ipi, @oim, ")
         strSQL.Append(" @margem, @margemvenda, @locacao, @qtd, @qtdmaxima, @qtdminima, @referencia, @cadastro, @campo1, @campo2, @campo3, ")
         strSQL.Append(" @formacalculo, @cod_aux, @tproduto, @cod_ncm, @indncm, @caprod, @estoqueneg, @cfop) ")
+        strSQL.Append(" ; SELECT SCOPE_IDENTITY() AS codigo ")
 
         Dim lObjBanco As New ClConBanco
-        lObjBanco.ExecutaComando(strSQL.ToString, _
+        _Codigo = lObjBanco.RetornaDataSet(strSQL.ToString, _
             New SqlParameter("@descricao", _Descricao), _
             New SqlParameter("@cod_gru", _codigogru), _
             New SqlParameter("@unidade", _Unidade), _
@@ -544,14 +546,14 @@ Public Class ClnProduto
             New SqlParameter("@indncm", ClConBanco.Numero(_indncm)), _
             New SqlParameter("@caprod", _CAProd), _
             New SqlParameter("@estoqueneg", _EstoqueNeg), _
-            New SqlParameter("@cfop", _CFOP))
+            New SqlParameter("@cfop", _CFOP)).Tables(0).Rows(0)("codigo")
 
     End Sub
 
     ''' <summary>
     ''' Updates the product found by Codigo. Stock (qtd, locacao; locked on the screen while
     ''' editing), the registration date, and the columns the screen never loads (ipi, oim,
-    ''' margemvenda, campo1, campo2, campo3, indncm; always sent as 0) are left as stored.
+    ''' margemvenda, campo1, campo2, indncm; always sent as 0) are left as stored.
     ''' </summary>
     Public Sub Alterar()
 
@@ -562,7 +564,7 @@ Public Class ClnProduto
         strSQL.Append(" estatus = @estatus, observacao = @observacao, custo = @custo, venda = @venda, atacado = @atacado, ")
         strSQL.Append(" icm = @icm, iss = @iss, margem = @margem, qtdmaxima = @qtdmaxima, qtdminima = @qtdminima, ")
         strSQL.Append(" referencia = @referencia, formacalculo = @formacalculo, cod_aux = @cod_aux, tproduto = @tproduto, ")
-        strSQL.Append(" cod_ncm = @cod_ncm, caprod = @caprod, estoqueneg = @estoqueneg, cfop = @cfop ")
+        strSQL.Append(" cod_ncm = @cod_ncm, caprod = @caprod, estoqueneg = @estoqueneg, cfop = @cfop, campo3 = @campo3 ")
         strSQL.Append(" WHERE codigo = @codigo ")
 
         Dim lObjBanco As New ClConBanco
@@ -589,6 +591,7 @@ Public Class ClnProduto
             New SqlParameter("@caprod", _CAProd), _
             New SqlParameter("@estoqueneg", _EstoqueNeg), _
             New SqlParameter("@cfop", _CFOP), _
+            New SqlParameter("@campo3", ClConBanco.Numero(_Campo3)), _
             New SqlParameter("@codigo", Trim(_Codigo)))
 
     End Sub

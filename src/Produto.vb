@@ -515,8 +515,9 @@ Public Class Produto
     ''' </summary>
     Private Sub btnGravar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGravar.Click
 
-        ' Insert mode sends code 0. Novo and Duplicar both set mode 1, so a duplicate goes through
-        ' Gravar rather than overwriting the product it was copied from.
+        ' Insert mode sends code 0 and shows the new code after the save. Novo and Duplicar both set
+        ' mode 1, so a duplicate goes through Gravar rather than overwriting the product it was
+        ' copied from.
         If V_TipoGravacao = 1 Then
             txtCodigo.Text = 0
         End If
@@ -579,7 +580,7 @@ Public Class Produto
                 .Cadastro = DateTime.Now.Date()
                 .Campo1 = 0
                 .Campo2 = 0
-                .Campo3 = 0
+                .Campo3 = Trim(txtCampo3.Text)
                 ' First character of the item, which is the code 0 to 6.
                 .FormaCalculo = Trim(Mid(cmbCalFator.Text, 1, 1))
                 .Cod_Aux = Trim(txtCod_Aux.Text)
@@ -597,19 +598,22 @@ Public Class Produto
 
             End With
 
-            ' Exceptions from Gravar and Alterar are caught without a message. The code below
-            ' still locks the fields and reloads the grids, as after a successful save.
+            ' A failed save is shown, and the fields stay open for editing.
+            Dim V_Falhou As Boolean = False
             If V_TipoGravacao = 1 Then
                 Try
                     objProduto.Gravar()
+                    txtCodigo.Text = objProduto.Codigo
                 Catch ex As Exception
-
+                    MessageBox.Show("Não foi possível gravar o produto: " & ex.Message)
+                    V_Falhou = True
                 End Try
             Else
                 Try
                     objProduto.Alterar()
                 Catch ex As Exception
-
+                    MessageBox.Show("Não foi possível gravar o produto: " & ex.Message)
+                    V_Falhou = True
                 End Try
             End If
 
@@ -620,6 +624,7 @@ Public Class Produto
             txtCusto.Text = Replace(txtCusto.Text, ".", ",")
             txtMargem.Text = Replace(txtMargem.Text, ".", ",")
             txtMin.Text = Replace(txtMin.Text, ".", ",")
+            If V_Falhou Then Exit Sub
 
             ' Back to read-only: fields locked, the list enabled again and the action buttons
             ' restored.

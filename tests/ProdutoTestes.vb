@@ -129,6 +129,12 @@ Public Class ProdutoTestes
             Assert.Equal({"P5", "PCT", "2.50", "4.75", "12.00", "5101", "N"}, dados.ItemArray.Select(Function(x) Convert.ToString(x, Globalization.CultureInfo.InvariantCulture)).ToArray())
             Assert.Equal("4,75", f.txtVenda.Text)
             Assert.False(f.btnGravar.Enabled)
+            Dim codigo As String = CStr(Valor("SELECT codigo FROM Produtos WHERE descricao = 'BROCA TESTE NOVA'"))
+            Assert.Equal(codigo, f.txtCodigo.Text)
+            Aperta(f.btnAlterar)
+            f.txtVenda.Text = "5,25"
+            Aperta(f.btnGravar)
+            Assert.Equal(5.25D, CDec(Campo(codigo, "venda")))
         Finally
             f.Close()
         End Try
@@ -142,10 +148,12 @@ Public Class ProdutoTestes
             Aperta(f.btnAlterar)
             f.txtDescricao.Text = "SERRA TESTE FINA"
             f.txtVenda.Text = "15,90"
+            f.txtCampo3.Text = "2,5"
             Aperta(f.btnGravar)
             Assert.Equal("SERRA TESTE FINA", Campo(codigo, "descricao"))
             Assert.Equal(15.9D, CDec(Campo(codigo, "venda")))
             Assert.Equal("I", Campo(codigo, "tproduto"))
+            Assert.Equal(2.5D, CDec(Campo(codigo, "campo3")))
         Finally
             f.Close()
         End Try
@@ -154,15 +162,17 @@ Public Class ProdutoTestes
     <Fact>
     Public Sub DuplicarGravaCopia()
         Dim codigo As String = NovoProduto("P7", "LIXA TESTE")
+        Executa("UPDATE Produtos SET campo3 = 12 WHERE codigo = @c", New SqlParameter("@c", CInt(codigo)))
         Dim f As Produto = Abre("LIXA TESTE")
         Try
             Aperta(f.btnDuplicar)
             f.txtDescricao.Text = "LIXA TESTE 2"
             Aperta(f.btnGravar)
-            Dim copia As DataRow = Tabela("SELECT codigo, cod_gru, venda FROM Produtos WHERE descricao = 'LIXA TESTE 2'").Rows(0)
+            Dim copia As DataRow = Tabela("SELECT codigo, cod_gru, venda, campo3 FROM Produtos WHERE descricao = 'LIXA TESTE 2'").Rows(0)
             Assert.NotEqual(CInt(codigo), copia("codigo"))
             Assert.Equal("P7", copia("cod_gru"))
             Assert.Equal(12.5D, CDec(copia("venda")))
+            Assert.Equal(12D, CDec(copia("campo3")))
         Finally
             f.Close()
         End Try
@@ -242,8 +252,9 @@ Public Class ProdutoTestes
         End Try
     End Sub
 
+    ''' <summary>Gravar asks for the description and the NCM; a save the database refuses is told and the edit stays open.</summary>
     <Fact>
-    Public Sub GravarPedeDescricaoENcm()
+    Public Sub GravarPedeDescricaoENcmEAvisaFalha()
         NovoProduto("PB", "TINTA TESTE")
         Dim f As Produto = Abre("TINTA TESTE")
         Try
@@ -252,6 +263,11 @@ Public Class ProdutoTestes
             f.txtDescricao.Text = "TINTA TESTE AZUL"
             f.txtNcm.Text = "3208"
             Assert.Equal({"Código incorreto"}, Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.btnGravar)))
+            f.txtNcm.Text = "32081010"
+            f.txtVenda.Text = ","
+            Assert.StartsWith("Não foi possível gravar o produto", Assert.Single(Responde(DialogResult.OK, Nothing, Sub() Aperta(f.btnGravar))))
+            Assert.True(f.btnGravar.Enabled)
+            Assert.True(f.txtDescricao.Enabled)
             Assert.Equal(0, Tabela("SELECT codigo FROM Produtos WHERE descricao = 'TINTA TESTE AZUL'").Rows.Count)
         Finally
             f.Close()
