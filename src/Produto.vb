@@ -505,9 +505,8 @@ Public Class Produto
 
         txtNome.Focus()
 
-        ' This runs after the product read, so after loading, cmbTipProd always shows Nacional
-        ' whatever tproduto held.
-        cmbTipProd.SelectedIndex = 0
+        ' With no product read, cmbTipProd starts at Nacional.
+        If txtCodigo.Text = "" Then cmbTipProd.SelectedIndex = 0
     End Sub
 
     ''' <summary>
@@ -1202,21 +1201,21 @@ Public Class Produto
     ''' <summary>
     ''' An empty or negative margin becomes 0 and leaves Venda as it was. Otherwise Venda = Custo ×
     ''' (1 + Margem / 100): Custo 10 and Margem 25 give 12.5. CDbl reads the comma decimal through
-    ''' the current culture and throws if txtCusto is empty or not a number.
+    ''' the current culture; an empty or non-numeric txtCusto leaves Venda as it was.
     ''' </summary>
     Private Sub txtMargem_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtMargem.Validating
 
         If txtMargem.Text = "" Or Val(txtMargem.Text) < 0 Then
             txtMargem.Text = 0
-        Else
+        ElseIf IsNumeric(txtCusto.Text) Then
             txtVenda.Text = CDbl(txtCusto.Text) * (CDbl(txtMargem.Text) / 100 + 1)
         End If
 
     End Sub
 
     ''' <summary>
-    ''' Locks the fields and enables the list again. The field values are not reloaded, so edits
-    ''' stay on screen until a row is clicked.
+    ''' Locks the fields, enables the list again and restores the buttons as after a save. The field
+    ''' values are not reloaded, so edits stay on screen until a row is clicked.
     ''' </summary>
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
 
@@ -1247,6 +1246,11 @@ Public Class Produto
         txtNcm.Enabled = False
         txtCAProd.Enabled = False
         dgv.Enabled = True
+        btnGravar.Enabled = False
+        btnNovo.Enabled = True
+        btnExcluir.Enabled = True
+        btnAlterar.Enabled = True
+        btnDuplicar.Enabled = True
 
     End Sub
 

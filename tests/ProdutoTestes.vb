@@ -140,17 +140,22 @@ Public Class ProdutoTestes
         End Try
     End Sub
 
+    ''' <summary>Opening the screen shows the first product of the list (this one, imported); Alterar saves it as such.</summary>
     <Fact>
     Public Sub AlterarGravaProduto()
-        Dim codigo As String = NovoProduto("P6", "SERRA TESTE")
-        Dim f As Produto = Abre("SERRA TESTE")
+        Dim codigo As String = NovoProduto("P6", "0 SERRA TESTE")
+        Formularios.Login.wAcesso = "5"
+        Dim f As Produto = Tela()
+        f.Show()
         Try
+            Assert.Equal(codigo, f.txtCodigo.Text)
+            Assert.Equal("Importado", f.cmbTipProd.Text)
             Aperta(f.btnAlterar)
-            f.txtDescricao.Text = "SERRA TESTE FINA"
+            f.txtDescricao.Text = "0 SERRA TESTE FINA"
             f.txtVenda.Text = "15,90"
             f.txtCampo3.Text = "2,5"
             Aperta(f.btnGravar)
-            Assert.Equal("SERRA TESTE FINA", Campo(codigo, "descricao"))
+            Assert.Equal("0 SERRA TESTE FINA", Campo(codigo, "descricao"))
             Assert.Equal(15.9D, CDec(Campo(codigo, "venda")))
             Assert.Equal("I", Campo(codigo, "tproduto"))
             Assert.Equal(2.5D, CDec(Campo(codigo, "campo3")))
@@ -204,6 +209,8 @@ Public Class ProdutoTestes
             Aperta(f.btnCancelar)
             Assert.False(f.txtDescricao.Enabled)
             Assert.True(f.dgv.Enabled)
+            Assert.False(f.btnGravar.Enabled)
+            Assert.True(f.btnAlterar.Enabled)
         Finally
             Aperta(f.btnSair)
         End Try
@@ -238,6 +245,9 @@ Public Class ProdutoTestes
             Aperta(f.btnAlterar)
             f.txtCusto.Text = "10"
             f.txtMargem.Text = "25"
+            Dispara(f.txtMargem, "OnValidating", New ComponentModel.CancelEventArgs())
+            Assert.Equal("12,5", f.txtVenda.Text)
+            f.txtCusto.Text = ""
             Dispara(f.txtMargem, "OnValidating", New ComponentModel.CancelEventArgs())
             Assert.Equal("12,5", f.txtVenda.Text)
             f.txtMargem.Text = "-3"
