@@ -1,6 +1,10 @@
 Public Class GerPar
 
     Private Sub btnGerarPar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGerarPar.Click
+        If Not IsNumeric(txtParcela.Text) OrElse Not IsNumeric(txtQtd.Text) OrElse txtQtd.Text <= 0 Then
+            MessageBox.Show("Informe o valor e a quantidade das parcelas")
+            Exit Sub
+        End If
         Dim opcao As Integer
         opcao = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", txtQtd.Text & " Parcelas de " & txtParcela.Text, MessageBoxButtons.YesNo)
         ' 6 is DialogResult.Yes.
@@ -38,8 +42,10 @@ Public Class GerPar
                 End While
                 MessageBox.Show("Parcelas Geradas", "")
             End If
+        Else
+            ' No keeps the window and what was typed.
+            Exit Sub
         End If
-        ' Runs even when the user answers No.
         ContasR.CarregaGrid()
         Me.Close()
     End Sub

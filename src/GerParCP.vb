@@ -4,6 +4,10 @@ Public Class GerParCP
 
         If txtDescricao.Text.Length < 1 Then
             MessageBox.Show("É necessário informar a descrição")
+            Exit Sub
+        ElseIf Not IsNumeric(txtParcela.Text) OrElse Not IsNumeric(txtQtd.Text) OrElse CDbl(txtQtd.Text) <= 0 Then
+            MessageBox.Show("Informe o valor e a quantidade das parcelas")
+            Exit Sub
         Else
 
             Dim aux As Integer = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", CStr(txtQtd.Text) + " Parcelas de " + CStr(txtParcela.Text), MessageBoxButtons.YesNo)
@@ -21,7 +25,7 @@ Public Class GerParCP
                     valor = Replace(valor, ",", ".")
 
                     ' Counts down the text box itself, so a fractional count runs extra times: 2,5
-                    ' gives three installments. Zero saves nothing but still reports success.
+                    ' gives three installments.
                     Do While CDbl(txtQtd.Text) > 0
 
                         Dim contas As New ClnContas
@@ -51,11 +55,13 @@ Public Class GerParCP
 
                 End If
 
+            Else
+                ' No keeps the window and what was typed.
+                Exit Sub
             End If
 
         End If
 
-        ' Runs on every path, so an empty description or answering No also closes the window.
         ContasP.CarregaGrid()
         Me.Close()
 

@@ -39,7 +39,38 @@ Public Class GerParTestes
         End Try
     End Sub
 
-    ''' <summary>GerParCP refuses a blank description; with one it writes the supplier's instalments.</summary>
+    ''' <summary>GerPar with an empty value or a count of 0, or answered No, keeps the window and what was
+    ''' typed, and writes nothing.</summary>
+    <Fact>
+    Public Sub GerParRecusaSemFechar()
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj) VALUES ('GERPAR RECUSA', '998')")
+        Dim cod As Integer = CInt(Valor("SELECT MAX(cod_cli) FROM cliente WHERE Nome = 'GERPAR RECUSA'"))
+        Dim pai As ContasR = Global.PrivoVia.My.MyProject.Forms.ContasR
+        pai.Show()
+        pai.dgvClientes.DataSource = (New clnClientes).ListaCli("GERPAR RECUSA").Tables(0)
+        Dim f As GerPar = Global.PrivoVia.My.MyProject.Forms.GerPar
+        Try
+            f.Show()
+            f.txtDescricao.Text = "ENTRADA"
+            f.txtParcela.Text = ""
+            f.txtQtd.Text = "2"
+            Assert.Equal({"Informe o valor e a quantidade das parcelas"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            f.txtParcela.Text = "80,00"
+            f.txtQtd.Text = "0"
+            Assert.Equal({"Informe o valor e a quantidade das parcelas"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            f.txtQtd.Text = "2"
+            Assert.Equal({"Confirma os Dados para Gerar as Parcelas? "}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            Assert.False(f.IsDisposed)
+            Assert.Equal({"ENTRADA", "80,00", "2"}, {f.txtDescricao.Text, f.txtParcela.Text, f.txtQtd.Text})
+            Assert.Equal(0, Linhas("SELECT data FROM ContasR WHERE codigo = @c", cod).Rows.Count)
+        Finally
+            If Not f.IsDisposed Then f.Close()
+            pai.Close()
+        End Try
+    End Sub
+
+    ''' <summary>GerParCP refuses a blank description or a count that is no number, and a No to its question, keeping
+    ''' the window and what was typed; confirmed, it writes the supplier's instalments.</summary>
     <Fact>
     Public Sub GerParCPExigeDescricaoEGeraParcelas()
         Executa("INSERT INTO Fornecedor (nome) VALUES ('GERPARCP FORNECEDOR')")
@@ -51,14 +82,18 @@ Public Class GerParTestes
         Try
             f.Show()
             Assert.Equal("GERPARCP FORNECEDOR", f.lblCliente.Text)
-            Assert.Equal({"É necessário informar a descrição"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
-            f = Global.PrivoVia.My.MyProject.Forms.GerParCP
-            f.Show()
             f.txtDocumento.Text = "NF 12"
+            Assert.Equal({"É necessário informar a descrição"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            Assert.False(f.IsDisposed)
             f.txtDescricao.Text = "ALUGUEL TENDA"
-            f.txtQtd.Text = "2"
+            f.txtQtd.Text = "dois"
             f.txtParcela.Text = "1200,50"
+            Assert.Equal({"Informe o valor e a quantidade das parcelas"}, Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            f.txtQtd.Text = "2"
             f.dtpData.Value = New Date(2025, 6, 10)
+            Assert.Equal({"Confirma os Dados para Gerar as Parcelas? "}, Responde(DialogResult.No, Nothing, Sub() Formularios.Clica(f.btnGerarPar)))
+            Assert.Equal({"NF 12", "ALUGUEL TENDA", "2"}, {f.txtDocumento.Text, f.txtDescricao.Text, f.txtQtd.Text})
+            Assert.Equal(0, Linhas("SELECT data FROM ContasP WHERE codigo = @c", cod).Rows.Count)
             Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(f.btnGerarPar))
             Dim t As DataTable = Linhas("SELECT data, valor, tipodoc FROM ContasP WHERE codigo = @c ORDER BY data", cod)
             Assert.Equal(2, t.Rows.Count)
