@@ -73,6 +73,7 @@ Partial Public Class Clientes
 
                 End Try
             End If
+            reg.Close()
 
         Catch ex As Exception
 
@@ -121,6 +122,7 @@ Partial Public Class Clientes
                 End Try
 
             End If
+            reg.Close()
 
             txtCredito.Enabled = False 'não permite alteração do credito direto na tela
             txtDesconto.Enabled = False
@@ -201,6 +203,7 @@ Partial Public Class Clientes
 
                 End Try
             End If
+            reg.Close()
 
 
             txtCredito.Enabled = False 'não permite alteração do credito direto na tela
@@ -283,10 +286,10 @@ Partial Public Class Clientes
                 cmbForma.Items.Add(regform.Item("codigo") & "  " & regform.Item("forma"))
             End If
         End While
+        regform.Close()
 
-        ' Throws outside any Try unless at least one payment form is active ("A") with type "V",
-        ' which aborts the rest of the load.
-        cmbForma.SelectedIndex = 0
+        ' Left empty when no payment form is active ("A") with type "V"; btnConfirma asks for one.
+        If cmbForma.Items.Count > 0 Then cmbForma.SelectedIndex = 0
 
         ' The grid must be filled before its CurrentRow is read below. With an empty grid,
         ' CurrentRow is Nothing and the load is skipped by the Catch.
@@ -328,6 +331,7 @@ Partial Public Class Clientes
 
                 End Try
             End If
+            reg.Close()
 
 
         Catch ex As Exception

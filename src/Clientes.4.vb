@@ -90,6 +90,7 @@ Partial Public Class Clientes
                 dtreader1 = general.PesqForma(Trim(cmbForma.Text.Substring(0, 2)))
                 ' With no matching payment method the bank stays "0".
                 If dtreader1.Read Then wbanco = dtreader1("banco")
+                dtreader1.Close()
                 Dim cBancos As ClnBancos = New ClnBancos
                 With cBancos
                     .Registro = dtpRecebido.Text

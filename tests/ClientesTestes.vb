@@ -50,6 +50,41 @@ Public Class ClientesTestes
         End Try
     End Sub
 
+    ''' <summary>With no active sales payment form the screen still loads, and below level 3 it still
+    ''' locks edit and delete.</summary>
+    <Fact>
+    Public Sub AbreSemFormaDePagamentoAtiva()
+        NovoCliente("CLISEMFORMA")
+        Executa("UPDATE FormaPgto SET estatus = 'X' WHERE estatus = 'A' AND tipoforma = 'V'")
+        Formularios.Login.wAcesso = "1"
+        Dim f As Clientes = Global.PrivoVia.My.MyProject.Forms.Clientes
+        Try
+            f.Show()
+            Assert.Equal(0, f.cmbForma.Items.Count)
+            Assert.False(f.btnAlterar.Enabled)
+            Assert.False(f.btnExcluir.Enabled)
+        Finally
+            Executa("UPDATE FormaPgto SET estatus = 'A' WHERE estatus = 'X'")
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Opening the screen, clicking a customer, a tab and a double click leave no reader open.</summary>
+    <Fact>
+    Public Sub TelaNaoDeixaLeitoresAbertos()
+        NovoCliente("CLILEITOR")
+        SemVazamento(2,
+            Sub()
+                Dim f As Clientes = Abre("CLILEITOR")
+                Try
+                    Dispara(f.TabControl1, "OnClick")
+                    Dispara(f.dgv, "OnDoubleClick")
+                Finally
+                    f.Close()
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub NovoEGravarInsereCliente()
         Dim f As Clientes = Abre("CLINOVO")
