@@ -38,8 +38,8 @@ Partial Public Class Clientes
     End Sub
     Private Sub CarregaGrid3()
 
-        ' Any failure here is swallowed, including having no current customer row, and the overdue
-        ' loop below still runs on whatever rows the grid holds.
+        ' A failure here, such as having no current customer row, empties the grid, so the overdue
+        ' loop below and the total run on no rows.
         Try
             Dim Conta As New ClnContas
             ' Cell index 4 of the selected customer row is the key passed to the receivables
@@ -86,7 +86,7 @@ Partial Public Class Clientes
             End With
 
         Catch ex As Exception
-
+            Me.dgvContasR.DataSource = Nothing
         End Try
 
         ' The counters are form-level fields, so they are reset here before every recalculation.
@@ -171,7 +171,7 @@ Partial Public Class Clientes
             End With
 
         Catch ex As Exception
-
+            Me.dgvCtaPagas.DataSource = Nothing
         End Try
 
     End Sub

@@ -59,12 +59,12 @@ Partial Public Class Clientes
                 txtCredito.Text = reg.Item("credito")
                 txtDesconto.Text = reg.Item("desconto")
                 cmbRamoAtiv.Text = reg.Item("ramoatividade")
-                ' Birth date and history have their own Try, so a failure there leaves only that
-                ' field unchanged and the rest still loads.
+                ' Birth date and history have their own Try, so the rest still loads; a customer
+                ' without a birth date shows today, not the previous customer's.
                 Try
                     dtpNascimento.Text = Format((reg.Item("nascimento")), "dd/MM/yyyy")
                 Catch ex As Exception
-
+                    dtpNascimento.Value = Date.Today
                 End Try
 
                 Try
@@ -112,7 +112,7 @@ Partial Public Class Clientes
                 Try
                     dtpNascimento.Text = Format((reg.Item("nascimento")), "dd/MM/yyyy")
                 Catch ex As Exception
-
+                    dtpNascimento.Value = Date.Today
                 End Try
 
                 Try
@@ -194,7 +194,7 @@ Partial Public Class Clientes
                 Try
                     dtpNascimento.Text = Format((reg.Item("nascimento")), "dd/MM/yyyy")
                 Catch ex As Exception
-
+                    dtpNascimento.Value = Date.Today
                 End Try
 
                 Try

@@ -50,6 +50,32 @@ Public Class ClientesTestes
         End Try
     End Sub
 
+    ''' <summary>A search that finds no customer empties both account grids and the open total, and a
+    ''' customer without a birth date does not show (nor, saved, take) the one clicked before.</summary>
+    <Fact>
+    Public Sub OutroClienteNaoHerdaDadosDoAnterior()
+        Dim cod As String = NovoCliente("CLIHERDA COM")
+        Executa("UPDATE cliente SET nascimento = @n WHERE cod_cli = @c", New SqlParameter("@n", New Date(1990, 5, 17)), New SqlParameter("@c", CInt(cod)))
+        NovaConta(cod, 40D, Date.Today.AddDays(5), "911")
+        NovaConta(cod, 25D, New Date(2024, 2, 10), "912", "P")
+        NovoCliente("CLIHERDA SEM")
+        Dim f As Clientes = Abre("CLIHERDA COM")
+        Try
+            Assert.Equal({1, 1}, {f.dgvContasR.RowCount, f.dgvCtaPagas.RowCount})
+            Assert.Equal(New Date(1990, 5, 17), f.dtpNascimento.Value.Date)
+            f.txtNomes.Text = "CLIHERDA NINGUEM"
+            Assert.Equal({0, 0}, {f.dgvContasR.RowCount, f.dgvCtaPagas.RowCount})
+            Assert.Equal("Contas em Aberto --> " & Format(0, "c2"), f.TabPage3.Text)
+            f.txtNomes.Text = "CLIHERDA SEM"
+            Dispara(f.dgv, "OnClick")
+            Formularios.Clica(f.btnAlterar)
+            Formularios.Clica(f.btnGravar)
+            Assert.NotEqual(New Date(1990, 5, 17), CDate(Valor("SELECT nascimento FROM cliente WHERE Nome = 'CLIHERDA SEM'")).Date)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ''' <summary>With no active sales payment form the screen still loads, and below level 3 it still
     ''' locks edit and delete.</summary>
     <Fact>
