@@ -109,6 +109,7 @@ Partial Public Class Clientes
                 Try
                     cBancos.GraLancFolhaCaixa()
                 Catch ex As Exception
+                    MessageBox.Show("Ocorreu um erro, Efetuar o lançamento no Banco manualmente.. " & ex.Message)
                 End Try
             End If
             GC.Collect()
@@ -308,6 +309,7 @@ Partial Public Class Clientes
   End Sub
 
   Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    If dgv.RowCount - 1 < 0 Then Exit Sub
     Dim cliente As clnClientes = New clnClientes
     With cliente
       .Historico = txtHistorico.Text
@@ -316,9 +318,9 @@ Partial Public Class Clientes
     End With
     Try
       cliente.AtuHistorico()
+      MessageBox.Show("Histórico Atualizado")
     Catch ex As Exception
-
+      MessageBox.Show("Ocorreu um erro, Histórico não atualizado.. " & ex.Message)
     End Try
-    MessageBox.Show("Histórico Atualizado")
   End Sub
 End Class

@@ -193,6 +193,29 @@ Public Class ClientesTestes
         End Try
     End Sub
 
+    ''' <summary>When the bank entry cannot be written the user is told, and the rest of the receipt stands.</summary>
+    <Fact>
+    Public Sub RecebimentoAvisaFalhaDoLancamentoNoBanco()
+        Dim cod As String = NovoCliente("CLIBANCO REC")
+        NovaConta(cod, 60D, Date.Today.AddDays(10), "511")
+        Executa("CREATE TRIGGER FolhaCaixaRecusa BEFORE INSERT ON FolhaCaixa BEGIN SELECT RAISE(ABORT, 'FolhaCaixa fora do ar'); END")
+        Dim f As Clientes = Nothing
+        Try
+            f = Abre("CLIBANCO REC")
+            Dispara(f.dgvContasR, "OnDoubleClick")
+            Formularios.Clica(f.btnPgtoPar)
+            f.cmbForma.SelectedItem = "71  PIX CLIENTES"
+            f.txtValRec.Text = "60"
+            Dim textos As List(Of String) = Responde(DialogResult.OK, Nothing, Sub() Formularios.Clica(f.btnConfirma))
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("FolhaCaixa fora do ar", textos(0))
+            Assert.Equal(1, f.dgvCtaPagas.RowCount)
+        Finally
+            Executa("DROP TRIGGER FolhaCaixaRecusa")
+            If f IsNot Nothing Then f.Close()
+        End Try
+    End Sub
+
     ''' <summary>Two ticked items (100 + 80) and 150,50 received: the first is settled at 100, the second
     ''' gets the 50,50 left, and answering Yes keeps the 29,50 difference as a new open item.</summary>
     <Fact>
@@ -272,6 +295,30 @@ Public Class ClientesTestes
             f.Close()
         End Try
     End Sub
+
+    ''' <summary>Notes with no customer found are not saved anywhere; a save that fails says so instead of
+    ''' "Histórico Atualizado".</summary>
+    <Fact>
+    Public Sub AnotacoesSemClienteOuComFalha()
+        NovoCliente("CLINOTA FALHA")
+        Executa("CREATE TRIGGER ClienteRecusa BEFORE UPDATE OF Historico ON cliente BEGIN SELECT RAISE(ABORT, 'cliente fora do ar'); END")
+        Dim f As Clientes = Nothing
+        Try
+            f = Abre("CLINOTA NINGUEM")
+            f.txtHistorico.Text = "Sem cliente"
+            Assert.Empty(Responde(DialogResult.OK, Nothing, Sub() Formularios.Clica(f.Button1)))
+            f.txtNomes.Text = "CLINOTA FALHA"
+            Dispara(f.dgv, "OnClick")
+            f.txtHistorico.Text = "Nao gravada"
+            Dim textos As List(Of String) = Responde(DialogResult.OK, Nothing, Sub() Formularios.Clica(f.Button1))
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("cliente fora do ar", textos(0))
+        Finally
+            Executa("DROP TRIGGER ClienteRecusa")
+            If f IsNot Nothing Then f.Close()
+        End Try
+    End Sub
+
     ''' <summary>Abrir Contratos shows the items of the orders behind the customer's receivables.</summary>
     <Fact>
     Public Sub FichaMostraContratosDoCliente()
