@@ -129,6 +129,7 @@ Partial Public Class Cupom
         Else
             txtTotal.Text = 0
         End If
+        p.Close()
 
         Dim dvenda As New ClnVendas
         Dim d As SqlDataReader = dvenda.PesquisaVenda(txtPedido.Text)
@@ -138,6 +139,7 @@ Partial Public Class Cupom
         Else
             pdesc = 0
         End If
+        d.Close()
         ' A negative order discount counts as 0, so it can never raise the total.
         If pdesc < 0 Then
             pdesc = 0

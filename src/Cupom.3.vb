@@ -68,6 +68,7 @@ Partial Public Class Cupom
                 txtNumNota.Text = readempre("NumNFe") + 1
                 lblCondNFe.Text = readempre("modonfe")
             End If
+            readempre.Close()
         Catch ex As Exception
             MessageBox.Show("Acesso negado..")
         End Try
@@ -205,6 +206,7 @@ Partial Public Class Cupom
                             Catch ex As Exception
                             End Try
                         End If
+                        readncm.Close()
                         If wTotTrib = 0 Then wTotTrib = "0.00"
                         wdados = wdados + 1
                     Loop
@@ -216,6 +218,7 @@ Partial Public Class Cupom
                     txtPedido.Enabled = True
                     txtPedido.Focus()
                 End If
+                readvendas.Close()
             End If
         End If
         ' Runs for every key, after the Enter handling: a period becomes a comma, a second comma
@@ -264,6 +267,7 @@ Partial Public Class Cupom
                         txtEmailCli.Text = Login.wwwtxtEmail
                     End Try
                 End If
+                readcli.Close()
             End If
             ' Any buyer change resets the validation state, so the invoice has to be validated
             ' again.

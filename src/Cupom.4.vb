@@ -93,6 +93,7 @@ Partial Public Class Cupom
                         txtEmailCli.Text = Login.wwwtxtEmail
                     End Try
                 End If
+                dr.Close()
                 wdados = 0
                 ' The sum starts from zero: Gerar and Validar leave their own sum in wTotTrib.
                 wTotTrib = 0
@@ -113,6 +114,7 @@ Partial Public Class Cupom
                         End Try
 
                     End If
+                    cmd.Close()
                     If wTotTrib = 0 Then wTotTrib = "0.00"
                     wdados = wdados + 1
                 Loop
@@ -142,6 +144,7 @@ Partial Public Class Cupom
                 txtPedido.Enabled = True
                 txtPedido.Focus()
             End If
+            dr1.Close()
 
         End If
 

@@ -322,6 +322,7 @@ Partial Public Class Cupom
                             vICMS = "0.00"
                         End Try
                     End If
+                    rvReaderI.Close()
                     If vICMS = 0 Then
                         vICMS = "0.00"
                     End If
@@ -527,6 +528,7 @@ Partial Public Class Cupom
 
                 Dim rvclnempresa As New ClnVendas
                 Dim rvreaderempresa As SqlDataReader = rvclnempresa.VerifiEmp("")
+                rvreaderempresa.Close()
 
                 Try
                     With rvclnempresa
@@ -550,6 +552,7 @@ Partial Public Class Cupom
                         txtNumNota.Text = rvReadEnviaPed("NumNFe") + 1
                         lblCondNFe.Text = rvReadEnviaPed("modonfe")
                     End If
+                    rvReadEnviaPed.Close()
                 Catch ex As Exception
                     MessageBox.Show("Acesso negado..")
                 End Try

@@ -276,6 +276,7 @@ Partial Public Class Cupom
                                             wTotalProd = "0.00"
                                         End Try
                                     End If
+                                    readerNCM.Close()
                                     If wTotalProd = 0 Then wTotalProd = "0.00"
                                     ' Rows with zero or negative quantity are left out of the XML.
                                     ' nItem still follows the grid index, so item numbers can have

@@ -563,6 +563,25 @@ Public Class CupomTestes
         Assert.Contains("filename=NFe" & chave & "-procNFe.xml", EnviaNFe())
     End Sub
 
+    ''' <summary>Each job closes the readers it opens: the screen, an order by number and by
+    ''' double-click, the buyer by document, Validar and Gerar run on a pool of three connections.</summary>
+    <Fact>
+    Public Sub TrabalhosFechamOsLeitores()
+        NovoCliente("33698027089", "COMPRADOR LEITORES")
+        Dim numero = NovoPedido("33698027089", Date.Today, "I", 100)
+        NovoItem(numero, "2009001", 10, 2, 30)
+        NovoItem(numero, "2009002", 5, 1, 40)
+        SemVazamento(2, Sub()
+                            Tela.Close()
+                            Abre(numero)
+                        End Sub)
+        SemVazamento(2, Sub() EnterNoDocumento())
+        SemVazamento(2, Sub() DuploClique(numero))
+        ParaEmitir(numero)
+        SemVazamento(2, Sub() Assert.Empty(Clica(Tela.btnValidar)))
+        SemVazamento(1, Sub() noPrograma.Add("NFe" & Clica(Tela.btnGerNFe).Single().Split(" "c)(1) & ".xml"))
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
