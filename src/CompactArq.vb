@@ -70,6 +70,7 @@ Public Class CompactArq
             If wP.Read Then
                 wNomeEmpresa = wP("razao")
             End If
+            wP.Close()
 
         Catch ex As Exception
             wNomeEmpresa = "Contoso Sistemas Ltda"
@@ -103,6 +104,7 @@ Public Class CompactArq
         If wV.Read Then
             wLotesVdaS = wV("Total")
         End If
+        wV.Close()
 
         ' Nome do Arquivo não pode ser o mesmo da pasta para não gerar erro.
         Dim wLocalBk As String = Application.StartupPath
@@ -120,10 +122,10 @@ Public Class CompactArq
         wpastaCFes = wLocalBk.Substring(0, 3) & cmbMes.Text & Trim(cmbAno.Text) & "\"
 
         Try
-            ' A path shorter than 33 characters leaves this folder empty, so the NFe zip and its
-            ' attachment both fail silently and the mail carries only the CFe archive. Example:
-            ' year "19", month "03-Março" ends in "Enviado\Autorizados\201903\".
-            wpastaNFes = Login.wLocalNFe.Substring(0, 33) & "Enviado\Autorizados\20" & Trim(cmbAno.Text) & cmbMes.Text.Substring(0, 2) & "\"
+            ' The UniNFe company folder is taken as Login takes it for the authorised XMLs (the
+            ' first 33 characters of the send folder). Example: year "19", month "03-Março" ends
+            ' in "Enviado\Autorizados\201903\".
+            wpastaNFes = Mid(Login.wLocalNFe, 1, 33) & "Enviado\Autorizados\20" & Trim(cmbAno.Text) & cmbMes.Text.Substring(0, 2) & "\"
         Catch er As Exception
 
         End Try
@@ -164,13 +166,14 @@ Public Class CompactArq
                 sfdPOS.FileName = wArqZipNFe
                 OSPr.Save(sfdPOS.FileName)
             End Using
+            MessageBox.Show("Os arquivos SATs e NFes foram Compactados. " & vbNewLine & _
+                            "Após clicar no Botão OK será inciado a Transferência dos arquivos compactados.", _
+                            "* Transferência *")
         Catch ex As Exception
-
+            MessageBox.Show("Os arquivos NFes não foram compactados: " & ex.Message & vbNewLine & _
+                            "Após clicar no Botão OK será inciado a Transferência dos arquivos SATs.", _
+                            "* Transferência *")
         End Try
-
-        MessageBox.Show("Os arquivos SATs e NFes foram Compactados. " & vbNewLine & _
-                        "Após clicar no Botão OK será inciado a Transferência dos arquivos compactados.", _
-                        "* Transferência *")
 
         ' Envio do E-mail
         Dim wMsg As New MailMessage

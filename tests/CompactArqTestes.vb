@@ -88,4 +88,43 @@ Public Class CompactArqTestes
         End Try
     End Sub
 
+    ''' <summary>With no NF-e folder for the month (here the UniNFe send folder is a short path),
+    ''' Transmitir says the NF-e files were not compressed and still mails the CF-e archive. Each run
+    ''' closes the readers it opens (three runs on a pool of three connections).</summary>
+    <Fact>
+    Public Sub TransmitirSemPastaDasNFeAvisaEEnviaOsSATs()
+        Dim programa As String = Application.StartupPath
+        Dim cfes As String = Path.Combine(programa, "CFes")
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtEmail = "loja@empresa.example"
+        Formularios.Login.wEmailFiscal = "contador@empresa.example"
+        Formularios.Login.wLocalNFe = "/tmp/nfe-" & Guid.NewGuid.ToString("N").Substring(0, 8) & "/Envio"
+        Dim antes As String() = Directory.GetFiles(programa, "SU*.zip")
+        Directory.CreateDirectory(cfes)
+        Dim copia As String = Nothing
+        Dim textos As List(Of String) = Nothing
+        Dim email As String = Nothing
+        Try
+            SemVazamento(3, Sub()
+                                Dim f As CompactArq = Abre()
+                                f.cmbAno.SelectedItem = Format(Date.Today, "yy")
+                                f.cmbMes.SelectedIndex = Date.Today.Month - 1
+                                copia = programa.Substring(0, 3) & f.cmbMes.Text & Format(Date.Today, "yy")
+                                email = Mensagem(Sub() textos = Responde(DialogResult.Cancel, Nothing, Sub() Aperta(f.Button1)))
+                            End Sub)
+            Assert.Equal(3, textos.Count)
+            Assert.StartsWith("Os arquivos NFes não foram compactados: ", textos(1))
+            Assert.Equal("Arquivo Enviado com sucesso", textos(2))
+            Assert.Contains("filename=SUCFe", email)
+            Assert.DoesNotContain("filename=SUNFe", email)
+        Finally
+            Directory.Delete(cfes, True)
+            If copia IsNot Nothing AndAlso Directory.Exists(copia) Then Directory.Delete(copia, True)
+            For Each zip As String In Directory.GetFiles(programa, "SU*.zip").Except(antes)
+                File.Delete(zip)
+            Next
+        End Try
+    End Sub
+
 End Class
