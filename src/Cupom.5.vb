@@ -241,13 +241,13 @@ Partial Public Class Cupom
 
                 infNFe = infNFe & "      <emit>" & vbCrLf
                 infNFe = infNFe & "         <CNPJ>" & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "</CNPJ>" & vbCrLf
-                infNFe = infNFe & "         <xNome>" & Trim(Login.wEmpreRazao) & "</xNome>" & vbCrLf
-                infNFe = infNFe & "         <xFant>" & Trim(Login.wEmpreNome) & "</xFant>" & vbCrLf
+                infNFe = infNFe & "         <xNome>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpreRazao)) & "</xNome>" & vbCrLf
+                infNFe = infNFe & "         <xFant>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpreNome)) & "</xFant>" & vbCrLf
                 infNFe = infNFe & "         <enderEmit>" & vbCrLf
-                infNFe = infNFe & "            <xLgr>" & Trim(Login.wEmpEnder) & "</xLgr>" & vbCrLf
+                infNFe = infNFe & "            <xLgr>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpEnder)) & "</xLgr>" & vbCrLf
                 infNFe = infNFe & "            <nro>.</nro>" & vbCrLf
                 infNFe = infNFe & "            <xCpl>0</xCpl>" & vbCrLf
-                infNFe = infNFe & "            <xBairro>" & Login.wEmpBairro & "</xBairro>" & vbCrLf
+                infNFe = infNFe & "            <xBairro>" & System.Security.SecurityElement.Escape(Login.wEmpBairro) & "</xBairro>" & vbCrLf
                 infNFe = infNFe & "            <cMun>" & Login.wEmpcMuniFG & "</cMun>" & vbCrLf
                 infNFe = infNFe & "            <xMun>" & Login.wEmpMunicipio & "</xMun>" & vbCrLf
                 infNFe = infNFe & "            <UF>SP</UF>" & vbCrLf
@@ -286,7 +286,7 @@ Partial Public Class Cupom
                     infNFe = infNFe & "            <xLgr>" & Trim(txtNFeEnd.Text.Replace("&", "e").Replace("'", "")) & "</xLgr>" & vbCrLf
                     infNFe = infNFe & "            <nro>0</nro>" & vbCrLf
                     infNFe = infNFe & "            <xCpl>0</xCpl>" & vbCrLf
-                    infNFe = infNFe & "            <xBairro>" & Trim(txtNFeBai.Text.Replace("  ", "")) & "</xBairro>" & vbCrLf
+                    infNFe = infNFe & "            <xBairro>" & System.Security.SecurityElement.Escape(Trim(txtNFeBai.Text.Replace("  ", ""))) & "</xBairro>" & vbCrLf
                     infNFe = infNFe & "            <cMun>" & txtNFeCMu.Text & "</cMun>" & vbCrLf
                     infNFe = infNFe & "            <xMun>" & Trim(txtNFeMun.Text.Replace("  ", "")) & "</xMun>" & vbCrLf
                     infNFe = infNFe & "            <UF>" & Trim(txtNFeUF.Text.Replace("  ", "")) & "</UF>" & vbCrLf
@@ -339,7 +339,7 @@ Partial Public Class Cupom
                             infNFe = infNFe & "            <cEAN/>" & vbCrLf
                         End If
 
-                        infNFe = infNFe & "            <xProd>" & CType(dgvItens.Rows(wdados).Cells(1).Value, String).Replace("  ", "") & "</xProd>" & vbCrLf
+                        infNFe = infNFe & "            <xProd>" & System.Security.SecurityElement.Escape(CType(dgvItens.Rows(wdados).Cells(1).Value, String).Replace("  ", "")) & "</xProd>" & vbCrLf
                         infNFe = infNFe & "            <NCM>" & CType(dgvItens.Rows(wdados).Cells(12).Value, String) & "</NCM>" & vbCrLf
                         If cmbNatOper.Text = "Devolução de Mercadorias" Then
                             infNFe = infNFe & "            <CFOP>" & CType(dgvItens.Rows(wdados).Cells(18).Value, String).Substring(0, 4) & "</CFOP>" & vbCrLf

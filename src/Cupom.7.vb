@@ -198,13 +198,13 @@ Partial Public Class Cupom
                                 xAux &= "      </ide>" & vbNewLine
                                 xAux &= "      <emit>" & vbNewLine
                                 xAux &= "         <CNPJ>" & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "</CNPJ>" & vbNewLine
-                                xAux &= "         <xNome>" & Trim(Login.wEmpreRazao) & "</xNome>" & vbNewLine
-                                xAux &= "         <xFant>" & Trim(Login.wEmpreNome) & "</xFant>" & vbNewLine
+                                xAux &= "         <xNome>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpreRazao)) & "</xNome>" & vbNewLine
+                                xAux &= "         <xFant>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpreNome)) & "</xFant>" & vbNewLine
                                 xAux &= "         <enderEmit>" & vbNewLine
-                                xAux &= "            <xLgr>" & Trim(Login.wEmpEnder) & "</xLgr>" & vbNewLine
+                                xAux &= "            <xLgr>" & System.Security.SecurityElement.Escape(Trim(Login.wEmpEnder)) & "</xLgr>" & vbNewLine
                                 xAux &= "            <nro>0</nro>" & vbNewLine
                                 xAux &= "            <xCpl>0</xCpl>" & vbNewLine
-                                xAux &= "            <xBairro>" & Login.wEmpBairro & "</xBairro>" & vbNewLine
+                                xAux &= "            <xBairro>" & System.Security.SecurityElement.Escape(Login.wEmpBairro) & "</xBairro>" & vbNewLine
                                 xAux &= "            <cMun>" & Login.wEmpcMuniFG & "</cMun>" & vbNewLine
                                 xAux &= "            <xMun>" & Login.wEmpMunicipio & "</xMun>" & vbNewLine
                                 xAux &= "            <UF>SP</UF>" & vbNewLine
@@ -238,7 +238,7 @@ Partial Public Class Cupom
                                     xAux &= "            <xLgr>" & Trim(txtNFeEnd.Text.Replace("&", "e").Replace("'", "")) & "</xLgr>" & vbNewLine
                                     xAux &= "            <nro>0</nro>" & vbNewLine
                                     xAux &= "            <xCpl>0</xCpl>" & vbNewLine
-                                    xAux &= "            <xBairro>" & Trim(txtNFeBai.Text.Replace("  ", "")) & "</xBairro>" & vbNewLine
+                                    xAux &= "            <xBairro>" & System.Security.SecurityElement.Escape(Trim(txtNFeBai.Text.Replace("  ", ""))) & "</xBairro>" & vbNewLine
                                     xAux &= "            <cMun>" & txtNFeCMu.Text & "</cMun>" & vbNewLine
                                     xAux &= "            <xMun>" & Trim(txtNFeMun.Text.Replace("  ", "")) & "</xMun>" & vbNewLine
                                     xAux &= "            <UF>SP</UF>" & vbNewLine
@@ -292,7 +292,7 @@ Partial Public Class Cupom
                                         Else
                                             xAux &= "            <cEAN/>" & vbNewLine
                                         End If
-                                        xAux &= "            <xProd>" & (CStr(dgvItens.Rows(wdados).Cells(1).Value).Replace("  ", "")) & "</xProd>" & vbNewLine
+                                        xAux &= "            <xProd>" & System.Security.SecurityElement.Escape(CStr(dgvItens.Rows(wdados).Cells(1).Value).Replace("  ", "")) & "</xProd>" & vbNewLine
                                         xAux &= "            <NCM>" & CStr(dgvItens.Rows(wdados).Cells(12).Value) & "</NCM>" & vbNewLine
                                         ' Returns use the derived column-18 CFOP, warranty
                                         ' exchanges a fixed 5949, and everything else the row's

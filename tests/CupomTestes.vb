@@ -58,11 +58,12 @@ Public Class CupomTestes
         Return CStr(Dados.Valor("SELECT MAX(numPedido) FROM Pedido"))
     End Function
 
-    ''' <summary>An item of a new product (CFOP 5102) with its own NCM and the NCM's tax rate.</summary>
+    ''' <summary>An item of a new product (CFOP 5102 unless given) with its own NCM and the NCM's tax rate.</summary>
     Private Shared Sub NovoItem(ByVal pedido As String, ByVal ncm As String, ByVal taxa As Decimal, ByVal qtd As Decimal,
-                                ByVal preco As Decimal, Optional ByVal descontov As Decimal = 0)
-        Executa("INSERT INTO NCM (cod_ncm, impost1) VALUES (@n, @t); INSERT INTO Produtos (descricao, unidade, cod_ncm, cfop) VALUES ('PRODUTO', 'UN', @n, '5102')",
-                New SqlParameter("@n", ncm), New SqlParameter("@t", taxa))
+                                ByVal preco As Decimal, Optional ByVal descontov As Decimal = 0,
+                                Optional ByVal cfop As String = "5102", Optional ByVal descricao As String = "PRODUTO")
+        Executa("INSERT INTO NCM (cod_ncm, impost1) VALUES (@n, @t); INSERT INTO Produtos (descricao, unidade, cod_ncm, cfop) VALUES (@d, 'UN', @n, @c)",
+                New SqlParameter("@n", ncm), New SqlParameter("@t", taxa), New SqlParameter("@d", descricao), New SqlParameter("@c", cfop))
         Executa("INSERT INTO Det_Pedido (numPedido, cod_pro, qtd, valor, descontov) VALUES (@p, @c, @q, @v, @d)",
                 New SqlParameter("@p", CInt(pedido)), New SqlParameter("@c", CInt(Valor("SELECT MAX(codigo) FROM Produtos"))),
                 New SqlParameter("@q", qtd), New SqlParameter("@v", preco), New SqlParameter("@d", descontov))
@@ -166,6 +167,16 @@ Public Class CupomTestes
     Private Shared Function No(ByVal doc As XmlDocument, ByVal nome As String) As String
         Dim nos = doc.GetElementsByTagName(nome)
         Return nos(nos.Count - 1).InnerText   ' the last one: vProd of the total, not of an item
+    End Function
+
+    ''' <summary>Validar, then Gerar NFe, on the order on screen: the XMLs they write (validation
+    ''' folder, UniNFe send folder).</summary>
+    Private Function ValidaEGera() As XmlDocument()
+        Assert.Empty(Clica(Tela.btnValidar))
+        Dim validado = Xml(Directory.GetFiles(Path.Combine(pasta, "vali")).Single())
+        Dim chave = Clica(Tela.btnGerNFe).Single().Split(" "c)(1)
+        noPrograma.Add("NFe" & chave & ".xml")
+        Return {validado, Xml(Path.Combine(pasta, "nfe", "NFe" & chave & "-nfe.xml"))}
     End Function
 
     '------------------------------------------------------------ jobs
@@ -580,6 +591,31 @@ Public Class CupomTestes
         ParaEmitir(numero)
         SemVazamento(2, Sub() Assert.Empty(Clica(Tela.btnValidar)))
         SemVazamento(1, Sub() noPrograma.Add("NFe" & Clica(Tela.btnGerNFe).Single().Split(" "c)(1) & ".xml"))
+    End Sub
+
+    ''' <summary>A product, the buyer's district, the shop's name and district with "&amp;" or "&lt;"
+    ''' still give well-formed XML with the text as typed.</summary>
+    <Fact>
+    Public Sub TextosComEComercialNoXml()
+        Dim bairro = Formularios.Login.wEmpBairro
+        Dim razao = Formularios.Login.wEmpreRazao
+        Formularios.Login.wEmpBairro = "JARDIM A & B"
+        Formularios.Login.wEmpreRazao = "SILVA & FILHOS LTDA"
+        Try
+            NovoCliente("22397653990", "COMPRADOR TEXTOS")
+            Dim numero = NovoPedido("22397653990", Date.Today, "I", 40)
+            NovoItem(numero, "2011001", 0, 1, 40, 0, "5102", "PARAFUSO & PORCA <M6>")
+            ParaEmitir(numero)
+            Tela.txtNFeBai.Text = "VILA C & D"
+            For Each doc In ValidaEGera()
+                Assert.Equal("PARAFUSO & PORCA <M6>", No(doc, "xProd"))
+                Assert.Equal("SILVA & FILHOS LTDA", doc.GetElementsByTagName("xNome")(0).InnerText)
+                Assert.Equal({"JARDIM A & B", "VILA C & D"}, doc.GetElementsByTagName("xBairro").Cast(Of XmlNode)().Select(Function(n) n.InnerText).ToArray())
+            Next
+        Finally
+            Formularios.Login.wEmpBairro = bairro
+            Formularios.Login.wEmpreRazao = razao
+        End Try
     End Sub
 
     <Fact>
