@@ -57,7 +57,7 @@ Partial Public Class Cupom
             If wcfop = "1102" Then
                 dgvItens.Rows(wdados).Cells(18).Value = "5202"
             ElseIf wcfop = "1403" Then
-                dgvItens.Rows(wdados).Cells(18).Value = "5202"
+                dgvItens.Rows(wdados).Cells(18).Value = "5411"
             ElseIf wcfop = "2102" Then
                 dgvItens.Rows(wdados).Cells(18).Value = "5202"
             ElseIf wcfop = "5102" Then

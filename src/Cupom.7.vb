@@ -78,7 +78,7 @@ Partial Public Class Cupom
                     While wdados <= dgvItens.RowCount - 1
                         Select Case CStr(dgvItens.Rows(wdados).Cells(14).Value).Substring(0, 4)
                             Case "1102" : dgvItens.Rows(wdados).Cells(18).Value = "5202"
-                            Case "1403" : dgvItens.Rows(wdados).Cells(18).Value = "5202"
+                            Case "1403" : dgvItens.Rows(wdados).Cells(18).Value = "5411"
                             Case "2102" : dgvItens.Rows(wdados).Cells(18).Value = "5202"
                             Case "5102" : dgvItens.Rows(wdados).Cells(18).Value = "5202"
                             Case "6102" : dgvItens.Rows(wdados).Cells(18).Value = "5202"

@@ -593,6 +593,20 @@ Public Class CupomTestes
         SemVazamento(1, Sub() noPrograma.Add("NFe" & Clica(Tela.btnGerNFe).Single().Split(" "c)(1) & ".xml"))
     End Sub
 
+    ''' <summary>A return of goods bought under tax substitution (CFOP 1403) goes out as 5411.</summary>
+    <Fact>
+    Public Sub DevolucaoDeCompraComSubstituicaoUsaCfop5411()
+        NovoCliente("98263630304", "FORNECEDOR DEVOLUCAO")
+        Dim numero = NovoPedido("98263630304", Date.Today, "I", 40)
+        NovoItem(numero, "2010001", 0, 1, 40, 0, "1403")
+        ParaEmitir(numero)
+        Tela.cmbNatOper.SelectedIndex = 1
+        Tela.txtNFRef1.Text = Cupom.digito("35" & Format(Date.Now, "yyMM") & CNPJ & "55001000000005100000005")
+        For Each doc In ValidaEGera()
+            Assert.Equal("5411", No(doc, "CFOP"))
+        Next
+    End Sub
+
     ''' <summary>A product, the buyer's district, the shop's name and district with "&amp;" or "&lt;"
     ''' still give well-formed XML with the text as typed.</summary>
     <Fact>
