@@ -87,16 +87,18 @@ Partial Public Class Cupom
         Try
             desconto = txtDesconto.Text
             ' Every row except the last gets a share of the discount in proportion to cell 6 over
-            ' the order total. The last row gets whatever remains, so the shares add up to
-            ' txtDesconto. Example: total 100, discount 10, rows of 30 and 70 give 3, then 10 - 3
-            ' = 7. The values pass through late-bound string and number conversions. An exception
-            ' stops the loop with no message, and rows not yet reached keep their earlier cell 16.
+            ' the items' total (txtTotal plus the order discount), rounded to cents. The last row
+            ' gets whatever remains, so the shares add up to txtDesconto. Example: items 100,
+            ' discount 10, rows of 30 and 70 give 3, then 10 - 3 = 7; three rows of 10 with 10 off
+            ' give 3.33, 3.33, 3.34. The values pass through late-bound string and number
+            ' conversions. An exception stops the loop with no message, and rows not yet reached
+            ' keep their earlier cell 16.
             While wdados <= dgvItens.RowCount - 1
                 If wdados = dgvItens.RowCount - 1 Then
                     dgvItens.Rows(wdados).Cells(16).Value = desconto
                 Else
-                    dgvItens.Rows(wdados).Cells(16).Value = dgvItens.Rows(wdados).Cells(6).Value / txtTotal.Text * txtDesconto.Text
-                    desconto = desconto - (dgvItens.Rows(wdados).Cells(6).Value / txtTotal.Text * txtDesconto.Text)
+                    dgvItens.Rows(wdados).Cells(16).Value = Math.Round(dgvItens.Rows(wdados).Cells(6).Value / (CDbl(txtTotal.Text) + CDbl(wwDescPed)) * txtDesconto.Text, 2)
+                    desconto = desconto - dgvItens.Rows(wdados).Cells(16).Value
                 End If
 
                 wdados = wdados + 1

@@ -94,19 +94,20 @@ Partial Public Class Cupom
                     End While
                     wdados = 0
                     Try
-                        ' The discount is split by each row's share of the total, and the last row
-                        ' gets whatever remains. That makes the shares add up exactly to
-                        ' txtDesconto. Example: total 100, discount 10, rows 60 and 40 give 6 and
-                        ' then 10 − 6 = 4.
+                        ' The discount is split by each row's share of the items' total (txtTotal
+                        ' plus the order discount), and the last row gets whatever remains. That
+                        ' makes the shares add up exactly to txtDesconto. Example: items 100,
+                        ' discount 10, rows 60 and 40 give 6 and then 10 − 6 = 4.
                         Dim wDescontoAux As String = txtDesconto.Text
                         While wdados <= dgvItens.RowCount - 1
                             If wdados = dgvItens.RowCount - 1 Then
                                 dgvItens.Rows(wdados).Cells(16).Value = wDescontoAux
                             Else
-                                ' Shares are not rounded here. Rounding happens only when vDesc is
-                                ' formatted.
-                                dgvItens.Rows(wdados).Cells(16).Value = (dgvItens.Rows(wdados).Cells(6).Value / txtTotal.Text) * txtDesconto.Text
-                                wDescontoAux = wDescontoAux - ((dgvItens.Rows(wdados).Cells(6).Value / txtTotal.Text) * txtDesconto.Text)
+                                ' Shares are rounded to cents here, so the remainder makes up what
+                                ' the written vDesc values lack (10 over three rows of 10: 3.33,
+                                ' 3.33, 3.34).
+                                dgvItens.Rows(wdados).Cells(16).Value = Math.Round((dgvItens.Rows(wdados).Cells(6).Value / (CDbl(txtTotal.Text) + CDbl(wwDescPed))) * txtDesconto.Text, 2)
+                                wDescontoAux = wDescontoAux - dgvItens.Rows(wdados).Cells(16).Value
                             End If
                             wdados += 1
                         End While

@@ -632,6 +632,23 @@ Public Class CupomTestes
         End Try
     End Sub
 
+    ''' <summary>The order's discount is shared over the items by their value, in cents, and the item
+    ''' discounts add up to the note's: 3 x 10.00 with 10.00 off gives 3.33, 3.33 and 3.34.</summary>
+    <Fact>
+    Public Sub DescontoDoPedidoRateadoSomaODaNota()
+        NovoCliente("00488180031", "COMPRADOR DESCONTO")
+        Dim numero = NovoPedido("00488180031", Date.Today, "I", 20, 10)
+        For i = 1 To 3
+            NovoItem(numero, "201200" & i, 0, 1, 10)
+        Next
+        ParaEmitir(numero)
+        For Each doc In ValidaEGera()
+            Assert.Equal({"3.33", "3.33", "3.34"}, doc.GetElementsByTagName("det").Cast(Of XmlElement)().Select(Function(d) d.GetElementsByTagName("vDesc")(0).InnerText).ToArray())
+            Assert.Equal("10.00", doc.GetElementsByTagName("ICMSTot")(0)("vDesc").InnerText)
+            Assert.Equal("20.00", No(doc, "vNF"))
+        Next
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
