@@ -423,7 +423,7 @@ Partial Public Class Cupom
                             Else
                                 MsgBox(cmbCPF_CNPJ.Text & " Inválido")
                                 If cmbCPF_CNPJ.Text = "CNPJ" Then
-                                    mskCPF.Mask = "  ,   ,   /    -"
+                                    mskCPF.Text = "  ,   ,   /    -"
                                 Else
                                     mskCPF.Text = "   ,   ,   -"
                                 End If

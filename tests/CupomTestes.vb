@@ -649,6 +649,21 @@ Public Class CupomTestes
         Next
     End Sub
 
+    ''' <summary>After "CNPJ Inválido" the box keeps its CNPJ mask, so the right one can be typed.</summary>
+    <Fact>
+    Public Sub CnpjInvalidoPodeSerRedigitado()
+        NovoCliente("11222333000100", "EMPRESA DE CNPJ ERRADO")
+        Dim numero = NovoPedido("11222333000100", Date.Today, "I", 40)
+        NovoItem(numero, "2013001", 0, 1, 40)
+        ParaEmitir(numero)
+        For Each botao In {Tela.btnValidar, Tela.btnGerNFe}
+            Tela.mskCPF.Text = "11222333000100"
+            Assert.Equal({"CNPJ Inválido"}, Clica(botao))
+            Tela.mskCPF.Text = "11222333000181"
+            Assert.Equal("11.222.333/0001-81", Tela.mskCPF.Text)
+        Next
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
