@@ -158,9 +158,10 @@ Partial Public Class Cupom
 
     Private Sub btnCancNFe_Click(sender As System.Object, e As System.EventArgs) Handles btnCancNFe.Click
         Dim opcao As Integer
-        ' All three lengths must be strictly greater than the limits. And evaluates every
-        ' condition, which is harmless here because none has side effects.
-        If txtNumNfe.Text.Length > 40 And txtProtAutorizacao.Text.Length > 10 And txtMotCancelamento.Text.Length > 5 Then
+        ' All four lengths must be strictly greater than the limits. And evaluates every
+        ' condition, which is harmless here because none has side effects. The loaded order's
+        ' key must hold "NFe" and 44 digits, which the request below takes from it.
+        If txtNumNfe.Text.Length > 40 And txtProtAutorizacao.Text.Length > 10 And txtMotCancelamento.Text.Length > 5 And txtChavNFe.Text.Length > 46 Then
             opcao = MessageBox.Show("Deseja realmente realizar o Cancelamento desta NF-e? ", "Cancelamento de NF-e", MessageBoxButtons.YesNo)
 
             If opcao = vbYes Then
@@ -176,9 +177,7 @@ Partial Public Class Cupom
                 ' The order number is prefixed with "00", so "123" becomes "00123".
                 sTexto = sTexto + "idLote|00" + Trim(txtPedido.Text) + vbNewLine
                 sTexto = sTexto + "evento|1" + vbNewLine
-                ' txtChavNFe must hold at least 47 characters: the first 3 are skipped and the
-                ' next 44 are used. The guard above does not check this field, so a shorter key
-                ' makes Substring throw.
+                ' The first 3 characters of txtChavNFe are skipped and the next 44 are used.
                 sTexto = sTexto + "Id|ID" + "110111" + txtChavNFe.Text.Substring(3, 44) + "01" + vbNewLine
                 sTexto = sTexto + "cOrgao|35" & vbNewLine
                 sTexto = sTexto + "tpAmb|" + lblCondNFe.Text.Substring(0, 1) + vbNewLine

@@ -77,7 +77,8 @@ Partial Public Class Cupom
 
     Private Sub btnCarCor_Click(sender As System.Object, e As System.EventArgs) Handles btnCarCor.Click
 
-        If txtChavNFe.Text.Length > 40 Then
+        ' The key must hold "NFe" and 44 digits: the event below takes 44 characters from position 3.
+        If txtChavNFe.Text.Length > 46 Then
             Dim wprompt As String = "Motivo: "
             Dim wtitle As String = "Carta de Correção (15 letras no mínimo)"
             Dim vdefaultValue As String = ""

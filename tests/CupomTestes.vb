@@ -664,6 +664,22 @@ Public Class CupomTestes
         Next
     End Sub
 
+    ''' <summary>An order whose key was stored without its "NFe" prefix: the correction letter and
+    ''' the cancellation do nothing instead of failing halfway.</summary>
+    <Fact>
+    Public Sub ChaveSemPrefixoNaoGeraEventos()
+        Dim chave = Cupom.digito("35" & Format(Date.Now, "yyMM") & CNPJ & "55001000000078100000078")
+        Abre(NovoPedido("79855663098", Date.Today, "I", 50, 0, chave))
+        noPrograma.Add(chave & "-01-env-cce.txt")
+        noPrograma.Add(chave & "-ped-can.txt")
+        Assert.Empty(Responde(DialogResult.Yes, "Numero do endereco e 100", Sub() Formularios.Clica(Tela.btnCarCor)))
+        Tela.txtNumNfe.Text = "NFe" & chave
+        Tela.txtProtAutorizacao.Text = "135250000012345"
+        Tela.txtMotCancelamento.Text = "Pedido digitado em duplicidade"
+        Assert.Empty(Responde(DialogResult.Yes, Nothing, Sub() Formularios.Clica(Tela.btnCancNFe)))
+        Assert.Empty(Directory.GetFiles(Path.Combine(pasta, "nfe")))
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
