@@ -168,9 +168,6 @@ Partial Public Class Cupom
                 ' invoice "123" becomes "000000123". StreamWriter(path) creates or overwrites the
                 ' file and writes UTF-8 without a byte-order mark, which matches the declaration
                 ' below.
-                arquivox = New StreamWriter(Application.StartupPath & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & ".xml")
-                arquivoy = New StreamWriter(Login.wLocalNFe & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & "-nfe.xml")
-
                 infNFe = infNFe & "<?xml version='1.0' encoding='UTF-8' ?>" & vbCrLf
                 infNFe = infNFe & "<NFe xmlns='http://www.portalfiscal.inf.br/nfe'>" & vbCrLf
 
@@ -505,9 +502,12 @@ Partial Public Class Cupom
                 ' otherwise start an XML entity.
                 infNFe = Replace(infNFe, "'", Chr(34))
 
-                ' Both writers get the same text, and Close flushes it to disk.
+                ' Both writers get the same text, and Close flushes it to disk. Each file is opened
+                ' only here, so a failure while the text is built leaves no empty file behind.
+                arquivox = New StreamWriter(Application.StartupPath & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & ".xml")
                 arquivox.Write(infNFe)
                 arquivox.Close()
+                arquivoy = New StreamWriter(Login.wLocalNFe & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & "-nfe.xml")
                 arquivoy.Write(infNFe)
                 arquivoy.Close()
 

@@ -144,7 +144,6 @@ Partial Public Class Cupom
                                 ' repeated for the Id and for cDV, so all three must stay
                                 ' identical. A note or order number longer than its pad width
                                 ' makes Substring throw.
-                                Salva = New System.IO.StreamWriter(Login.wLocalNFeVali & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55" & "001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & "-nfe.xml")
                                 ' Attributes use single quotes, which become double quotes at the
                                 ' end. That is why apostrophes are stripped from typed text:
                                 ' otherwise they would turn into stray quotes.
@@ -417,7 +416,9 @@ Partial Public Class Cupom
                                 ' quote.
                                 xAux = Replace(xAux, "'", Chr(34))
                                 ' StreamWriter's default UTF-8 has no byte-order mark and matches
-                                ' the declared encoding.
+                                ' the declared encoding. The file is opened only here, so a failure
+                                ' while the text is built leaves no empty file behind.
+                                Salva = New System.IO.StreamWriter(Login.wLocalNFeVali & "\NFe" & digito("35" & Format(Date.Now, "yy") & Format(Date.Now, "MM") & Login.wEmpreCnpj.Replace(".", "").Replace("/", "").Replace("-", "").Replace(" ", "") & "55" & "001" & "000000000".Substring(0, 9 - txtNumNota.Text.Length) & txtNumNota.Text & "1" & "00000000".Substring(0, 8 - txtPedido.Text.Length) & txtPedido.Text) & "-nfe.xml")
                                 Salva.Write(xAux)
                                 Salva.Close()
                             Else

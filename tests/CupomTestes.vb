@@ -680,6 +680,23 @@ Public Class CupomTestes
         Assert.Empty(Directory.GetFiles(Path.Combine(pasta, "nfe")))
     End Sub
 
+    ''' <summary>When the XML cannot be built (here: the company has no CNPJ yet), Validar and Gerar
+    ''' leave no empty XML for UniNFe.</summary>
+    <Fact>
+    Public Sub XmlQueFalhaNaoDeixaArquivoVazio()
+        PedidoNaTela("43966982080", "201400")
+        Formularios.Login.wEmpreCnpj = ""
+        For Each botao In {Tela.btnValidar, Tela.btnGerNFe}
+            Try
+                Clica(botao)
+            Catch ex As TargetInvocationException
+            End Try
+        Next
+        For Each p In {"vali", "nfe"}
+            Assert.Empty(Directory.GetFiles(Path.Combine(pasta, p)))
+        Next
+    End Sub
+
     <Fact>
     Public Sub SairFechaATela()
         Abre()
