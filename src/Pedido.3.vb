@@ -56,6 +56,7 @@ Partial Public Class Pedido
         Else
             lblTotalNota.Text = "0"
         End If
+        x1.Close()
         ' Totals all orders due on the chosen delivery date, passed as dd/MM/yyyy text.
         x1 = z.TotalPEntr(Trim(Format(dtpDatEntrega.Value, "dd/MM/yyyy")))
         If x1.Read Then
@@ -67,6 +68,7 @@ Partial Public Class Pedido
         Else
             lblPedEntre.Text = 0
         End If
+        x1.Close()
 
         Dim y As New ClnVendas
         x2 = y.PesquisaVenda(txtPedido.Text)
@@ -75,6 +77,7 @@ Partial Public Class Pedido
         Else
             Wdesc = 0
         End If
+        x2.Close()
         Label16.Text = Format(Convert.ToDouble(lblTotalNota.Text), "##,##0.00")
         Label10.Text = Format(Convert.ToDouble(Wdesc), "##,##0.00")
         ' Net total = gross total minus order discount. Gross 1500 with discount 100 shows
@@ -94,6 +97,7 @@ Partial Public Class Pedido
             Catch ex As Exception
             End Try
         End If
+        x1.Close()
         x1 = z.TotalIPedido(txtPedido.Text)
         If x1.Read Then
             Try
@@ -101,6 +105,7 @@ Partial Public Class Pedido
             Catch ex As Exception
             End Try
         End If
+        x1.Close()
         ' Scheduled minus ordered quantity. Scheduled 8 against ordered 10 gives -2, meaning items
         ' still need scheduling. Zero means every item is scheduled, and a positive value means
         ' more is scheduled than ordered.
@@ -145,6 +150,7 @@ Partial Public Class Pedido
                     txtValPago.Text = 0
                 End Try
             End If
+            x1.Close()
             lblPago.Text = txtValPago.Text
             ' Relies on lblTotalNota already holding the net total set by CarregaGrid2.
             txtValPago.Text = Format(CDbl(lblTotalNota.Text) - CDbl(lblPago.Text), "##,##0.00")
@@ -377,6 +383,7 @@ Partial Public Class Pedido
                                     MessageBox.Show("Estoque Zerado..", dgvItens.Rows(wdados).Cells(1).Value)
                                 End If
                             End If
+                            x7.Close()
                             wdados = wdados + 1
                         Loop
                         ' After CarregaGrid3, txtValPago holds the remaining balance, set to 0
@@ -415,6 +422,7 @@ Partial Public Class Pedido
                                     lblCredito.Text = 0.0
                                 End Try
                             End If
+                            x5.Close()
                         End If
                         btnAtualiza.Visible = True
                         txtNome.BackColor = Color.Pink
@@ -428,6 +436,7 @@ Partial Public Class Pedido
                     txtPedido.Enabled = True
                     txtPedido.Focus()
                 End If
+                x.Close()
             Else
                 lblDescricao.Text = "Cadastro de Clientes"
                 txtNome.Text = ""
@@ -482,6 +491,7 @@ Partial Public Class Pedido
                     txtPedido.Text = rDR("numpedido")
                     txtContrato.Text = rDR("numpedido")
                 End If
+                rDR.Close()
                 Label18.Text = txtPedido.Text
                 Label18.Visible = True
                 txtNumAlt.Text = txtPedido.Text

@@ -44,6 +44,7 @@ Partial Public Class Pedido
                 cmbForma.Items.Add(rs("codigo") & "  " & rs("forma"))
             End If
         End While
+        rs.Close()
         cmbForma.SelectedIndex = 0
     End Sub
 
@@ -386,6 +387,7 @@ Partial Public Class Pedido
                 wTaxaCart = rsTx("taxa")
                 wCodRecto = rsTx("disporc")
             End If
+            rsTx.Close()
 
             Dim Hpagamento As Integer = 0
             ' Day offsets sit in fixed 3-character slots every 4 characters (offsets 0, 4, 8 ...

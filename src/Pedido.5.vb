@@ -77,6 +77,7 @@ Partial Public Class Pedido
                             ' quantity. For example, qtd 10 and qtdent 4 give 6.
                             wQtdPro = CStr(dr.Item("qtd")) - CStr(dr.Item("qtdent"))
                         End If
+                        dr.Close()
                         ' If the balance query throws or returns no row, wsaldo stays 0 and the
                         ' item gets no delivery.
                         Try
@@ -91,6 +92,7 @@ Partial Public Class Pedido
                                     wsaldo = wQtdPro - vd
                                 End If
                             End If
+                            dr.Close()
                         Catch ex As Exception
 
                         End Try
@@ -207,6 +209,7 @@ Partial Public Class Pedido
                 Catch ex As Exception
                 End Try
             End If
+            drf.Close()
             ' Customer and employee codes are looked up only when a tax ID is filled in. Without a
             ' match, the earlier ww_Codcli and ww_CodFun stay.
             If Trim(mskCPF.Text) <> "" Then
@@ -220,6 +223,7 @@ Partial Public Class Pedido
 
                     End Try
                 End If
+                drc.Close()
                 Dim cf As New clnFuncionarios
                 Dim drFu As SqlClient.SqlDataReader
                 drFu = cf.ListaCompra(mskCPF.Text)
@@ -230,6 +234,7 @@ Partial Public Class Pedido
 
                     End Try
                 End If
+                drFu.Close()
                 Dim wparcelas As String
                 wparcelas = 0
                 ' Forms whose gercred is "S" ask for the days until payment. Blank or non-numeric
@@ -379,6 +384,7 @@ Partial Public Class Pedido
                         cl.GraCliPed()
                     End If
                 End If
+                dr1.Close()
 
                 cmbForma.Focus()
             Else
@@ -443,6 +449,7 @@ Partial Public Class Pedido
 
                     End If
                 End If
+                dr.Close()
                 txtProduto.Enabled = True
                 txtQtd.Enabled = True
                 txtValPro.Enabled = True
@@ -515,6 +522,7 @@ Partial Public Class Pedido
                         lblCredito.Text = 0.0
                     End Try
                 End If
+                dr.Close()
             End If
             lblDescricao.Text = "Descrição do Produto"
             wControleGrid = 1

@@ -119,6 +119,7 @@ Partial Public Class Pedido
             ' The quantity is reset only when a product was found.
             txtQtd.Text = 0
         End If
+        Produtos.Close()
 
     End Sub
 
@@ -159,6 +160,7 @@ Partial Public Class Pedido
                     lblCredito.Text = 0.0
                 End Try
             End If
+            Clientes.Close()
         End If
     End Sub
 
@@ -175,6 +177,7 @@ Partial Public Class Pedido
                 wFCal = Produtos("formacalculo")
                 txtFator1.Text = Produtos("campo3")
             End If
+            Produtos.Close()
 
             If wFCal = "0" Then
                 Label24.Visible = False
@@ -228,6 +231,7 @@ Partial Public Class Pedido
                 lblValUni.Text = Produtos("venda")
                 txtValPro.Text = Produtos("venda")
             End If
+            Produtos.Close()
 
         Catch ex As Exception
 
@@ -323,6 +327,7 @@ Partial Public Class Pedido
 
 
             End If
+            Produtos.Close()
         Catch ex As Exception
 
         End Try

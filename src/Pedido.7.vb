@@ -179,6 +179,7 @@ Partial Public Class Pedido
 
                     txtCodigo.Clear()
                 End If
+                leitor1.Close()
             End If
 
             ' This reset runs on every Enter, even when no code was entered or no product was
@@ -214,6 +215,7 @@ Partial Public Class Pedido
                 wFCal = leitor1("formacalculo")
                 txtFator1.Text = leitor1("campo3")
             End If
+            leitor1.Close()
             ' wFCal is a form field. If the product lookup finds nothing, the previous product's
             ' calculation mode decides which fields show and where Enter sends focus.
             If wFCal = "0" Then
@@ -475,6 +477,7 @@ Partial Public Class Pedido
                 wdesconto = leitor("descontov")
                 wcodpro = leitor("cod_pro")
             End If
+            leitor.Close()
             Dim wQtdtxt As Object = wQtd
 
             wTitulo = "Informe o Desconto: "

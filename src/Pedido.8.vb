@@ -118,6 +118,7 @@ Partial Public Class Pedido
                         scod_pro = c("cod_pro")
                         xSaldoItem = CStr(c("qtd")) - CStr(c("qtdent"))
                     End If
+                    c.Close()
 
                     ' Real balance is the item balance minus the quantity PesqSaldoItem returns
                     ' for the product. With no row, the whole item balance counts as available.
@@ -127,6 +128,7 @@ Partial Public Class Pedido
                     Else
                         xSaldoReal = xSaldoItem
                     End If
+                    c.Close()
 
                     ' A pickup is recorded only when the row's status cell is a single space, so
                     ' items on hold ("E") and any other status are excluded. The quantity must
@@ -267,6 +269,7 @@ Partial Public Class Pedido
                     pCli.GraCliPed()
                 End If
             End If
+            Cliente.Close()
         End If
     End Sub
 
@@ -321,6 +324,7 @@ Partial Public Class Pedido
                             xSaldoItem = cn1("qtdent")
                             xSaldoItem = CStr(cn1("qtd")) - CStr(cn1("qtdent"))
                         End If
+                        cn1.Close()
 
                         Try
                             cn1 = n1.PesqSaldoItem(scod)
@@ -335,6 +339,7 @@ Partial Public Class Pedido
                                 End If
 
                             End If
+                            cn1.Close()
                         Catch ex As Exception
 
                         End Try
@@ -444,6 +449,7 @@ Partial Public Class Pedido
                             scod_pro = c("cod_pro")
                             xSaldoItem = CStr(c("qtd")) - CStr(c("qtdent"))
                         End If
+                        c.Close()
 
                         c = n.PesqSaldoItem(scod_pro)
                         If c.Read() Then
@@ -451,6 +457,7 @@ Partial Public Class Pedido
                         Else
                             xSaldoReal = xSaldoItem
                         End If
+                        c.Close()
 
                         ' Same balance rule as a pickup, but the date comes from dtpDatProg. Zero
                         ' or more than either balance is refused with a message.
@@ -572,6 +579,7 @@ Partial Public Class Pedido
         Else
             lblPedEntre.Text = 0
         End If
+        c.Close()
     End Sub
 
 #Region "Tratganto campo de pesquisa"

@@ -126,6 +126,7 @@ Partial Public Class Pedido
                 wFCal = rs("formacalculo")
                 txtFator1.Text = rs("campo3")
             End If
+            rs.Close()
             ' formacalculo "0" hides both factor fields; any other value shows them.
             If wFCal = "0" Then
                 Label24.Visible = False
@@ -388,6 +389,7 @@ Partial Public Class Pedido
                     End If
                 End If
             End While
+            DRls.Close()
             ''''''''''''''''''''''--------------------------- Detalha as Entregas RESTANTES do Item DE PEDIDO
 
             If wdescRecbo > 0 Then
@@ -429,6 +431,7 @@ Partial Public Class Pedido
             Else
                 wdesconto = 0
             End If
+            DRlist.Close()
             wMensagemHTML = wMensagemHTML & "<br />"
             ' The cash value applies payment form 1's percent discount to the total, e.g. 200,00
             ' with 5 gives 190,00. If form 1 is not found the discount is 0, so cash equals card.

@@ -436,4 +436,41 @@ Public Class PedidoTestes
         End Try
     End Sub
 
+    ''' <summary>The readers the order screen opens are all closed: a whole order, from the product
+    ''' search to cancelled payments, holds no connection.</summary>
+    <Fact>
+    Public Sub PedidoInteiroNaoPrendeConexoes()
+        Dim cod As String = NovoProduto("CONEXAO TIJOLO", 2D, 5)
+        NovoCliente("Cliente Conexao", "777.888.999-00", 0D)
+        Formularios.Login.wwwtxtEmail = "loja@exemplo.com"
+        Formularios.Login.wwwSerSMTP = "localhost"
+        Formularios.Login.wwwtxtPorta = CStr(PortaSmtp)
+        SemVazamento(3,
+            Sub()
+                tela.Close()
+                Abre()
+                Dim n As String = NovoPedido(cod, "6")
+                Digita(tela.txtProduto, "CONEXAO TIJ")
+                Dispara(tela.dgv, "OnEnter")
+                Dispara(tela.dgv, "OnKeyDown", New KeyEventArgs(Keys.Down))
+                tela.mskCPF.Text = "777.888.999-00"
+                Enter(tela.mskCPF)
+                tela.txtNome.Text = "Cliente Conexao"
+                Dispara(tela.dgv, "OnDoubleClick")
+                Clica(tela.btnAlterar)
+                Formularios.Clica(tela.btnAtualiza)
+                tela.dtpDatEntrega.Value = tela.dtpDatEntrega.Value.AddDays(1)
+                Clica(tela.btnRetira, "1")
+                Formularios.Clica(tela.btnProgItem)
+                tela.txtQtdItem.Text = "1"
+                Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem))
+                Clica(tela.btnAjuste)
+                Clica(tela.btnEnviaPed, "cli@exemplo.com")
+                FechaEPaga("12,00")
+                Impresso(Sub() Clica(tela.btnImpPEnt))
+                Reabre(n)
+                Clica(tela.btnPgto)
+            End Sub)
+    End Sub
+
 End Class
