@@ -7,11 +7,11 @@ Partial Public Class Pedido
 
     ''' <summary>
     ''' Binds the deliveries of the order typed in txtPedido to dgvEntrega, then sets widths and
-    ''' alignment. Any exception is swallowed, so the grid may be left partly formatted.
+    ''' alignment. A failure is shown, and the grid may be left partly formatted.
     ''' </summary>
     Private Sub CarregaGrid()
-        ' The empty Catch hides every failure with no message. A failed load leaves the previous
-        ' data or none, and a failed step skips only the steps after it.
+        ' A failed load leaves the previous data or none, and a failed step skips only the steps
+        ' after it.
         Try
             Dim ntsEntrega As New ClnEntregas
             ' Only the first table of the returned set is bound. Surrounding spaces are stripped
@@ -40,7 +40,7 @@ Partial Public Class Pedido
                 .DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomCenter
             End With
         Catch ex As Exception
-
+            MessageBox.Show("Erro ao carregar as entregas: " & ex.Message, "Erro")
         End Try
 
     End Sub

@@ -61,7 +61,7 @@ Partial Public Class Pedido
                         .NumPedido = txtPedido.Text
                         .Sequencia = dgvItens.Rows(wdados).Cells(0).Value
                     End With
-                    ' An error on one item is swallowed and the loop moves on to the next item.
+                    ' An error on one item is shown and the loop moves on to the next item.
                     Try
                         Dim wQtdPro As String
                         Dim wsaldo As String
@@ -78,8 +78,8 @@ Partial Public Class Pedido
                             wQtdPro = CStr(dr.Item("qtd")) - CStr(dr.Item("qtdent"))
                         End If
                         dr.Close()
-                        ' If the balance query throws or returns no row, wsaldo stays 0 and the
-                        ' item gets no delivery.
+                        ' If the balance query throws (shown) or returns no row, wsaldo stays 0
+                        ' and the item gets no delivery.
                         Try
                             dr = c.PesqSaldoItem(wcodprod)
                             If dr.Read Then
@@ -94,7 +94,7 @@ Partial Public Class Pedido
                             End If
                             dr.Close()
                         Catch ex As Exception
-
+                            MessageBox.Show("Erro ao programar a entrega: " & ex.Message, "Erro")
                         End Try
                         ' Nothing is scheduled when the item is fully delivered or its pending
                         ' quantity is already scheduled.
@@ -117,6 +117,7 @@ Partial Public Class Pedido
                             ce.Gravar()
                         End If
                     Catch ex As Exception
+                        MessageBox.Show("Erro ao programar a entrega: " & ex.Message, "Erro")
                     End Try
                 End If
                 wdados = wdados + 1

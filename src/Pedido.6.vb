@@ -271,8 +271,9 @@ Partial Public Class Pedido
         Dim Produto As ClnProduto
         Dim Produtos As SqlClient.SqlDataReader
 
-        ' Errors are swallowed, and a failure before the reset below leaves wDescItem holding the
-        ' previous item's discount.
+        ' The discount starts at none, so a failed lookup (shown) or a product not found leaves
+        ' no earlier item's discount.
+        wDescItem = 0
         Try
 
             Produto = New ClnProduto
@@ -305,7 +306,6 @@ Partial Public Class Pedido
                 wMargemQtd11 = Replace(wMargemQtd11, ",", ".")
 
 
-                wDescItem = 0
                 ' Discount per unit by quantity, with F = qtdminima: up to F there is none, up to
                 ' 3F it is margemvenda %, up to 11F campo1 %, above that campo2 %. For example, F
                 ' 10, quantity 25, price 20 and margemvenda 5 give 1.00. With F at 0, every
@@ -329,7 +329,7 @@ Partial Public Class Pedido
             End If
             Produtos.Close()
         Catch ex As Exception
-
+            MessageBox.Show("Erro ao consultar o produto: " & ex.Message, "Erro")
         End Try
 
     End Sub

@@ -521,11 +521,11 @@ Partial Public Class Pedido
                         CarregaGrid2()
                         CarregaGrid3()
                     Catch ex As Exception
-
+                        MessageBox.Show("Erro ao alterar o desconto: " & ex.Message, "Opa.!!")
+                        Exit Sub
                     End Try
 
-                    ' This sits outside the Try, so the discount is logged even when the item
-                    ' update threw and was ignored.
+                    ' Logged only once the item update went through.
                     Dim objeto2 As New ClnLogin
                     With objeto2
                         .Usuario = Login.UsernameTextBox.Text

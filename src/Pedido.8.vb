@@ -68,7 +68,7 @@ Partial Public Class Pedido
                 End With
                 xlog.GravOcorrencia()
             Catch ex As Exception
-
+                MessageBox.Show("Erro ao aplicar o desconto: " & ex.Message, "Erro")
             End Try
         End If
 
@@ -164,7 +164,7 @@ Partial Public Class Pedido
 
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show("Erro na retirada: " & ex.Message)
                 End Try
                 '--- Atualização dos pedido
                 CarregaGrid()
@@ -312,8 +312,8 @@ Partial Public Class Pedido
                         .Sequencia = dgvItens.Rows(wdados).Cells(0).Value
                     End With
 
-                    ' A failure on one row is swallowed and the loop moves on. The success message
-                    ' at the end is shown either way.
+                    ' A failure on one row is shown and ends the schedule, so no success message
+                    ' follows it.
                     Try
                         xSaldoItem = 0
                         xsaldo = 0
@@ -341,7 +341,8 @@ Partial Public Class Pedido
                             End If
                             cn1.Close()
                         Catch ex As Exception
-
+                            MessageBox.Show("Erro na programação: " & ex.Message, "Erro")
+                            Exit Sub
                         End Try
                         ' Only rows with something left, both on the item and against the product,
                         ' get a delivery record for the chosen date.
@@ -367,7 +368,8 @@ Partial Public Class Pedido
                         End If
 
                     Catch ex As Exception
-
+                        MessageBox.Show("Erro na programação: " & ex.Message, "Erro")
+                        Exit Sub
                     End Try
                 End If
                 wdados = wdados + 1
@@ -495,7 +497,7 @@ Partial Public Class Pedido
                         CarregaGrid2()
 
                     Catch ex As Exception
-
+                        MessageBox.Show("Não Será possível Realizar esta programação: " & ex.Message, "* A T E N Ç Ã O *")
                     End Try
                 End If
 

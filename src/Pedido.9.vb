@@ -7,8 +7,8 @@ Partial Public Class Pedido
         Dim waltcred As String
         wresp = MessageBox.Show("Deseja Utilizar o Credito do Cliente para este Pedido? " & txtPedido.Text, txtNome.Text, MessageBoxButtons.YesNo)
         If wresp = vbYes Then
-            ' Disabled before any work so the credit can't be applied twice from this screen. Any
-            ' exception below is ignored without a message, and the button stays disabled.
+            ' Disabled before any work so the credit can't be applied twice from this screen. An
+            ' exception below is shown, and the button stays disabled.
             btnCred.Enabled = False
             wqtd = 0
             waltcred = 0
@@ -59,7 +59,7 @@ Partial Public Class Pedido
                 Alcred.BaixaCred()
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Erro")
             End Try
 
         End If

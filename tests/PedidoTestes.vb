@@ -95,14 +95,36 @@ Public Class PedidoTestes
         Return Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtPedido))
     End Function
 
-    ''' <summary>Fechar Evento, then one payment in form 71 of the amount typed.</summary>
-    Private Sub FechaEPaga(ByVal pago As String)
+    ''' <summary>Fechar Evento, then one payment in form 71 of the amount typed; the messages of
+    ''' the payment.</summary>
+    Private Function FechaEPaga(ByVal pago As String) As List(Of String)
         Clica(tela.btnFechar)
         tela.cmbForma.SelectedItem = "71  Dinheiro Ped"
         Enter(tela.cmbForma)
         tela.txtValPago.Focus()
         tela.txtValPago.Text = pago
-        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtValPago))
+        Return Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtValPago))
+    End Function
+
+    ''' <summary>Runs the step while the database refuses every acao (INSERT, UPDATE) on tabela.</summary>
+    Private Shared Sub Recusa(ByVal acao As String, ByVal tabela As String, ByVal passo As Action)
+        Executa("CREATE TRIGGER recusa BEFORE " & acao & " ON " & tabela & " BEGIN SELECT RAISE(ABORT, 'recusado'); END")
+        Try
+            passo()
+        Finally
+            Executa("DROP TRIGGER recusa")
+        End Try
+    End Sub
+
+    ''' <summary>Runs the step with the database out of reach.</summary>
+    Private Shared Sub SemBanco(ByVal passo As Action)
+        Dim conexao As String = Formularios.Login.wcxbanco
+        Formularios.Login.wcxbanco = "Server=127.0.0.1," & PortaLivre() & ";user id=sa;pwd=SENHA_SA;Connect Timeout=2"
+        Try
+            passo()
+        Finally
+            Formularios.Login.wcxbanco = conexao
+        End Try
     End Sub
 
     <Fact>
@@ -203,6 +225,15 @@ Public Class PedidoTestes
         Assert.Equal(2D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 10", ParN(n))))
         Assert.Equal("220,00", tela.lblTotalNota.Text)
         Assert.Equal(220D, CDec(Valor("SELECT valor FROM Pedido WHERE numPedido = @n", ParN(n))))
+        ' a failed lookup of the next quantity is shown and leaves it no discount of the item before
+        tela.txtCodigo.Text = cod
+        Assert.Single(Responde(DialogResult.OK, Nothing, Sub() SemBanco(
+            Sub()
+                Digita(tela.txtQtd, "3")
+                Dispara(tela.txtQtd, "OnValidating", New CancelEventArgs())
+            End Sub)))
+        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtObservacao))
+        Assert.Equal(0D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 3", ParN(n))))
     End Sub
 
     <Fact>
@@ -434,6 +465,27 @@ Public Class PedidoTestes
         Finally
             clientes.Close()
         End Try
+    End Sub
+
+    ''' <summary>A save that fails is shown, and no success is reported or logged after it: the
+    ''' discounts (no amount typed), the credit, the pickup and each way of scheduling.</summary>
+    <Fact>
+    Public Sub GravacaoRecusadaEMostradaSemSucesso()
+        Dim n As String = PedidoDoCliente("Cliente Recusa", "888.999.000-11", "RECUSA TELHA", 10D, "5", 20D)
+        Assert.Single(Clica(tela.btnAlterar, "abc"))
+        Assert.Equal(0D, CDec(Valor("SELECT COUNT(*) FROM Ocorrencias WHERE ocorrencia LIKE @n", ParN("% do Pedido: " & n & " de: abc"))))
+        Assert.Single(Clica(tela.btnDesconto, "abc"))
+        Recusa("UPDATE", "cliente", Sub() Assert.Contains("recusado", Assert.Single(Clica(tela.btnCred).Skip(1))))
+        tela.dtpDatEntrega.Value = Date.Today.AddDays(1)
+        Recusa("INSERT", "Entregas",
+            Sub()
+                Assert.DoesNotContain("Procedimento Realizado Com Sucesso", Assert.Single(Clica(tela.btnAjuste).Skip(1)))
+                Assert.Single(Clica(tela.btnRetira, "1"))
+                Formularios.Clica(tela.btnProgItem)
+                tela.txtQtdItem.Text = "1"
+                Assert.Single(Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem)))
+                Assert.Single(FechaEPaga("30,00"))
+            End Sub)
     End Sub
 
     ''' <summary>The readers the order screen opens are all closed: a whole order, from the product
