@@ -93,7 +93,7 @@ Partial Public Class Pedido
             ' A null or missing total leaves the running value unchanged instead of failing the
             ' load.
             Try
-                wqtdTotpp = Val(CStr(x1("WTotpp")))
+                wqtdTotpp = CDbl(x1("WTotpp"))
             Catch ex As Exception
             End Try
         End If
@@ -101,7 +101,7 @@ Partial Public Class Pedido
         x1 = z.TotalIPedido(txtPedido.Text)
         If x1.Read Then
             Try
-                wqtdTotpp = wqtdTotpp - Val(CStr(x1("WTotip")))
+                wqtdTotpp = wqtdTotpp - CDbl(x1("WTotip"))
             Catch ex As Exception
             End Try
         End If

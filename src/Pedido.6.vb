@@ -298,12 +298,13 @@ Partial Public Class Pedido
                 wMargemQtd11 = Produtos("campo2")
 
 
-                ' Val reads only "." as a decimal point, so stored commas become dots before the
-                ' comparisons.
+                ' Val reads only "." as a decimal point, so the typed quantity's comma and stored
+                ' commas become dots before the comparisons.
                 wFEntrega = Replace(wFEntrega, ",", ".")
                 wMargem = Replace(wMargem, ",", ".")
                 wMargemQtd3 = Replace(wMargemQtd3, ",", ".")
                 wMargemQtd11 = Replace(wMargemQtd11, ",", ".")
+                wQtd = Replace(wQtd, ",", ".")
 
 
                 ' Discount per unit by quantity, with F = qtdminima: up to F there is none, up to

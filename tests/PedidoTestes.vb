@@ -234,6 +234,9 @@ Public Class PedidoTestes
             End Sub)))
         Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtObservacao))
         Assert.Equal(0D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 3", ParN(n))))
+        ' a quantity with decimals (5,5 over a minimum of 5) is in the first tier
+        PoeItem(cod, "5,5")
+        Assert.Equal(2D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n AND qtd = 5.5", ParN(n))))
     End Sub
 
     <Fact>
@@ -372,6 +375,14 @@ Public Class PedidoTestes
         tela.txtQtdItem.Text = "3"
         Assert.Equal({"Não Será possível Realizar esta programação.."}, Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem)))
         Assert.Equal(4D, CDec(Valor("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n", ParN(n))))
+        ' 2 of 2,5 scheduled leaves a part unscheduled
+        tela.Close()
+        Abre()
+        NovoPedido(NovoProduto("PROGPAR FRACAO", 3D), "2,5")
+        Formularios.Clica(tela.btnProgItem)
+        tela.txtQtdItem.Text = "2"
+        Responde(DialogResult.Yes, Nothing, Sub() Enter(tela.txtQtdItem))
+        Assert.Equal("Existem itens não Prog.", tela.lblStatPed.Text)
     End Sub
 
     <Fact>
