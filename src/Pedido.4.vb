@@ -362,32 +362,35 @@ Partial Public Class Pedido
             Dim wCotacao1 As String = ""
             Dim wValor As String = ""
             Dim wTaxaCart As String = 0
-            Dim wCartao As String = ""
+            ' Blank slots, for no payment row or a payment form not found.
+            Dim wCartao As String = Space(40)
             Dim wCodRecto As String = ""
             Dim qtd_p As Integer = 0
 
             ' Card terms come from the payment row currently selected in dgvPgto, not from every
-            ' payment. Cell 2 is the value and cell 5 is the form key, and CurrentRow must exist
-            ' here.
-            wVal = dgvPgto.CurrentRow.Cells(2).Value
-            wCotacao1 = dgvPgto.CurrentRow.Cells(2).Value
+            ' payment. Cell 2 is the value and cell 5 is the form key; with no payment row there
+            ' are no instalments.
+            If dgvPgto.CurrentRow IsNot Nothing Then
+                wVal = dgvPgto.CurrentRow.Cells(2).Value
+                wCotacao1 = dgvPgto.CurrentRow.Cells(2).Value
 
-            ' This converts Brazilian number text to dot-decimal: "1.234,56" becomes "1234.56".
-            ' The thousands dots are removed first so that the decimal comma is not lost.
-            wCotacao1 = Replace(wCotacao1, ".", "")
-            wCotacao1 = Replace(wCotacao1, ",", ".")
+                ' This converts Brazilian number text to dot-decimal: "1.234,56" becomes "1234.56".
+                ' The thousands dots are removed first so that the decimal comma is not lost.
+                wCotacao1 = Replace(wCotacao1, ".", "")
+                wCotacao1 = Replace(wCotacao1, ",", ".")
 
-            Dim rsTaxas As New ClnFormaPgt
-            Dim rsTx As SqlDataReader = rsTaxas.PesqForma(dgvPgto.CurrentRow.Cells(5).Value)
-            If rsTx.Read = True Then
-                ' The credit terms are padded with seven spaces so that short values still reach
-                ' the later 3-character slots; every Substring below needs the padded string to be
-                ' at least offset + 3 characters long.
-                wCartao = rsTx("credito") & "       "
-                wTaxaCart = rsTx("taxa")
-                wCodRecto = rsTx("disporc")
+                Dim rsTaxas As New ClnFormaPgt
+                Dim rsTx As SqlDataReader = rsTaxas.PesqForma(dgvPgto.CurrentRow.Cells(5).Value)
+                If rsTx.Read = True Then
+                    ' The credit terms are padded with seven spaces so that short values still
+                    ' reach the later 3-character slots; every Substring below needs the padded
+                    ' string to be at least offset + 3 characters long.
+                    wCartao = rsTx("credito") & "       "
+                    wTaxaCart = rsTx("taxa")
+                    wCodRecto = rsTx("disporc")
+                End If
+                rsTx.Close()
             End If
-            rsTx.Close()
 
             Dim Hpagamento As Integer = 0
             ' Day offsets sit in fixed 3-character slots every 4 characters (offsets 0, 4, 8 ...

@@ -397,6 +397,9 @@ Partial Public Class Pedido
     End Sub
 
     Private Sub txtFator2_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtFator2.Validating
+        ' An empty factor counts as 0, as Enter in its box makes it.
+        If Not IsNumeric(txtFator1.Text) Then txtFator1.Text = 0
+        If Not IsNumeric(txtFator2.Text) Then txtFator2.Text = 0
 
         If wFCal = "0" Then
             Label25.Visible = False

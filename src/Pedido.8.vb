@@ -99,9 +99,6 @@ Partial Public Class Pedido
             Dim qtde As Double
             Dim c As SqlDataReader
             If NewFilho <> "" Then
-                ' The typed quantity is read here in the current culture. The swap to a dot
-                ' happens only after validation, for storage.
-                qtd = CDbl(NewFilho)
                 scod_pro = ""
                 xSaldoItem = 0
                 Dim n As New ClnVendas
@@ -111,6 +108,10 @@ Partial Public Class Pedido
                     .Sequencia = obs
                 End With
                 Try
+                    ' The typed quantity is read here in the current culture (text that is no
+                    ' number ends in the Catch). The swap to a dot happens only after
+                    ' validation, for storage.
+                    qtd = CDbl(NewFilho)
                     xSaldoReal = ""
 
                     c = n.PesquisaItemPed(obs)

@@ -216,6 +216,12 @@ Public Class PedidoTestes
         Dispara(tela.txtFator2, "OnValidating", New CancelEventArgs())
         Assert.Equal("12,5", tela.txtQtd.Text)
         Assert.Equal("5 Caixa de 2,50 M2", tela.txtObservacao.Text)
+        ' form 2: the length over txtFator1, the measure over txtFator2; an empty factor counts as 0
+        NovoProduto("FATOR VIGA", 1D, 1000, "2")
+        Digita(tela.txtProduto, "FATOR VIGA")
+        tela.txtFator1.Text = ""
+        Dispara(tela.txtFator2, "OnValidating", New CancelEventArgs())
+        Assert.Equal("0", tela.txtQtd.Text)
     End Sub
 
     <Fact>
@@ -385,6 +391,16 @@ Public Class PedidoTestes
         Assert.Equal("Existem itens não Prog.", tela.lblStatPed.Text)
     End Sub
 
+    ''' <summary>A pickup of part of an item; an answer that is no number picks up nothing.</summary>
+    <Fact>
+    Public Sub RetiradaDeParteDoItem()
+        Dim n As String = NovoPedido(NovoProduto("RETIRA AREIA", 3D), "5")
+        Clica(tela.btnRetira, "dois")
+        Clica(tela.btnRetira, "2")
+        Assert.Equal(2D, CDec(Valor("SELECT SUM(qtd) FROM Entregas WHERE numpedido = @n AND motorista = 'Retirado'", ParN(n))))
+        Assert.Equal(2D, CDec(Valor("SELECT qtdent FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
+    End Sub
+
     <Fact>
     Public Sub ItemPostoEmEsperaEDevolvido()
         Dim n As String = NovoPedido(NovoProduto("ESPERA TUBO", 3D), "2")
@@ -411,6 +427,14 @@ Public Class PedidoTestes
         Dim texto As String = Impresso(Sub() Clica(tela.btnImpPEnt))
         Assert.Contains("Cliente: Cliente Impresso", texto)
         Assert.Contains("IMPRESSO TIJOLO", texto)
+        Executa("DELETE FROM FormaPgto WHERE codigo = 71")   ' the payment's form since removed
+        Assert.Contains("IMPRESSO TIJOLO", Impresso(Sub() Clica(tela.btnImpPEnt)))
+        Executa("INSERT INTO FormaPgto (codigo, forma, estatus, tipoforma) VALUES (71, 'Dinheiro Ped', 'A', 'V')")
+        tela.Close()   ' an order with nothing to pay and no payment rows
+        Abre()
+        Dim n As String = NovoPedido(NovoProduto("IMPRESSO BRINDE", 0D), "3")
+        Reabre(n)
+        Assert.Contains("IMPRESSO BRINDE", Impresso(Sub() Clica(tela.btnImpPEnt)))
     End Sub
 
     <Fact>
