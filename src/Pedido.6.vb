@@ -73,8 +73,8 @@ Partial Public Class Pedido
                 Label24.Text = "Compr."
                 Label25.Text = "Qtd.:"
             ElseIf wFCal = "2" Then
-                Label24.Text = "Tam."
-                Label25.Text = "Medida"
+                Label25.Text = "Tam."
+                Label24.Text = "Medida"
             ElseIf wFCal = "3" Then
                 Label25.Text = "Tam.Vg"
                 Label24.Text = "Medida"
@@ -196,8 +196,8 @@ Partial Public Class Pedido
                 Label24.Text = "Compr."
                 Label25.Text = "Qtd.:"
             ElseIf wFCal = "2" Then
-                Label24.Text = "Tam."
-                Label25.Text = "Medida"
+                Label25.Text = "Tam."
+                Label24.Text = "Medida"
             ElseIf wFCal = "3" Then
                 Label25.Text = "Tam.Vg"
                 Label24.Text = "Medida"

@@ -482,12 +482,11 @@ Partial Public Class Pedido
 
             wTitulo = "Informe o Desconto: "
 
-            ' InputBox returns "" on Cancel. That passes the price check (Val("") = 0) and is
-            ' written as the item's discount.
+            ' InputBox returns "" on Cancel, which leaves the item as it is.
             Dim wDesc As Object = InputBox(wTitulo, wDescricao, wdesconto, 200, 200)
             wdesconto = wDesc
 
-            If wQtdtxt <> "" Then
+            If wQtdtxt <> "" And wDesc <> "" Then
                 wValor = Replace(wValor, ".", "")
                 wValor = Replace(wValor, ",", ".")
                 ' Thousands dots are stripped before the comma becomes the decimal point.

@@ -219,6 +219,7 @@ Public Class PedidoTestes
         ' form 2: the length over txtFator1, the measure over txtFator2; an empty factor counts as 0
         NovoProduto("FATOR VIGA", 1D, 1000, "2")
         Digita(tela.txtProduto, "FATOR VIGA")
+        Assert.Equal({"Tam.", "Medida"}, {tela.Label25.Text, tela.Label24.Text})
         tela.txtFator1.Text = ""
         Dispara(tela.txtFator2, "OnValidating", New CancelEventArgs())
         Assert.Equal("0", tela.txtQtd.Text)
@@ -259,6 +260,8 @@ Public Class PedidoTestes
         Clica(tela.btnAlterar, "1,50")
         Assert.Equal(1.5D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
         Assert.Equal("32,50", tela.lblTotalNota.Text)
+        Clica(tela.btnAlterar)   ' Cancel keeps the discount
+        Assert.Equal(1.5D, CDec(Valor("SELECT descontov FROM Det_Pedido WHERE numPedido = @n", ParN(n))))
     End Sub
 
     <Fact>
