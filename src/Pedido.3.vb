@@ -160,10 +160,10 @@ Partial Public Class Pedido
             ' 1.
             VOutro = Replace(txtValPago.Text, ".", "")
             VOutro = Replace(VOutro, ",", ".")
-            ' A balance of zero or less means the order is fully paid. Label4 then shows any
-            ' overpayment as a positive amount (balance -100,00 shows 100). TransfPedido runs
-            ' every time a fully paid order is loaded.
-            If Val(VOutro) <= 0 Then
+            ' A balance of zero or less on an order with items means it is fully paid. Label4 then
+            ' shows any overpayment as a positive amount (balance -100,00 shows 100). TransfPedido
+            ' runs every time a fully paid order is loaded.
+            If Val(VOutro) <= 0 And dgvItens.RowCount > 0 Then
                 btnImpPEnt.Enabled = True
                 btnProgItem.Enabled = True
                 btnAjuste.Enabled = True

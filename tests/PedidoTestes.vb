@@ -144,6 +144,8 @@ Public Class PedidoTestes
         Assert.Equal(n, tela.txtContrato.Text)
         Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
         Assert.Equal("Festa Novo", Valor("SELECT evento FROM Pedido WHERE numPedido = @n", ParN(n)))
+        Reabre(n)   ' reopened with no item yet, it stays a quote
+        Assert.Equal("O", Valor("SELECT estatus FROM Pedido WHERE numPedido = @n", ParN(n)))
     End Sub
 
     <Fact>
