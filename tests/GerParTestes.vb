@@ -10,14 +10,19 @@ Public Class GerParTestes
         Return Tabela(sql, New SqlParameter("@c", codigo))
     End Function
 
+    ''' <summary>A new customer, current in ContasR's grid as a user leaves it before GerPar; returns its code.</summary>
+    Private Shared Function ClienteNoContasR(ByVal nome As String, ByVal cpf As String) As Integer
+        Executa("INSERT INTO cliente (Nome, cpf_cnpj) VALUES (@n, @c)", New SqlParameter("@n", nome), New SqlParameter("@c", cpf))
+        Global.PrivoVia.My.MyProject.Forms.ContasR.Show()
+        Global.PrivoVia.My.MyProject.Forms.ContasR.dgvClientes.DataSource = (New clnClientes).ListaCli(nome).Tables(0)
+        Return CInt(Valor("SELECT MAX(cod_cli) FROM cliente WHERE Nome = @n", New SqlParameter("@n", nome)))
+    End Function
+
     ''' <summary>3 monthly instalments of 150,50 for the customer current in ContasR.</summary>
     <Fact>
     Public Sub GerParGeraParcelasMensais()
-        Executa("INSERT INTO cliente (Nome, cpf_cnpj) VALUES ('GERPAR CLIENTE', '999')")
-        Dim cod As Integer = CInt(Valor("SELECT MAX(cod_cli) FROM cliente WHERE Nome = 'GERPAR CLIENTE'"))
+        Dim cod As Integer = ClienteNoContasR("GERPAR CLIENTE", "999")
         Dim pai As ContasR = Global.PrivoVia.My.MyProject.Forms.ContasR
-        pai.Show()
-        pai.dgvClientes.DataSource = (New clnClientes).ListaCli("GERPAR CLIENTE").Tables(0)
         Dim f As GerPar = Global.PrivoVia.My.MyProject.Forms.GerPar
         Try
             f.Show()
@@ -43,11 +48,8 @@ Public Class GerParTestes
     ''' typed, and writes nothing.</summary>
     <Fact>
     Public Sub GerParRecusaSemFechar()
-        Executa("INSERT INTO cliente (Nome, cpf_cnpj) VALUES ('GERPAR RECUSA', '998')")
-        Dim cod As Integer = CInt(Valor("SELECT MAX(cod_cli) FROM cliente WHERE Nome = 'GERPAR RECUSA'"))
+        Dim cod As Integer = ClienteNoContasR("GERPAR RECUSA", "998")
         Dim pai As ContasR = Global.PrivoVia.My.MyProject.Forms.ContasR
-        pai.Show()
-        pai.dgvClientes.DataSource = (New clnClientes).ListaCli("GERPAR RECUSA").Tables(0)
         Dim f As GerPar = Global.PrivoVia.My.MyProject.Forms.GerPar
         Try
             f.Show()
