@@ -110,6 +110,7 @@ Public Class LoginTestes
         Dim acessos As String = File.ReadAllText(Path.Combine(pasta, "Acessos.txt"))
         Dim banco As String = File.ReadAllText(Path.Combine(pasta, "Banco.txt"))
         Dim conexao As String = Formularios.Login.wcxbanco
+        Dim acessosAntes As String() = {Formularios.Login.wAcessoBanco, Formularios.Login.wUsuarioFTP, Formularios.Login.wSenhaFTP}
         Dim servidor As String = Formularios.Login.wLinha1.Split(";"c)(0)
         Dim f As New Login
         Try
@@ -130,9 +131,9 @@ Public Class LoginTestes
                 File.Delete(novo)
             Next
             Formularios.Login.wcxbanco = conexao
-            Formularios.Login.wAcessoBanco = "user id=sa;pwd=SENHA_SA"
-            Formularios.Login.wUsuarioFTP = "USUARIO_FTP"
-            Formularios.Login.wSenhaFTP = "SENHA_FTP"
+            Formularios.Login.wAcessoBanco = acessosAntes(0)
+            Formularios.Login.wUsuarioFTP = acessosAntes(1)
+            Formularios.Login.wSenhaFTP = acessosAntes(2)
         End Try
     End Sub
 End Class
