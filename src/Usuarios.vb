@@ -26,7 +26,7 @@ Public Class Usuarios
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGravar.Click
+    Private Sub btnGravar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGravar.Click
         Dim usu As ClnLogin
         Dim sqldata As SqlDataReader
 
@@ -79,7 +79,7 @@ Public Class Usuarios
         btnGravar.Enabled = True
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSair.Click
+    Private Sub btnSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSair.Click
         Me.Close()
     End Sub
 
@@ -99,7 +99,7 @@ Public Class Usuarios
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluir.Click
+    Private Sub btnExcluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExcluir.Click
         ' Only operators above level 2 may delete.
         If Login.wAcesso > 2 Then
             Dim msg As Integer
