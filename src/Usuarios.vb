@@ -107,7 +107,7 @@ Public Class Usuarios
             Try
                 ' Label5 and Label6 are filled by a double-click on a row, and the code in Label6
                 ' is what gets deleted.
-                msg = CStr(MessageBox.Show("Deseja excluir o registro? " & Label5.Text, Label6.Text, MessageBoxButtons.YesNo))
+                msg = MessageBox.Show("Deseja excluir o registro? " & Label5.Text, Label6.Text, MessageBoxButtons.YesNo)
                 If msg = vbYes Then
                     Dim L As New ClnLogin
                     L.Excluir(Label6.Text)
