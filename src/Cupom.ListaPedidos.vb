@@ -207,8 +207,7 @@ Partial Public Class Cupom
     Private Sub btnImpSat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImpSat.Click
         Dim resp As Integer
         resp = MessageBox.Show("Deseja Imprimir? ", "Pedidos", MessageBoxButtons.YesNo)
-        ' 6 is the value of DialogResult.Yes.
-        If resp = 6 Then
+        If resp = DialogResult.Yes Then
 
             Dim dialogo As New SaveFileDialog
             Dim ddd, num, desc, tipo, forma As String
