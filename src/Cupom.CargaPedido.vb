@@ -122,7 +122,7 @@ Partial Public Class Cupom
     ''' the number box stays disabled until the sale is found or the reload button is pressed.
     ''' </summary>
     Private Sub txtPedido_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPedido.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             Dim wTotalNota As String
             wwDescPed = 0
@@ -278,7 +278,7 @@ Partial Public Class Cupom
     End Sub
 
     Private Sub txtNome_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNome.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
