@@ -376,7 +376,7 @@ Partial Public Class Cupom
                         ' vDesc is written only when the share is positive and still non-zero at
                         ' two decimals. For example, 0.004 rounds to "0.00" and is left out.
                         If dgvItens.Rows(wdados).Cells(16).Value > 0 Then
-                            If CType(Format(dgvItens.Rows(wdados).Cells(16).Value, "####0.00").Replace(",", "."), String) <> "0.00" Then
+                            If Format(dgvItens.Rows(wdados).Cells(16).Value, "####0.00").Replace(",", ".") <> "0.00" Then
                                 infNFe = infNFe & "            <vDesc>" & Format(dgvItens.Rows(wdados).Cells(16).Value, "####0.00").Replace(",", ".") & "</vDesc>" & vbCrLf
                             End If
                         End If
