@@ -295,8 +295,7 @@ Partial Public Class Cupom
     ''' IndexOutOfRangeException.
     ''' </summary>
     Private Function Sep_Delimitador(ByVal sep As Char, ByVal posicao As Integer, ByVal dados As String) As String
-        Dim Alinhas As String = dados
-        Dim linha() As String = Alinhas.Split(sep)
+        Dim linha() As String = dados.Split(sep)
 
         Return linha(posicao)
     End Function
@@ -329,9 +328,7 @@ Partial Public Class Cupom
         Dim novobytes As Byte() = Encoding.Convert(Encoding.Unicode, Encoding.UTF8, bytes)
 
         ' The UTF-8 bytes are read back with the system default code page.
-        Dim s As String = Encoding.Default.GetString(novobytes)
-
-        Return s
+        Return Encoding.Default.GetString(novobytes)
     End Function
 
     Private Function LerArqTxt(ByVal NomeArq As String) As String
