@@ -1,5 +1,4 @@
 Imports System.IO
-Imports PrivoVia.FuncoesDiversas
 Imports Ionic.Zip
 Partial Public Class Cupom
     Inherits System.Windows.Forms.Form
