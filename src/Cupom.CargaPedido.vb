@@ -124,7 +124,7 @@ Partial Public Class Cupom
     Private Sub txtPedido_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPedido.KeyPress
         If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
-            Dim wTotalNota As String
+            Dim wDescP As String
             wwDescPed = 0
             ' Another order: the validation state starts over, as for a new buyer.
             wvisualizaPDF = 0
@@ -176,21 +176,21 @@ Partial Public Class Cupom
 
                     CarregaGrid()
                     CarregaGrid2()
-                    wTotalNota = 0
+                    wDescP = 0
                     wdados = 0
-                    ' Only items whose column 5 is above zero count; each adds column 3 times
-                    ' column 4 less column 6, e.g. 2 × 10.00 − 1.50 = 18.50.
+                    ' Only items whose column 5 is above zero count; each adds its own discount,
+                    ' column 3 times column 4 less column 6, e.g. 2 × 10.00 − 18.00 = 2.00.
                     Do While wdados <= dgvItens.RowCount - 1
                         If dgvItens.Rows(wdados).Cells(5).Value > 0 Then
-                            wTotalNota = wTotalNota + (CStr(dgvItens.Rows(wdados).Cells(3).Value * dgvItens.Rows(wdados).Cells(4).Value) - CStr(dgvItens.Rows(wdados).Cells(6).Value))
+                            wDescP = wDescP + (CStr(dgvItens.Rows(wdados).Cells(3).Value * dgvItens.Rows(wdados).Cells(4).Value) - CStr(dgvItens.Rows(wdados).Cells(6).Value))
                         End If
                         wdados = wdados + 1
                     Loop
-                    wTotalNota = Format(CDbl(wTotalNota), "##,##0.00")
-                    ' A negative item total is clamped to zero before the order discount is added.
-                    If wTotalNota < 0 Then wTotalNota = 0
-                    ' Shows the item total plus the order discount.
-                    txtDesconto.Text = Format(CDbl(wTotalNota) + CDbl(wwDescPed), "##,##0.00")
+                    wDescP = Format(CDbl(wDescP), "##,##0.00")
+                    ' A negative item discount is clamped to zero before the order discount is added.
+                    If wDescP < 0 Then wDescP = 0
+                    ' Shows the item discounts plus the order discount.
+                    txtDesconto.Text = Format(CDbl(wDescP) + CDbl(wwDescPed), "##,##0.00")
                     wdados = 0
                     ' The sum starts from zero: Gerar and Validar leave their own sum in wTotTrib.
                     wTotTrib = 0
