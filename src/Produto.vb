@@ -182,8 +182,7 @@ Public Class Produto
             Try
                 V_Codigo = txtCodigo.Text
                 Resposta = MessageBox.Show("Deseja excluir o registro? " & txtCodigo.Text, txtReferencia.Text, MessageBoxButtons.YesNo)
-                ' 6 is the value of DialogResult.Yes.
-                If Resposta = 6 Then
+                If Resposta = DialogResult.Yes Then
                     Dim objProduto As New ClnProduto
 
                     objProduto.Excluir(V_Codigo)
