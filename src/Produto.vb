@@ -980,7 +980,7 @@ Public Class Produto
     ''' Chr(0). Typing 1 2 . 5 gives "12,5". A minus sign cannot be typed.
     ''' </summary>
     Private Sub txtCusto_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtCusto.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtCusto.Text = "" Then
                 txtCusto.Text = 0
@@ -1004,7 +1004,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtIcm_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtIcm.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtIcm.Text = "" Then
                 txtIcm.Text = 0
@@ -1026,7 +1026,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtIss_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtIss.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtIss.Text = "" Then
                 txtIss.Text = 0
@@ -1049,7 +1049,7 @@ Public Class Produto
     ''' txtMargem_Validating.
     ''' </summary>
     Private Sub txtMargem_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtMargem.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtMargem.Text = "" Then
                 txtMargem.Text = 0
@@ -1071,7 +1071,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtVenda_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtVenda.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtVenda.Text = "" Then
                 txtVenda.Text = 0
@@ -1093,7 +1093,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtQtd_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtQtd.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtQtd.Text = "" Then
                 txtQtd.Text = 0
@@ -1115,7 +1115,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtMax_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtMax.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtMax.Text = "" Then
                 txtMax.Text = 0
@@ -1137,7 +1137,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtMin_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtMin.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtMin.Text = "" Then
                 txtMin.Text = 0
@@ -1257,7 +1257,7 @@ Public Class Produto
     ''' Same rules as the other numeric fields. The 0.0 assigned shows as "0".
     ''' </summary>
     Private Sub txtLocacao_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtLocacao.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtLocacao.Text = "" Then
                 txtLocacao.Text = 0.0
@@ -1332,7 +1332,7 @@ Public Class Produto
     ''' Same rules as txtCusto_KeyPress.
     ''' </summary>
     Private Sub txtAtacado_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtAtacado.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             If txtAtacado.Text = "" Then
                 txtAtacado.Text = 0
@@ -1398,14 +1398,14 @@ Public Class Produto
     ''' Enter acts as Tab in this combo and in the text fields below.
     ''' </summary>
     Private Sub cmbEstNeg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles cmbEstNeg.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
 
     Private Sub txtCodiBar_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCodiBar.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
@@ -1413,34 +1413,34 @@ Public Class Produto
 
 
     Private Sub txtNcm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNcm.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
 
     Private Sub txtCod_Aux_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCod_Aux.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
     Private Sub txtDescricao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDescricao.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
 
     Private Sub txtReferencia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtReferencia.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
     End Sub
 
     Private Sub txtObservacao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtObservacao.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             SendKeys.Send("{TAB}")
         End If
