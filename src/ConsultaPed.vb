@@ -375,7 +375,7 @@ Public Class ConsultaPed
         lngBottomMargin = e.MarginBounds.Bottom
 
         'Create a pen to draw the line 
-        Dim penWhitePen As New Pen(System.Drawing.Color.Black, 1)
+        Dim penBlackPen As New Pen(System.Drawing.Color.Black, 1)
 
         ' The left edge is fixed at 40 instead of the page margin.
         lngLeftMargin = 40
@@ -450,7 +450,7 @@ Public Class ConsultaPed
                 intLineCount = intLineCount + 1
                 vblLinePrinted = vblLinePrinted + 20
 
-                e.Graphics.DrawLine(penWhitePen, lngLeftMargin, vblLinePrinted, lngRightMargin, vblLinePrinted)
+                e.Graphics.DrawLine(penBlackPen, lngLeftMargin, vblLinePrinted, lngRightMargin, vblLinePrinted)
 
                 intLineCount = intLineCount + 1
                 vblLinePrinted = vblLinePrinted + 20
@@ -502,7 +502,7 @@ Public Class ConsultaPed
 
         intLineCount = intLineCount + 1
         vblLinePrinted = vblLinePrinted + 20
-        e.Graphics.DrawLine(penWhitePen, lngLeftMargin, vblLinePrinted, lngRightMargin, vblLinePrinted)
+        e.Graphics.DrawLine(penBlackPen, lngLeftMargin, vblLinePrinted, lngRightMargin, vblLinePrinted)
         vblLinePrinted = lngTopMargin + (intLineCount * fntNumPag.GetHeight(e.Graphics))
 
         vblLinePrinted = vblLinePrinted + 20
@@ -511,7 +511,7 @@ Public Class ConsultaPed
 
         e.Graphics.DrawImage(My.Resources.notes_icon, 30, 20, 160, 120)
 
-        e.Graphics.DrawLine(penWhitePen, lngLeftMargin, lngBottomMargin, lngRightMargin, lngBottomMargin)
+        e.Graphics.DrawLine(penBlackPen, lngLeftMargin, lngBottomMargin, lngRightMargin, lngBottomMargin)
         e.Graphics.DrawString(System.DateTime.Now & " " & "Empresa Modelo Sistemas", fntObs, Brushes.Black, lngLeftMargin, lngBottomMargin, New StringFormat)
         intLineCount = intLineCount + CInt(fntNumPag.GetHeight(e.Graphics))
         intLineCount = intLineCount + 1
