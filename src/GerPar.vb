@@ -7,8 +7,7 @@ Public Class GerPar
         End If
         Dim opcao As Integer
         opcao = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", txtQtd.Text & " Parcelas de " & txtParcela.Text, MessageBoxButtons.YesNo)
-        ' 6 is DialogResult.Yes.
-        If opcao = 6 Then
+        If opcao = DialogResult.Yes Then
             Dim Meses As Integer
             Meses = 0
             If txtParcela.Text > 0 Then

@@ -12,8 +12,7 @@ Public Class GerParCP
 
             Dim aux As Integer = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", CStr(txtQtd.Text) + " Parcelas de " + CStr(txtParcela.Text), MessageBoxButtons.YesNo)
 
-            '6 = yes
-            If aux = 6 Then
+            If aux = DialogResult.Yes Then
 
                 Dim aux2 As Integer = 0
                 If CDbl(txtParcela.Text) > 0 Then
