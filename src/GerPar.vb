@@ -11,18 +11,18 @@ Public Class GerPar
             Dim Meses As Integer
             Meses = 0
             If txtParcela.Text > 0 Then
-                Dim Qtd As String
-                Qtd = txtParcela.Text
+                Dim valor As String
+                valor = txtParcela.Text
                 ' Drops thousands dots and makes the decimal comma a dot, e.g. "1.234,56" becomes
                 ' "1234.56".
-                Qtd = Replace(Qtd, ".", "")
-                Qtd = Replace(Qtd, ",", ".")
+                valor = Replace(valor, ".", "")
+                valor = Replace(valor, ",", ".")
                 While txtQtd.Text > 0
                     With New ClnContas
                         ' Due date is the first date plus Meses months; AddMonths clamps to month
                         ' end, so 31/01 gives 28/02 or 29/02, then 31/03.
                         .Data = Format(dtpData.Value.AddMonths(Meses), "dd/MM/yyyy")
-                        .Valor = Qtd
+                        .Valor = valor
                         .Descricao = txtDescricao.Text
                         .Codigo = ContasR.dgvClientes.CurrentRow.Cells(4).Value
                         .Controle = "A"
