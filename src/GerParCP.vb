@@ -10,11 +10,11 @@ Public Class GerParCP
             Exit Sub
         Else
 
-            Dim aux As Integer = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", CStr(txtQtd.Text) + " Parcelas de " + CStr(txtParcela.Text), MessageBoxButtons.YesNo)
+            Dim opcao As Integer = MessageBox.Show("Confirma os Dados para Gerar as Parcelas? ", txtQtd.Text + " Parcelas de " + txtParcela.Text, MessageBoxButtons.YesNo)
 
-            If aux = DialogResult.Yes Then
+            If opcao = DialogResult.Yes Then
 
-                Dim aux2 As Integer = 0
+                Dim meses As Integer = 0
                 If CDbl(txtParcela.Text) > 0 Then
                     Dim valor As String
                     valor = txtParcela.Text
@@ -29,16 +29,16 @@ Public Class GerParCP
 
                         Dim contas As New ClnContas
                         With contas
-                            ' aux2 starts at 0, so the first installment falls on the picked date.
+                            ' meses starts at 0, so the first installment falls on the picked date.
                             ' AddMonths clamps to month end: 31/01 becomes 28/02 or 29/02.
-                            .Data = Format(dtpData.Value.AddMonths(aux2), "dd/MM/yyyy")
+                            .Data = Format(dtpData.Value.AddMonths(meses), "dd/MM/yyyy")
                             .Valor = valor
                             .Descricao = txtDescricao.Text
                             .Codigo = CStr(ContasP.dgvFornecedor.CurrentRow.Cells(0).Value)
                             .Controle = "A"
                             .Obs = ""
                             .ValorPg = CStr(0)
-                            .DataPg = CStr(dtpData.Value.AddDays(aux2))
+                            .DataPg = CStr(dtpData.Value.AddDays(meses))
                             .Documento = txtDocumento.Text
                             .TipoDoc = "Boleto"
                             .Empresa = CStr(0)
@@ -46,7 +46,7 @@ Public Class GerParCP
                         End With
                         contas.GravarPg()
                         txtQtd.Text = CStr(CDbl(txtQtd.Text) - 1)
-                        aux2 = aux2 + 1
+                        meses = meses + 1
 
                     Loop
 
