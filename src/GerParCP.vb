@@ -37,11 +37,11 @@ Public Class GerParCP
                             .Codigo = CStr(ContasP.dgvFornecedor.CurrentRow.Cells(0).Value)
                             .Controle = "A"
                             .Obs = ""
-                            .ValorPg = CStr(0)
+                            .ValorPg = 0
                             .DataPg = CStr(dtpData.Value.AddDays(meses))
                             .Documento = txtDocumento.Text
                             .TipoDoc = "Boleto"
-                            .Empresa = CStr(0)
+                            .Empresa = 0
                             .Referencia = ""
                         End With
                         contas.GravarPg()
@@ -73,9 +73,9 @@ Public Class GerParCP
             txtDocumento.Clear()
             txtDescricao.Clear()
 
-            txtQtd.Text = CStr(0)
-            txtParcela.Text = CStr(0.0)
-            txtDias.Text = CStr(30)
+            txtQtd.Text = 0
+            txtParcela.Text = 0.0
+            txtDias.Text = 30
         Catch ex As Exception
 
         End Try
@@ -85,7 +85,7 @@ Public Class GerParCP
     Private Sub txtParcela_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtParcela.KeyPress
         If e.KeyChar = System.Convert.ToChar(Keys.Return) Then
             e.Handled = True
-            If txtParcela.Text = "" Then txtParcela.Text = CStr(0)
+            If txtParcela.Text = "" Then txtParcela.Text = 0
             SendKeys.Send("{TAB}")
         End If
         ' Mapping "." to "," leaves one decimal separator to check; Backspace (8) stays allowed.
