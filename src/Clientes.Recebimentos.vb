@@ -192,7 +192,7 @@ Partial Public Class Clientes
     End Sub
     
     Private Sub txtValRec_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtValRec.KeyPress
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
         End If
 
@@ -204,7 +204,7 @@ Partial Public Class Clientes
         ' text does not raise KeyPress and is not filtered.
         If (e.KeyChar = ",") And InStr(txtValRec.Text, ",") <> 0 Then
             e.KeyChar = ""
-        ElseIf ((e.KeyChar < "0") Or (e.KeyChar > "9")) And (e.KeyChar <> ChrW(8)) And (e.KeyChar <> ",") Then
+        ElseIf ((e.KeyChar < "0") Or (e.KeyChar > "9")) And (e.KeyChar <> ControlChars.Back) And (e.KeyChar <> ",") Then
             e.KeyChar = ""
         End If
 
@@ -248,7 +248,7 @@ Partial Public Class Clientes
     End Sub
 
   Private Sub txtDesconto_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDesconto.KeyPress
-    If e.KeyChar = Convert.ToChar(13) Then
+    If e.KeyChar = ControlChars.Cr Then
       e.Handled = True
       ' Enter on an empty discount writes 0 and then moves to the next field.
       If txtDesconto.Text = "" Then txtDesconto.Text = 0
@@ -259,7 +259,7 @@ Partial Public Class Clientes
     End If
     If (e.KeyChar = ",") And InStr(txtDesconto.Text, ",") <> 0 Then
       e.KeyChar = ""
-    ElseIf ((e.KeyChar < "0") Or (e.KeyChar > "9")) And (e.KeyChar <> ChrW(8)) And (e.KeyChar <> ",") Then
+    ElseIf ((e.KeyChar < "0") Or (e.KeyChar > "9")) And (e.KeyChar <> ControlChars.Back) And (e.KeyChar <> ",") Then
       e.KeyChar = ""
     End If
 

@@ -92,7 +92,7 @@ Public Class GerParCP
         If e.KeyChar = "."c Then e.KeyChar = ","c
         If e.KeyChar = ","c And InStr(txtParcela.Text, ",") <> 0 Then
             e.KeyChar = ChrW(0)
-        ElseIf (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ChrW(8) And e.KeyChar <> ","c Then
+        ElseIf (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back And e.KeyChar <> ","c Then
             e.KeyChar = ChrW(0)
         End If
     End Sub
