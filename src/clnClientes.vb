@@ -722,7 +722,7 @@ Public Class clnClientes
         "select * from Cliente order by nome"
 
         Dim lObjBanco As New ClConBanco
-        ListarClientes = lObjBanco.RetornaDataReader(strSQL.ToString)
+        ListarClientes = lObjBanco.RetornaDataReader(strSQL)
 
     End Function
 
@@ -736,7 +736,7 @@ Public Class clnClientes
         "select * from Cliente where cod_cli = '" & SqlTexto(Trim(nome)) & "'"
 
         Dim lObjBanco As New ClConBanco
-        ListarUsuario = lObjBanco.RetornaDataReader(strSQL.ToString)
+        ListarUsuario = lObjBanco.RetornaDataReader(strSQL)
 
     End Function
     ''' <summary>
@@ -750,7 +750,7 @@ Public Class clnClientes
 
 
         Dim lObjBanco As New ClConBanco
-        UltimoRegistro = lObjBanco.RetornaDataReader(strSQL.ToString)
+        UltimoRegistro = lObjBanco.RetornaDataReader(strSQL)
 
     End Function
     ''' <summary>
@@ -763,7 +763,7 @@ Public Class clnClientes
          "select credito,nome,cod_cli,endereco,bairro,cep,telefone, contato, celular,email from cliente where cpf_cnpj = '" & SqlTexto(Trim(nome)) & "'"
 
         Dim lObjBanco As New ClConBanco
-        TotalCredito = lObjBanco.RetornaDataReader(strSQL.ToString)
+        TotalCredito = lObjBanco.RetornaDataReader(strSQL)
 
     End Function
 
@@ -777,7 +777,7 @@ Public Class clnClientes
          "select * from cliente where cpf_cnpj = '" & SqlTexto(Trim(nome)) & "'"
 
         Dim lObjBanco As New ClConBanco
-        PesqCliente = lObjBanco.RetornaDataReader(strSQL.ToString)
+        PesqCliente = lObjBanco.RetornaDataReader(strSQL)
 
     End Function
 
