@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class Pedido
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesconto.Click
+    Private Sub btnDesconto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesconto.Click
         Dim txt, NPed, cpf As String
         Dim limite As Integer
 
