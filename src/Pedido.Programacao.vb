@@ -561,7 +561,7 @@ Partial Public Class Pedido
 
     End Sub
 
-    Private Sub dtpDatEntrega_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDatEntrega.ValueChanged
+    Private Sub dtpDatEntrega_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDatEntrega.ValueChanged
         Dim c As SqlDataReader
         Dim Produto, xqtd As String
         Dim caixa As Integer
