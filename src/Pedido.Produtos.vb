@@ -238,7 +238,7 @@ Partial Public Class Pedido
         End Try
 
         ' Enter becomes Tab. An empty box gets 0 first so later numeric conversions have a value.
-        If e.KeyChar = Convert.ToChar(13) Then      'enter pressionado
+        If e.KeyChar = ControlChars.Cr Then      'enter pressionado
             e.Handled = True                        'consome o enter
             If txtQtd.Text = "" Then
                 txtQtd.Text = 0
@@ -338,7 +338,7 @@ Partial Public Class Pedido
     Private Sub txtFator1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFator1.KeyPress
         txtFator1.BackColor = Color.Pink
         txtQtd.BackColor = Color.LightCyan
-        If e.KeyChar = Convert.ToChar(13) Then      'enter pressionado
+        If e.KeyChar = ControlChars.Cr Then      'enter pressionado
             e.Handled = True                        'consome o enter
             If txtFator1.Text = "" Then
                 txtFator1.Text = 0
@@ -367,7 +367,7 @@ Partial Public Class Pedido
     Private Sub txtFator2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtFator2.KeyPress
         txtFator2.BackColor = Color.Pink
 
-        If e.KeyChar = Convert.ToChar(13) Then      'enter pressionado
+        If e.KeyChar = ControlChars.Cr Then      'enter pressionado
             e.Handled = True                        'consome o enter
             If txtFator2.Text = "" Then
                 txtFator2.Text = 0

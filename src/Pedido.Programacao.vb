@@ -177,7 +177,7 @@ Partial Public Class Pedido
 
         ' Enter is swallowed and replaced by Tab, so it moves focus instead of acting as a key in
         ' the box.
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
 
             e.Handled = True
             SendKeys.Send("{TAB}")
@@ -189,7 +189,7 @@ Partial Public Class Pedido
     Private Sub txtObs_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtObs.KeyPress
         ' The field turns pink while it is being edited and white again once validated.
         txtObs.BackColor = Color.Pink
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
 
             e.Handled = True
             ' Enter here moves straight to the product field and sets wControleGrid to 1.
@@ -402,7 +402,7 @@ Partial Public Class Pedido
     End Sub
 
     Private Sub txtCodItem_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
 
             e.Handled = True
             SendKeys.Send("{TAB}")
@@ -417,7 +417,7 @@ Partial Public Class Pedido
         Dim qtde As Integer
 
 
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
 
             e.Handled = True
             If txtQtdItem.Text = "" Then
@@ -632,7 +632,7 @@ Partial Public Class Pedido
 
     Private Sub dtpDatProg_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dtpDatProg.KeyPress
         ' Enter on the date moves to the quantity box, where a second Enter schedules the item.
-        If e.KeyChar = Convert.ToChar(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
             txtQtdItem.Focus()
         End If
