@@ -356,7 +356,7 @@ Partial Public Class Pedido
             e.KeyChar = Chr(0)
         Else
             ' Only digits, backspace and a single comma get through.
-            If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) And e.KeyChar <> ","c Then
+            If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back And e.KeyChar <> ","c Then
                 e.KeyChar = Chr(0)
             End If
 
@@ -384,7 +384,7 @@ Partial Public Class Pedido
         If (e.KeyChar = ","c) And (InStr(txtFator2.Text, ",") <> 0) Then
             e.KeyChar = Chr(0)
         Else
-            If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> Chr(8) And e.KeyChar <> ","c Then
+            If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> ControlChars.Back And e.KeyChar <> ","c Then
                 e.KeyChar = Chr(0)
             End If
 
