@@ -27,7 +27,6 @@ Partial Public Class Pedido
 
                     wdesconto = wDescItem
 
-                    Dim wValUni As String
                     Dim wValor As String = txtValPro.Text
                     ' Only thousands dots are removed here. The decimal comma is converted after
                     ' the value reaches lblValUni.
@@ -35,10 +34,8 @@ Partial Public Class Pedido
                     Dim wTipoNota As String = "V"
                     Dim wTipoSaida As String = "F"
 
-                    wValUni = wValor
 
-
-                    lblValUni.Text = wValUni
+                    lblValUni.Text = wValor
                     Dim wdescricao As String = leitor1("descricao")
                     lblDescricao.Text = wdescricao
 
