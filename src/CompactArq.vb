@@ -251,11 +251,11 @@ Public Class CompactArq
 
     End Sub
 
-    Private Sub cmbMes_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbMes.SelectedIndexChanged
+    Private Sub cmbMes_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbMes.SelectedIndexChanged
         CarregaGrid()
     End Sub
 
-    Private Sub cmbAno_TextChanged(sender As System.Object, e As System.EventArgs) Handles cmbAno.SelectedIndexChanged
+    Private Sub cmbAno_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbAno.SelectedIndexChanged
         CarregaGrid()
     End Sub
 End Class

@@ -234,7 +234,7 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub mskCPF_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mskCPF.KeyDown
+    Private Sub mskCPF_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mskCPF.KeyDown
         If e.KeyCode = Keys.Enter Then
             e.Handled = True
             ' An empty tax ID keeps focus here instead of moving on.

@@ -34,7 +34,7 @@ Partial Public Class Cupom
                 ' treated as a CPF (11 digits).
                 If Trim(dr1("cpf_cnpj")).Length > 12 Then
                     mskCPF.Mask = "00,000,000/0000-00"
-                    ' Setting SelectedIndex fires cmbCPF_CNPJ_TextChanged, which clears mskCPF and
+                    ' Setting SelectedIndex fires cmbCPF_CNPJ_SelectedIndexChanged, which clears mskCPF and
                     ' resets its mask. That is why the combo is set before mskCPF.Text is filled
                     ' below.
                     cmbCPF_CNPJ.SelectedIndex = 1
@@ -195,7 +195,7 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub cmbCPF_CNPJ_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCPF_CNPJ.SelectedIndexChanged
+    Private Sub cmbCPF_CNPJ_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbCPF_CNPJ.SelectedIndexChanged
         mskCPF.Clear()
         If cmbCPF_CNPJ.Text = "CNPJ" Then
             mskCPF.Mask = "00,000,000/0000-00"
@@ -291,7 +291,7 @@ Partial Public Class Cupom
         End If
     End Sub
 
-    Private Sub dtpDataImp_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDataImpI.ValueChanged
+    Private Sub dtpDataImpI_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDataImpI.ValueChanged
         ' Changing the report date reloads the order list used by the daily receipt.
         CarregaGrid3()
     End Sub
