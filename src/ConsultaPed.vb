@@ -77,7 +77,7 @@ Public Class ConsultaPed
     ''' <summary>
     ''' Reloads the grid on every date change, so the list always matches the picker.
     ''' </summary>
-    Private Sub dtpData_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpData.ValueChanged
+    Private Sub dtpData_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpData.ValueChanged
         Call CarregaGrid()
     End Sub
 

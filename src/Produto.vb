@@ -1353,7 +1353,7 @@ Public Class Produto
     ''' <summary>
     ''' Changing either date reloads both movement grids and their totals for the current product.
     ''' </summary>
-    Private Sub dtpFinal_TextChanged(sender As Object, e As System.EventArgs) Handles dtpFinal.ValueChanged
+    Private Sub dtpFinal_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpFinal.ValueChanged
         CarregaGrid2()
         CarregaGrid3()
         ' Totals follow the grids reloaded above.
@@ -1373,9 +1373,9 @@ Public Class Produto
     End Sub
 
     ''' <summary>
-    ''' Same as dtpFinal_TextChanged.
+    ''' Same as dtpFinal_ValueChanged.
     ''' </summary>
-    Private Sub dtpInicio_TextChanged(sender As Object, e As System.EventArgs) Handles dtpInicio.ValueChanged
+    Private Sub dtpInicio_ValueChanged(sender As Object, e As System.EventArgs) Handles dtpInicio.ValueChanged
         CarregaGrid2()
         CarregaGrid3()
 
